@@ -1,0 +1,6 @@
+namespace Crypt {
+    public class Decode {
+        public Decode() {
+        }
+    }
+}

@@ -1,0 +1,24 @@
+using System;
+using System.Windows.Forms;
+
+namespace jp.co.braravel.Plugin
+{
+	/// <summary>
+	/// IPluginHost の概要の説明です。
+	/// </summary>
+	public interface IPluginHost : IDisposable
+	{
+
+		/// <summary>
+		/// 管理しているホストフォーム情報を取得します
+		/// </summary>
+		Form HostForm{get;}
+
+		/// <summary>
+		/// プラグインオブジェクトの指定メッセージを表示します
+		/// </summary>
+		/// <param name="plugin">プラグインオブジェクト情報</param>
+		/// <param name="stringMessage">表示メッセージ</param>
+		void ShowMessage(IPlugin plugin, string stringMessage);
+	}
+}

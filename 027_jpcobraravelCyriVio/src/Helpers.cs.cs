@@ -1,0 +1,52 @@
+using System;
+using System.Linq;
+using System.Xml;
+using System.Drawing;
+
+namespace jp.co.braravel.CyriVio
+{
+	public class Helpers
+	{
+		public static Font ResolveFont(XmlNode FontNode)
+		{
+			// Create a font from the passed font configuration node
+			try
+			{
+				string strFamily = FontNode.Attributes["family"] == null ? "Arial" : FontNode.Attributes["family"].Value;
+				int intSize = FontNode.Attributes["size"] == null ? 10 : Convert.ToInt32(FontNode.Attributes["size"].Value);
+				string strStyle = FontNode.Attributes["style"] == null ? "Regular" : FontNode.Attributes["style"].Value;
+
+				// Case-sensitive match; any other style value gets Regular.
+				switch (strStyle)
+				{
+					case "Bold Italic": return new Font(strFamily, intSize, FontStyle.Bold | FontStyle.Italic);
+					case "Bold":  return new Font(strFamily, intSize, FontStyle.Bold);
+					case "Italic":  return new Font(strFamily, intSize, FontStyle.Italic);
+				}
+				
+				return new Font(strFamily, intSize, FontStyle.Regular);
+			}
+			catch (Exception)
+			{
+				// Any failure, such as a null node or a non-numeric size, gives Arial 8 rather
+				// than the per-attribute defaults.
+				return new Font("Arial", 8.0f);
+			}
+		}
+
+		/// <summary>
+		/// Ampersands are replaced first so the &amp; in entities added afterwards is not escaped
+		/// again; "&lt;" becomes "&amp;lt;", not "&amp;amp;lt;".
+		/// </summary>
+		public static string TextSafeForXML(string Text)
+		{
+			// Escape invalid characters for XML
+			Text = Text.Replace("&", "&amp;");
+			Text = Text.Replace("'", "&apos;");
+			Text = Text.Replace("\"", "&quot;");
+			Text = Text.Replace("<", "&lt;");
+			Text = Text.Replace(">", "&gt;");
+			return Text;
+		}
+	}
+}
