@@ -56,7 +56,7 @@ Public Class SplitCSV
 
         '引数で渡されたファイルを読み込む
         If Not stringCSVFilePath Is Nothing AndAlso stringCSVFilePath.Length <> 0 Then
-            Dim sr As New StreamReader(stringCSVFilePath, System.Text.Encoding.Default)
+            Dim sr As New StreamReader(stringCSVFilePath, System.Text.Encoding.GetEncoding(932))
 
             ' A count of 0 reads the whole file. A negative count reads no lines and gives an
             ' empty array.
