@@ -112,7 +112,7 @@ namespace jp.co.braravel.Plugin
 		/// <param name="item">挿入するプラグインオブジェクト</param>
 		public virtual void InsertBefore(IPlugin itemBefore, IPlugin item)
 		{
-			InnerList.Insert(InnerList.IndexOf(itemBefore), item);
+			Insert(InnerList.IndexOf(itemBefore), item);
 		}
 
 		/// <summary>

@@ -20,5 +20,16 @@ namespace jp.co.braravel.Plugin
 		/// <param name="plugin">プラグインオブジェクト情報</param>
 		/// <param name="stringMessage">表示メッセージ</param>
 		void ShowMessage(IPlugin plugin, string stringMessage);
+
+		/// <summary>
+		/// ログインしている法人コード・作業者・権限・ユーザー情報と起動オプションを取得・設定します
+		/// </summary>
+		string HojinCode{get;set;}
+		string WorkerCode{get;set;}
+		string WorkerName{get;set;}
+		string UserPower{get;set;}
+		string UserID{get;set;}
+		string PassWord{get;set;}
+		string[] Options{get;set;}
 	}
 }

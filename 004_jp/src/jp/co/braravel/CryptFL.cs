@@ -1,4 +1,4 @@
-namespace jp.co.braravel {
+namespace CryptFL {
     using System;
     using System.IO;
     using System.Security.Cryptography;
@@ -11,13 +11,18 @@ namespace jp.co.braravel {
         /**********************************************/
         public enum CryptFLType {
 	        DES,
-            TRIPLEDES
+            TRIPLEDES,
+            // KEYファイルパスの代わりにKEY文字列を受け取るDES
+            FreeFormat
         }
 
         /**********************************************/
         /*文字列暗号化（DES）	引数：文字列、KEYファイルパス*/
         /**********************************************/
         public String Encode(String stringDecodeData,  String stringKeyFilePath,  CryptFLType cryptType) {
+            if (cryptType == CryptFLType.FreeFormat) {
+                return new jp.co.braravel.CryptFLString().Encode(stringDecodeData, stringKeyFilePath, jp.co.braravel.CryptFLString.CryptFLType.DES);
+            }
             System.IO.MemoryStream msTemp = new System.IO.MemoryStream();
             //DES暗号化
             if (cryptType == CryptFLType.DES){
@@ -97,6 +102,9 @@ namespace jp.co.braravel {
             String stringDecode = "";
             if (cryptType == CryptFLType.DES) {
                 stringDecode = DecodeDES(stringEncodeData, stringKeyFilePath);
+            }
+            else if (cryptType == CryptFLType.FreeFormat) {
+                stringDecode = new jp.co.braravel.CryptFLString().Decode(stringEncodeData, stringKeyFilePath, jp.co.braravel.CryptFLString.CryptFLType.DES);
             }
             return stringDecode;
         }

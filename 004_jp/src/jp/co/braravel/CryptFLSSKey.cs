@@ -11,7 +11,11 @@ namespace jp.co.braravel {
         /**********************************************/
         public enum CryptFLType {
 	        DES,
-            TRIPLEDES
+            TRIPLEDES,
+            // 呼び出し側の種別名：どれもDESで暗号化する
+            Normal = DES,
+            SkipChar = DES,
+            String = DES
         }
 
         /**********************************************/
