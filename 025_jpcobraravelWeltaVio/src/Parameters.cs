@@ -3,6 +3,7 @@ using System.Collections.Generic;
 using System.Collections ;
 namespace jp.co.braravel.WeltaVio
 {
+	public delegate void ParametersModified_EventHandler( object sender, ParameterModifiedEventArgs e );
 	/// <summary>
 	/// Parameter要素を格納するコレクションです。
 	/// </summary>
