@@ -270,7 +270,7 @@ Public Class CheckBoxField
                 Me.Name = attributes(loopNo0).InnerText() : Me.Text = attributes(loopNo0).InnerText()
             ElseIf nodeName = "font" Then
                 Me.Font = Helpers.ResolveFont(attributes(loopNo0))
-            ElseIf nodeName = "foregroundcolor" Then
+            ElseIf nodeName = "foregroundColor" Then
                 Try
                     Me.ForeColor = Color.FromName(attributes(loopNo0).Attributes("color").Value)
                 Catch

@@ -282,7 +282,7 @@ Public Class ComboBoxField
             Select Case s
                 Case "Num"
                     mValueType = enumValueType.Num
-                Case "Str"
+                Case "String"
                     mValueType = enumValueType.Str
             End Select
         End If

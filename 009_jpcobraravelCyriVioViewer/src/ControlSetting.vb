@@ -350,7 +350,7 @@ Public Class ControlSetting
         CurrentWriter.WriteAttributeString("TabIndex", intCount.ToString)      ' TabIndex追加
 
         CurrentWriter.WriteStartElement("text")                         ' 表示するテキスト
-        CurrentWriter.WriteString(TextSafeForXML(dataColumn_Result.ColumnName.ToString))
+        CurrentWriter.WriteString(dataColumn_Result.ColumnName.ToString)
         CurrentWriter.WriteEndElement()
 
         CurrentWriter.WriteStartElement("font")                         ' 文字フォントの開始
@@ -392,7 +392,7 @@ Public Class ControlSetting
                                       ByVal sizeLabelMax As Drawing.Size,
                                       ByVal fnt As Font, ByVal intCount As Integer)
 
-        CurrentWriter.WriteStartElement("TextField")                    ' TextField追加
+        CurrentWriter.WriteStartElement("textField")                    ' TextField追加
 
         ' The text field starts one gap to the right of the label column. With a label at x 16
         ' and width 80: 16 + 80 + 8 = 104.
@@ -405,7 +405,7 @@ Public Class ControlSetting
         CurrentWriter.WriteAttributeString("TabIndex", intCount.ToString)      ' TabIndex追加
 
         CurrentWriter.WriteStartElement("text")                         ' 表示するテキスト
-        CurrentWriter.WriteString(TextSafeForXML(dataColumn_Result.ColumnName.ToString))
+        CurrentWriter.WriteString(dataColumn_Result.ColumnName.ToString)
         CurrentWriter.WriteEndElement()
 
         CurrentWriter.WriteStartElement("font")                         ' 文字フォントの開始

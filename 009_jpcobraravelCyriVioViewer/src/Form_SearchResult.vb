@@ -280,7 +280,7 @@ Public Class Form_SearchResult
 				'印刷プレビュー用定義ファイル名を設定
 				printdocument_ResultReport.setXML(stringReportFileName)
 				'印刷用紙設定(縦横反転印刷の処理付き)
-				If (printdocument_ResultReport.Layout = SSXMLPrintDocument.LayoutType.Port) Then
+				If (printdocument_ResultReport.Layout = SSXMLPrintDocument.LayoutType.Portrait) Then
 					printdocument_ResultReport.DefaultPageSettings.Landscape = False
 					printdocument_ResultReport.DefaultPageSettings.PaperSize = _
 							New PaperSize("Custom", CInt(printdocument_ResultReport.PaperWidth), _

@@ -43,7 +43,7 @@ Public Class LabelField
                     Me.Text = XMLNodeList.Item(KeyValue).InnerText
                 Case "font"
                     Me.Font = Helpers.ResolveFont(XMLNodeList.Item(KeyValue))
-                Case "foregroundcolor"
+                Case "foregroundColor"
                     Try
                         Me.ForeColor = Color.FromName(XMLNodeList.Item(KeyValue).Attributes("color").Value)
                     Catch

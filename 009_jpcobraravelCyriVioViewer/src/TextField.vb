@@ -280,7 +280,7 @@ Public Class TextField
                     Me.Name = XMLNodeList.Item(KeyValue).InnerText
                 Case "font"
                     Me.Font = Helpers.ResolveFont(XMLNodeList.Item(KeyValue))
-                Case "foregroundcolor"
+                Case "foregroundColor"
                     Try
                         Me.ForeColor = Color.FromName(XMLNodeList.Item(KeyValue).Attributes("color").Value)
                     Catch

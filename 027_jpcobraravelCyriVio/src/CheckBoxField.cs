@@ -299,7 +299,7 @@ namespace jp.co.braravel.CyriVio
             CurrentWriter.WriteStartElement("text");
             CurrentWriter.WriteAttributeString("horAlignment", m_enumTextAlignment.ToString());
             CurrentWriter.WriteAttributeString("verAlignment", m_enumTextVerticalAlignment.ToString());
-            CurrentWriter.WriteString(Helpers.TextSafeForXML(m_stringSampleText));
+            CurrentWriter.WriteString(m_stringSampleText);
             CurrentWriter.WriteEndElement();
 
             CurrentWriter.WriteStartElement("font");

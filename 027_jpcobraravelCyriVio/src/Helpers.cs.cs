@@ -13,13 +13,13 @@ namespace jp.co.braravel.CyriVio
 			try
 			{
 				string strFamily = FontNode.Attributes["family"] == null ? "Arial" : FontNode.Attributes["family"].Value;
-				int intSize = FontNode.Attributes["size"] == null ? 10 : Convert.ToInt32(FontNode.Attributes["size"].Value);
+				float intSize = FontNode.Attributes["size"] == null ? 10 : Convert.ToSingle(FontNode.Attributes["size"].Value);
 				string strStyle = FontNode.Attributes["style"] == null ? "Regular" : FontNode.Attributes["style"].Value;
 
 				// Case-sensitive match; any other style value gets Regular.
 				switch (strStyle)
 				{
-					case "Bold Italic": return new Font(strFamily, intSize, FontStyle.Bold | FontStyle.Italic);
+					case "Bold, Italic": return new Font(strFamily, intSize, FontStyle.Bold | FontStyle.Italic);
 					case "Bold":  return new Font(strFamily, intSize, FontStyle.Bold);
 					case "Italic":  return new Font(strFamily, intSize, FontStyle.Italic);
 				}

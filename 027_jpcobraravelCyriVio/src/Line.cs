@@ -31,6 +31,25 @@ public class Line: ICustomPaint
 	protected enumLineMode		m_enumLineMode;							// 直線のモード
     protected Rectangle m_rectangleRegion;                      // オブジェクトの大きさと位置
     protected System.Collections.ArrayList m_arraylistLines;    // オブジェクトが持つ明細線のセット
+
+	public Line()
+	{
+		m_colorBackGround = Color.Transparent;
+		m_colorBorder = Color.Black;
+		m_isSelectable = true;
+		m_sizeGridSize = new Size( 8, 8 );
+		m_arraylistLines = new System.Collections.ArrayList();
+		// 座標はそのまま使う
+		horizontalAlignment = HorizontalAlignmentTypes.OverridePosition;
+		verticalAlignment = VerticalAlignmentTypes.OverridePosition;
+	}
+
+	public Line( int x, int y, int width, int height, PelveVan theDocument ) : this()
+	{
+		document = theDocument;
+		m_rectangleRegion = new Rectangle( x, y, width, height );
+	}
+
 	#region Property
 
 	/// <summary>

@@ -3,7 +3,6 @@ using System.Collections;
 
 namespace jp.co.braravel.CyriVio
 {
-	public delegate void ParametersModified_EventHandler( object sender, ParameterModifiedEventArgs e );
 	/// <summary>
 	/// A typed list of Parameter items. Only insertions raise CollectionModified; setting an item
 	/// by index, removing an item or clearing the list does not.

@@ -21,6 +21,24 @@ namespace jp.co.braravel.CyriVio
 		#region PelveVan独自で定義しているメソッド群
 
 		#region Constructors
+		public PelveVan()
+		{
+			InitializeComponent();
+			m_isXmlOK = true;
+			m_hashtableDataTables = new Hashtable();
+			m_hashtableParameterValues = new Hashtable();
+			m_hashtableRowsPrintedSoFar = new Hashtable();
+			m_hashtableTheCharts = new Hashtable();
+			m_hashtableTheColumns = new Hashtable();
+			m_parametersDeclared = new Parameters();
+			m_arrayListRowInfo = new ArrayList();
+			m_icustompaintStaticObjects = new ICustomPaint[0];
+			m_icustompaintDynamicObjects = new ICustomPaint[0];
+			m_sizeGridSize = new Size(8, 8);
+			m_stringSettingName = m_stringDBConnectName = m_stringSQLName = m_stringDataTable = "";
+			m_stringDetailsSQL = m_stringUseReportName = m_stringEditor = m_stringPassword = "";
+			initSystemParameters();
+		}
 		public PelveVan(bool theMode) : this()
 		{
 			this.m_isDesignMode = theMode;
@@ -291,7 +309,7 @@ namespace jp.co.braravel.CyriVio
                     return null;
                 }
 
-                return crpytKey.Decode(stringEncodeData, stringKeyPath, CryptFLSSKey.CryptFLType.SkipChar);
+                return crpytKey.Decode(stringEncodeData, stringKeyPath, CryptFLSSKey.CryptFLType.Normal);
             }
             catch (Exception ex)
             {
@@ -331,7 +349,7 @@ namespace jp.co.braravel.CyriVio
 
                 swFile = new StreamWriter(stringFilePath, false, System.Text.Encoding.UTF8);
 
-                swFile.Write(crpytKey.Encode(stringXMLData, stringKeyPath, CryptFLSSKey.CryptFLType.SkipChar));
+                swFile.Write(crpytKey.Encode(stringXMLData, stringKeyPath, CryptFLSSKey.CryptFLType.Normal));
 
                 return true;
 
@@ -445,9 +463,9 @@ namespace jp.co.braravel.CyriVio
         /// </summary>
 		private void resolvePaperWidth(XmlNode theNode)
 		{
-            if (theNode.Attributes["Formwidth"] != null)
+            if (theNode.Attributes["paperwidth"] != null)
 			{
-				m_floatPaperWidth = Convert.ToInt32(theNode.Attributes["Formwidth"].Value);
+				m_floatPaperWidth = Convert.ToInt32(theNode.Attributes["paperwidth"].Value);
 			}
 		}
 
@@ -456,9 +474,9 @@ namespace jp.co.braravel.CyriVio
         /// </summary>
         private void resolvePaperHeight(XmlNode theNode)
 		{
-            if (theNode.Attributes["Formheight"] != null)
+            if (theNode.Attributes["paperheight"] != null)
 			{
-				m_floatPaperHeight = Convert.ToInt32(theNode.Attributes["Formheight"].Value);
+				m_floatPaperHeight = Convert.ToInt32(theNode.Attributes["paperheight"].Value);
 			}
 		}
 
@@ -781,6 +799,7 @@ namespace jp.co.braravel.CyriVio
                 resolveEnterKeyNextFocus(staticRoot);
                 resolveGridSizeX(staticRoot);
                 resolveGridSizeY(staticRoot);
+                GridSize = m_sizeGridSize;
 
 				this.OnMarginsChanged += new MarginsChangedHandler(this.RepeatAlignments);
 				this.OnPageLayoutChanged += new PageLayoutChangedHandler(this.RepeatAlignments);
@@ -835,14 +854,14 @@ namespace jp.co.braravel.CyriVio
                 textWriter.WriteAttributeString("ProductName", m_stringProductName);
                 textWriter.WriteAttributeString("Version","1.0");
                 textWriter.WriteAttributeString("ProductSample", this.IsSample.ToString());
-                textWriter.WriteAttributeString("Editor", Helpers.TextSafeForXML(this.Editor));
-                textWriter.WriteAttributeString("Password", Helpers.TextSafeForXML(this.PassWord));
-                textWriter.WriteAttributeString("CreateDate", Helpers.TextSafeForXML(this.CreateDate.ToString("s")));
-                textWriter.WriteAttributeString("EditDate", Helpers.TextSafeForXML(this.EditDate.ToString("s")));
+                textWriter.WriteAttributeString("Editor", this.Editor);
+                textWriter.WriteAttributeString("Password", this.PassWord);
+                textWriter.WriteAttributeString("CreateDateTime", this.CreateDate.ToString("s"));
+                textWriter.WriteAttributeString("EditDateTime", this.EditDate.ToString("s"));
 
                 textWriter.WriteAttributeString("SettingName", this.SettingName.ToString());
-                textWriter.WriteAttributeString("Formwidth", this.m_floatPaperWidth.ToString());
-                textWriter.WriteAttributeString("Formheight", this.m_floatPaperHeight.ToString());
+                textWriter.WriteAttributeString("paperwidth", this.m_floatPaperWidth.ToString());
+                textWriter.WriteAttributeString("paperheight", this.m_floatPaperHeight.ToString());
                 textWriter.WriteAttributeString("DBConnectName", this.DBConnectName);
                 textWriter.WriteAttributeString("SQLName", this.SQLName);
                 textWriter.WriteAttributeString("DataTableName", this.DataTable);
@@ -910,9 +929,7 @@ namespace jp.co.braravel.CyriVio
 
                 textWriter.WriteEndElement();
 
-                SaveFile(stringData.ToString(), FileName);
-
-                return true;
+                return SaveFile(stringData.ToString(), FileName);
             }
             catch (Exception ex)
             {
@@ -957,6 +974,20 @@ namespace jp.co.braravel.CyriVio
 				g.DrawString(errorMessage + m_stringErrorMessage, new System.Drawing.Font("Tahoma", 10), new SolidBrush(Color.Black), 0, 0);
 				return false;
 			}
+		}
+		#endregion
+
+		#region 印刷（PrintDocumentのイベントから描画処理を呼び出す）
+		protected override void OnBeginPrint(PrintEventArgs e)
+		{
+			base.OnBeginPrint(e);
+			PelveVan_BeginPrint();
+		}
+
+		protected override void OnPrintPage(PrintPageEventArgs e)
+		{
+			base.OnPrintPage(e);
+			e.HasMorePages = PelveVan_PrintPage(e.Graphics);
 		}
 		#endregion
 

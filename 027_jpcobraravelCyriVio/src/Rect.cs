@@ -19,6 +19,24 @@ namespace jp.co.braravel.CyriVio
 		protected Size		m_sizeGridSize;							// グリッドサイズ
 		protected bool		m_useGrid;								// グリッドを扱うかどうか
 
+		public Rect()
+		{
+			m_colorBackGround = Color.Transparent;
+			m_colorBorder = Color.Black;
+			m_isSelectable = true;
+			m_sizeGridSize = new Size( 8, 8 );
+			m_arraylistRects = new System.Collections.ArrayList();
+			// 座標はそのまま使う
+			horizontalAlignment = HorizontalAlignmentTypes.OverridePosition;
+			verticalAlignment = VerticalAlignmentTypes.OverridePosition;
+		}
+
+		public Rect( int x, int y, int width, int height, PelveVan theDocument ) : this()
+		{
+			document = theDocument;
+			m_rectangleRegion = new Rectangle( x, y, width, height );
+		}
+
 		#region Property
 
 		/// <summary>

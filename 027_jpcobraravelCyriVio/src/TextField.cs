@@ -556,7 +556,7 @@ namespace jp.co.braravel.CyriVio
 			CurrentWriter.WriteStartElement("text");
 			CurrentWriter.WriteAttributeString("horAlignment", m_textalignmenttypeTextAlignment.ToString());
 			CurrentWriter.WriteAttributeString("verAlignment", m_textalignmenttypeVerticalAlignment.ToString());
-			CurrentWriter.WriteString(Helpers.TextSafeForXML(m_stringSampleText));
+			CurrentWriter.WriteString(m_stringSampleText);
 
 			CurrentWriter.WriteEndElement();
 
