@@ -769,6 +769,7 @@ namespace jp.co.braravel.CyriVio
                 resolveRowInfo(staticRoot);
                 resolveLayout(staticRoot);
                 resolveProductSample(staticRoot);
+                resolveProductName(staticRoot);
                 resolveEditor(staticRoot);
                 resolvePassword(staticRoot);
                 resolveCreateDateTime(staticRoot);
