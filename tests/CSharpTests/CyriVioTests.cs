@@ -8,7 +8,9 @@ using jp.co.braravel;
 using jp.co.braravel.CyriVio;
 using Xunit;
 
-[Collection("StartupPath")]
+// Tests here write StartupPath\SSKEY.DAT and remove it after: run the test classes one at a time.
+[assembly: CollectionBehavior(DisableTestParallelization = true)]
+
 public class CyriVioTests : IDisposable
 {
     // .KFD is encrypted with StartupPath\SSKEY.DAT: even-position bytes sum to 1574, odd-position bytes are the key.
