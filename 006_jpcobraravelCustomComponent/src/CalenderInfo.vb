@@ -19,6 +19,30 @@ Public Class CalenderInfo
 
 #End Region
 
+#Region "  Constructor  "
+
+    ''' <summary>
+    ''' 指定月の1日を現在日とし, その週の日曜日から6週分(42日)の日付を作業配列に持つ.
+    ''' </summary>
+    Public Sub New(ByVal year As Integer, ByVal month As Integer)
+        Me.New(New DateTime(year, month, 1))
+    End Sub
+
+    ''' <summary>
+    ''' 指定日を現在日とし, その月の1日の週の日曜日から6週分(42日)の日付を作業配列に持つ.
+    ''' </summary>
+    Public Sub New(ByVal dateCurrent As DateTime)
+        m_DateTimeCurrent = dateCurrent
+        Dim dateFirst As New DateTime(dateCurrent.Year, dateCurrent.Month, 1)
+        Dim dateStart As DateTime = dateFirst.AddDays(-CType(dateFirst.DayOfWeek, Integer))
+        ReDim m_DateTimeWork(41)
+        For i As Integer = 0 To 41
+            m_DateTimeWork(i) = dateStart.AddDays(i)
+        Next
+    End Sub
+
+#End Region
+
 #Region "  Property  "
 
     ''' <summary>

@@ -1,6 +1,6 @@
 Imports System.ComponentModel
 
-Imports SSMessageBox = jp.co.braravel.Components.SSMessageBox
+Imports SSMessageBox = jp.co.braravel.SSMessageBox
 Imports System.Drawing.Drawing2D
 
 ''' <summary>
@@ -48,6 +48,11 @@ Public Class CustomComboBox
         ''' </summary>
         <Description("UniCode:半角２文字")> _
         UniCode
+        ''' <summary>
+        ''' Bytes are not counted; only MaxLength of the ComboBox applies.
+        ''' </summary>
+        <Description("カウントしない")> _
+        None
     End Enum
 #Region "描画発生時の定義"
     Protected m_solidbrushBackGround As SolidBrush

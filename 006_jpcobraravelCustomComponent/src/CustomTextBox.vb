@@ -51,6 +51,11 @@ Public Class CustomTextBox
         ''' </summary>
         <Global.System.ComponentModel.DescriptionAttribute("UniCode:半角２文字")> _
         UniCode = 1
+        ''' <summary>
+        ''' Bytes are not counted; only MaxLength of the TextBox applies.
+        ''' </summary>
+        <Global.System.ComponentModel.DescriptionAttribute("カウントしない")> _
+        None = 2
     End Enum
     ''' <summary>
     ''' 日付フォーマット
@@ -74,6 +79,8 @@ Public Class CustomTextBox
         ''' </summary>
         <Global.System.ComponentModel.DescriptionAttribute("7桁出力4010101")> _
         Code7 = 0
+        <Global.System.ComponentModel.DescriptionAttribute("変換しない")> _
+        None = 2
     End Enum
 #End Region
 #Region "内部変数定義"

@@ -88,6 +88,12 @@ namespace DockPanel
 		/// <summary>開いた状態・閉じた状態を判断するフラグ</summary>
 		protected bool m_isOpenState;
 
+		/// <summary>コンストラクタ（開いた状態で始まる）</summary>
+		public DockPanel()
+		{
+			InitializeComponent();
+			m_isOpenState = true;
+		}
 
 		/// <summary> 
 		/// 使用されているリソースに後処理を実行します。

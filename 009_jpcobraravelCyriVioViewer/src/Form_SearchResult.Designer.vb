@@ -116,7 +116,7 @@ Partial Class Form_SearchResult
 		Me.CustomLabel_MaxRow.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
 		Me.CustomLabel_MaxRow.ForcusedRect = False
 		Me.CustomLabel_MaxRow.ForcusedRectColor = System.Drawing.Color.Red
-		Me.CustomLabel_MaxRow.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal
+		Me.CustomLabel_MaxRow.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
 		Me.CustomLabel_MaxRow.Location = New System.Drawing.Point(136, 6)
 		Me.CustomLabel_MaxRow.Name = "CustomLabel_MaxRow"
 		Me.CustomLabel_MaxRow.Size = New System.Drawing.Size(35, 15)
@@ -128,10 +128,10 @@ Partial Class Form_SearchResult
 		'
 		Me.CustomTextBox_RowNumber.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
 		Me.CustomTextBox_RowNumber.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
-		Me.CustomTextBox_RowNumber.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NothingCount
+		Me.CustomTextBox_RowNumber.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None
 		Me.CustomTextBox_RowNumber.DataSource = Nothing
-		Me.CustomTextBox_RowNumber.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Default
-		Me.CustomTextBox_RowNumber.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime
+		Me.CustomTextBox_RowNumber.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+		Me.CustomTextBox_RowNumber.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
 		Me.CustomTextBox_RowNumber.DisplayMember = ""
 		Me.CustomTextBox_RowNumber.EnabledToVisibled = False
 		Me.CustomTextBox_RowNumber.Font = New System.Drawing.Font("ＦＡ ゴシック", 10.0!)

@@ -262,7 +262,7 @@ Public Class TextField
                 Case "Hankaku"
                     Me.CheckFormat = CustomTextBox.ListCheckMethod.none
                 Case "Zenkaku"
-                    Me.CheckFormat = CustomTextBox.ListCheckMethod.Moji
+                    Me.CheckFormat = CustomTextBox.ListCheckMethod.None
             End Select
 
         End If

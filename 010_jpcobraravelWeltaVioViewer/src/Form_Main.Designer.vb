@@ -96,7 +96,7 @@ Partial Class Form_Main
         Me.CustomLabel_ListTitle.ForcusedRect = False
         Me.CustomLabel_ListTitle.ForcusedRectColor = System.Drawing.Color.Red
         Me.CustomLabel_ListTitle.ForeColor = System.Drawing.SystemColors.Window
-        Me.CustomLabel_ListTitle.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.HeadLabel
+        Me.CustomLabel_ListTitle.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption
         Me.CustomLabel_ListTitle.Location = New System.Drawing.Point(0, 0)
         Me.CustomLabel_ListTitle.Name = "CustomLabel_ListTitle"
         Me.CustomLabel_ListTitle.Size = New System.Drawing.Size(200, 23)

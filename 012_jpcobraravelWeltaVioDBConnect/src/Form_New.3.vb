@@ -188,7 +188,7 @@ Partial Public Class Form_New
         Me.CustomLabel6.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel6.ForcusedRect = False
         Me.CustomLabel6.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel6.Location = New System.Drawing.Point(16, 30)
         Me.CustomLabel6.Name = "CustomLabel6"
         Me.CustomLabel6.Size = New System.Drawing.Size(252, 15)
@@ -216,10 +216,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_ConnectName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_ConnectName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_ConnectName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_ConnectName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_ConnectName.DataSource = Nothing
-        Me.CustomTextBox_ConnectName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_ConnectName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_ConnectName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_ConnectName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_ConnectName.DisplayMember = ""
         Me.CustomTextBox_ConnectName.EnabledToVisibled = False
         Me.CustomTextBox_ConnectName.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -256,7 +256,7 @@ Partial Public Class Form_New
         Me.CustomLabel_ConnectName.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_ConnectName.ForcusedRect = False
         Me.CustomLabel_ConnectName.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_ConnectName.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_ConnectName.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_ConnectName.Location = New System.Drawing.Point(16, 6)
         Me.CustomLabel_ConnectName.Name = "CustomLabel_ConnectName"
         Me.CustomLabel_ConnectName.Size = New System.Drawing.Size(66, 15)
@@ -310,10 +310,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_MDBWorkGroupFilePath.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_MDBWorkGroupFilePath.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_MDBWorkGroupFilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_MDBWorkGroupFilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_MDBWorkGroupFilePath.DataSource = Nothing
-        Me.CustomTextBox_MDBWorkGroupFilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_MDBWorkGroupFilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_MDBWorkGroupFilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_MDBWorkGroupFilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_MDBWorkGroupFilePath.DisplayMember = ""
         Me.CustomTextBox_MDBWorkGroupFilePath.EnabledToVisibled = False
         Me.CustomTextBox_MDBWorkGroupFilePath.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -349,7 +349,7 @@ Partial Public Class Form_New
         Me.CustomLabel_MDBWorkGroupFilePath.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_MDBWorkGroupFilePath.ForcusedRect = False
         Me.CustomLabel_MDBWorkGroupFilePath.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_MDBWorkGroupFilePath.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_MDBWorkGroupFilePath.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_MDBWorkGroupFilePath.Location = New System.Drawing.Point(20, 190)
         Me.CustomLabel_MDBWorkGroupFilePath.Name = "CustomLabel_MDBWorkGroupFilePath"
         Me.CustomLabel_MDBWorkGroupFilePath.Size = New System.Drawing.Size(190, 15)
@@ -375,10 +375,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_MDBDataFilePath.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_MDBDataFilePath.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_MDBDataFilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_MDBDataFilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_MDBDataFilePath.DataSource = Nothing
-        Me.CustomTextBox_MDBDataFilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_MDBDataFilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_MDBDataFilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_MDBDataFilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_MDBDataFilePath.DisplayMember = ""
         Me.CustomTextBox_MDBDataFilePath.EnabledToVisibled = False
         Me.CustomTextBox_MDBDataFilePath.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -414,7 +414,7 @@ Partial Public Class Form_New
         Me.CustomLabel_MDBDataFilePath.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_MDBDataFilePath.ForcusedRect = False
         Me.CustomLabel_MDBDataFilePath.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_MDBDataFilePath.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_MDBDataFilePath.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_MDBDataFilePath.Location = New System.Drawing.Point(20, 152)
         Me.CustomLabel_MDBDataFilePath.Name = "CustomLabel_MDBDataFilePath"
         Me.CustomLabel_MDBDataFilePath.Size = New System.Drawing.Size(116, 15)
@@ -477,7 +477,7 @@ Partial Public Class Form_New
         Me.CustomLabel_MDBPassword.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_MDBPassword.ForcusedRect = False
         Me.CustomLabel_MDBPassword.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_MDBPassword.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_MDBPassword.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_MDBPassword.Location = New System.Drawing.Point(20, 248)
         Me.CustomLabel_MDBPassword.Name = "CustomLabel_MDBPassword"
         Me.CustomLabel_MDBPassword.Size = New System.Drawing.Size(66, 15)
@@ -490,7 +490,7 @@ Partial Public Class Form_New
         Me.CustomLabel_MDBUserID.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_MDBUserID.ForcusedRect = False
         Me.CustomLabel_MDBUserID.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_MDBUserID.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_MDBUserID.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_MDBUserID.Location = New System.Drawing.Point(20, 228)
         Me.CustomLabel_MDBUserID.Name = "CustomLabel_MDBUserID"
         Me.CustomLabel_MDBUserID.Size = New System.Drawing.Size(54, 15)
@@ -501,10 +501,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_MDBPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_MDBPassword.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_MDBPassword.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_MDBPassword.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_MDBPassword.DataSource = Nothing
-        Me.CustomTextBox_MDBPassword.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_MDBPassword.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_MDBPassword.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_MDBPassword.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_MDBPassword.DisplayMember = ""
         Me.CustomTextBox_MDBPassword.EnabledToVisibled = False
         Me.CustomTextBox_MDBPassword.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -539,10 +539,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_MDBUserID.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_MDBUserID.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_MDBUserID.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_MDBUserID.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_MDBUserID.DataSource = Nothing
-        Me.CustomTextBox_MDBUserID.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_MDBUserID.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_MDBUserID.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_MDBUserID.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_MDBUserID.DisplayMember = ""
         Me.CustomTextBox_MDBUserID.EnabledToVisibled = False
         Me.CustomTextBox_MDBUserID.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -579,7 +579,7 @@ Partial Public Class Form_New
         Me.CustomLabel5.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel5.ForcusedRect = False
         Me.CustomLabel5.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel5.Location = New System.Drawing.Point(4, 8)
         Me.CustomLabel5.Name = "CustomLabel5"
         Me.CustomLabel5.Size = New System.Drawing.Size(159, 15)
@@ -606,10 +606,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_OracleDatasouceName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_OracleDatasouceName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_OracleDatasouceName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_OracleDatasouceName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_OracleDatasouceName.DataSource = Nothing
-        Me.CustomTextBox_OracleDatasouceName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_OracleDatasouceName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_OracleDatasouceName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_OracleDatasouceName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_OracleDatasouceName.DisplayMember = ""
         Me.CustomTextBox_OracleDatasouceName.EnabledToVisibled = False
         Me.CustomTextBox_OracleDatasouceName.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -646,7 +646,7 @@ Partial Public Class Form_New
         Me.CustomLabel_DataSourceName.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_DataSourceName.ForcusedRect = False
         Me.CustomLabel_DataSourceName.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_DataSourceName.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_DataSourceName.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_DataSourceName.Location = New System.Drawing.Point(20, 208)
         Me.CustomLabel_DataSourceName.Name = "CustomLabel_DataSourceName"
         Me.CustomLabel_DataSourceName.Size = New System.Drawing.Size(91, 15)
@@ -706,7 +706,7 @@ Partial Public Class Form_New
         Me.CustomLabel4.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel4.ForcusedRect = False
         Me.CustomLabel4.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel4.Location = New System.Drawing.Point(4, 8)
         Me.CustomLabel4.Name = "CustomLabel4"
         Me.CustomLabel4.Size = New System.Drawing.Size(128, 15)
@@ -719,7 +719,7 @@ Partial Public Class Form_New
         Me.CustomLabel_OraclePassword.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_OraclePassword.ForcusedRect = False
         Me.CustomLabel_OraclePassword.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_OraclePassword.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_OraclePassword.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_OraclePassword.Location = New System.Drawing.Point(20, 248)
         Me.CustomLabel_OraclePassword.Name = "CustomLabel_OraclePassword"
         Me.CustomLabel_OraclePassword.Size = New System.Drawing.Size(66, 15)
@@ -732,7 +732,7 @@ Partial Public Class Form_New
         Me.CustomLabel_OracleUserID.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_OracleUserID.ForcusedRect = False
         Me.CustomLabel_OracleUserID.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_OracleUserID.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_OracleUserID.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_OracleUserID.Location = New System.Drawing.Point(20, 228)
         Me.CustomLabel_OracleUserID.Name = "CustomLabel_OracleUserID"
         Me.CustomLabel_OracleUserID.Size = New System.Drawing.Size(54, 15)
@@ -743,10 +743,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_OraclePassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_OraclePassword.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_OraclePassword.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_OraclePassword.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_OraclePassword.DataSource = Nothing
-        Me.CustomTextBox_OraclePassword.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_OraclePassword.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_OraclePassword.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_OraclePassword.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_OraclePassword.DisplayMember = ""
         Me.CustomTextBox_OraclePassword.EnabledToVisibled = False
         Me.CustomTextBox_OraclePassword.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -781,10 +781,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_OracleUserID.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_OracleUserID.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_OracleUserID.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_OracleUserID.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_OracleUserID.DataSource = Nothing
-        Me.CustomTextBox_OracleUserID.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_OracleUserID.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_OracleUserID.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_OracleUserID.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_OracleUserID.DisplayMember = ""
         Me.CustomTextBox_OracleUserID.EnabledToVisibled = False
         Me.CustomTextBox_OracleUserID.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -829,7 +829,7 @@ Partial Public Class Form_New
         Me.CustomLabel2.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel2.ForcusedRect = False
         Me.CustomLabel2.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Style
+        Me.CustomLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel2.Location = New System.Drawing.Point(4, 8)
         Me.CustomLabel2.Name = "CustomLabel2"
         Me.CustomLabel2.Size = New System.Drawing.Size(110, 15)
@@ -852,10 +852,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_CSVFilePath.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_CSVFilePath.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_CSVFilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_CSVFilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_CSVFilePath.DataSource = Nothing
-        Me.CustomTextBox_CSVFilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_CSVFilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_CSVFilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_CSVFilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_CSVFilePath.DisplayMember = ""
         Me.CustomTextBox_CSVFilePath.EnabledToVisibled = False
         Me.CustomTextBox_CSVFilePath.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -891,7 +891,7 @@ Partial Public Class Form_New
         Me.CustomLabel_CSVFilePath.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_CSVFilePath.ForcusedRect = False
         Me.CustomLabel_CSVFilePath.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_CSVFilePath.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_CSVFilePath.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_CSVFilePath.Location = New System.Drawing.Point(8, 30)
         Me.CustomLabel_CSVFilePath.Name = "CustomLabel_CSVFilePath"
         Me.CustomLabel_CSVFilePath.Size = New System.Drawing.Size(97, 15)
@@ -919,7 +919,7 @@ Partial Public Class Form_New
         Me.CustomLabel1.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel1.ForcusedRect = False
         Me.CustomLabel1.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel1.Location = New System.Drawing.Point(4, 8)
         Me.CustomLabel1.Name = "CustomLabel1"
         Me.CustomLabel1.Size = New System.Drawing.Size(110, 15)
@@ -944,7 +944,7 @@ Partial Public Class Form_New
         '
         'CustomComboBox_ODBCDSNName
         '
-        Me.CustomComboBox_ODBCDSNName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.String
+        Me.CustomComboBox_ODBCDSNName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.UniCode
         Me.CustomComboBox_ODBCDSNName.EnabledToVisibled = False
         Me.CustomComboBox_ODBCDSNName.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomComboBox_ODBCDSNName.ForcusedRect = True
@@ -975,7 +975,7 @@ Partial Public Class Form_New
         Me.CustomLabel_ODBCDSNName.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_ODBCDSNName.ForcusedRect = False
         Me.CustomLabel_ODBCDSNName.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_ODBCDSNName.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_ODBCDSNName.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_ODBCDSNName.Location = New System.Drawing.Point(20, 208)
         Me.CustomLabel_ODBCDSNName.Name = "CustomLabel_ODBCDSNName"
         Me.CustomLabel_ODBCDSNName.Size = New System.Drawing.Size(35, 15)
@@ -1034,7 +1034,7 @@ Partial Public Class Form_New
         Me.CustomLabel_ODBCPassword.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_ODBCPassword.ForcusedRect = False
         Me.CustomLabel_ODBCPassword.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_ODBCPassword.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_ODBCPassword.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_ODBCPassword.Location = New System.Drawing.Point(20, 248)
         Me.CustomLabel_ODBCPassword.Name = "CustomLabel_ODBCPassword"
         Me.CustomLabel_ODBCPassword.Size = New System.Drawing.Size(66, 15)
@@ -1047,7 +1047,7 @@ Partial Public Class Form_New
         Me.CustomLabel_ODBCUserID.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel_ODBCUserID.ForcusedRect = False
         Me.CustomLabel_ODBCUserID.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_ODBCUserID.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel_ODBCUserID.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel_ODBCUserID.Location = New System.Drawing.Point(20, 228)
         Me.CustomLabel_ODBCUserID.Name = "CustomLabel_ODBCUserID"
         Me.CustomLabel_ODBCUserID.Size = New System.Drawing.Size(54, 15)
@@ -1058,10 +1058,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_ODBCPassword.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_ODBCPassword.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_ODBCPassword.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_ODBCPassword.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_ODBCPassword.DataSource = Nothing
-        Me.CustomTextBox_ODBCPassword.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_ODBCPassword.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_ODBCPassword.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_ODBCPassword.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_ODBCPassword.DisplayMember = ""
         Me.CustomTextBox_ODBCPassword.EnabledToVisibled = False
         Me.CustomTextBox_ODBCPassword.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -1096,10 +1096,10 @@ Partial Public Class Form_New
         '
         Me.CustomTextBox_ODBCUserID.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
         Me.CustomTextBox_ODBCUserID.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.none
-        Me.CustomTextBox_ODBCUserID.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.String
+        Me.CustomTextBox_ODBCUserID.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode
         Me.CustomTextBox_ODBCUserID.DataSource = Nothing
-        Me.CustomTextBox_ODBCUserID.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD
-        Me.CustomTextBox_ODBCUserID.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Default
+        Me.CustomTextBox_ODBCUserID.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_ODBCUserID.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7
         Me.CustomTextBox_ODBCUserID.DisplayMember = ""
         Me.CustomTextBox_ODBCUserID.EnabledToVisibled = False
         Me.CustomTextBox_ODBCUserID.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
@@ -1136,7 +1136,7 @@ Partial Public Class Form_New
         Me.CustomLabel3.Font = New System.Drawing.Font("ＦＡ ゴシック", 9.0!)
         Me.CustomLabel3.ForcusedRect = False
         Me.CustomLabel3.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.No
+        Me.CustomLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None
         Me.CustomLabel3.Location = New System.Drawing.Point(4, 8)
         Me.CustomLabel3.Name = "CustomLabel3"
         Me.CustomLabel3.Size = New System.Drawing.Size(116, 15)

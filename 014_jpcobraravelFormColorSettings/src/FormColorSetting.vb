@@ -17,7 +17,7 @@ Public Class FormColorSetting
             ' A relative value in the ColorSettingsFilePath setting is resolved against the
             ' startup folder, and an absolute value is used as it is. A missing setting throws
             ' on ToString, and that also sends control to the fallback.
-            strColorSettingsFilePath = New Uri(New Uri(Application.StartupPath & "\"), Configuration.ConfigurationSettings.AppSettings("ColorSettingsFilePath").ToString).LocalPath
+            strColorSettingsFilePath = New Uri(New Uri(Application.StartupPath & "\"), System.Configuration.ConfigurationSettings.AppSettings("ColorSettingsFilePath").ToString).LocalPath
             Me.m_DataSet_ColorSetting.ReadXml(strColorSettingsFilePath)
         Catch ex As Exception
             ' Any failure in the first attempt (missing setting, missing file, unreadable XML)

@@ -174,7 +174,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabel5.ForcusedRect = False
         Me.CustomLabel5.ForcusedRectColor = System.Drawing.Color.Red
         Me.CustomLabel5.ForeColor = System.Drawing.Color.Red
-        Me.CustomLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.DEFAULT
+        Me.CustomLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel5.Location = New System.Drawing.Point(32, 356)
         Me.CustomLabel5.Name = "CustomLabel5"
         Me.CustomLabel5.Size = New System.Drawing.Size(385, 19)
@@ -188,7 +188,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabel4.ForcusedRect = False
         Me.CustomLabel4.ForcusedRectColor = System.Drawing.Color.Red
         Me.CustomLabel4.ForeColor = System.Drawing.Color.Red
-        Me.CustomLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.DEFAULT
+        Me.CustomLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel4.Location = New System.Drawing.Point(32, 332)
         Me.CustomLabel4.Name = "CustomLabel4"
         Me.CustomLabel4.Size = New System.Drawing.Size(344, 19)
@@ -201,7 +201,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabel_LoginLocalFilePath.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_LoginLocalFilePath.ForcusedRect = False
         Me.CustomLabel_LoginLocalFilePath.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_LoginLocalFilePath.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.DEFAULT
+        Me.CustomLabel_LoginLocalFilePath.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel_LoginLocalFilePath.Location = New System.Drawing.Point(8, 272)
         Me.CustomLabel_LoginLocalFilePath.Name = "CustomLabel_LoginLocalFilePath"
         Me.CustomLabel_LoginLocalFilePath.Size = New System.Drawing.Size(352, 19)
@@ -214,8 +214,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_LoginLocalFilePath.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_LoginLocalFilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_LoginLocalFilePath.DataSource = Nothing
-        Me.CustomTextBox_LoginLocalFilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_LoginLocalFilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_LoginLocalFilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_LoginLocalFilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_LoginLocalFilePath.DisplayMember = ""
         Me.CustomTextBox_LoginLocalFilePath.EnabledToVisibled = False
         Me.CustomTextBox_LoginLocalFilePath.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -251,7 +251,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabel_LoginURL.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_LoginURL.ForcusedRect = False
         Me.CustomLabel_LoginURL.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_LoginURL.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.DEFAULT
+        Me.CustomLabel_LoginURL.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel_LoginURL.Location = New System.Drawing.Point(8, 212)
         Me.CustomLabel_LoginURL.Name = "CustomLabel_LoginURL"
         Me.CustomLabel_LoginURL.Size = New System.Drawing.Size(303, 19)
@@ -282,8 +282,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_LoginURL.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_LoginURL.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_LoginURL.DataSource = Nothing
-        Me.CustomTextBox_LoginURL.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_LoginURL.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_LoginURL.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_LoginURL.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_LoginURL.DisplayMember = ""
         Me.CustomTextBox_LoginURL.EnabledToVisibled = False
         Me.CustomTextBox_LoginURL.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -334,7 +334,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabel1.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel1.ForcusedRect = False
         Me.CustomLabel1.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.DEFAULT
+        Me.CustomLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel1.Location = New System.Drawing.Point(8, 124)
         Me.CustomLabel1.Name = "CustomLabel1"
         Me.CustomLabel1.Size = New System.Drawing.Size(286, 19)
@@ -382,8 +382,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_Font.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_Font.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_Font.DataSource = Nothing
-        Me.CustomTextBox_Font.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_Font.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_Font.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_Font.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_Font.DisplayMember = ""
         Me.CustomTextBox_Font.EnabledToVisibled = False
         Me.CustomTextBox_Font.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -420,8 +420,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_DefaultFont.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_DefaultFont.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_DefaultFont.DataSource = Nothing
-        Me.CustomTextBox_DefaultFont.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_DefaultFont.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_DefaultFont.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_DefaultFont.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_DefaultFont.DisplayMember = ""
         Me.CustomTextBox_DefaultFont.EnabledToVisibled = False
         Me.CustomTextBox_DefaultFont.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -458,8 +458,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_GothicFont.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_GothicFont.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_GothicFont.DataSource = Nothing
-        Me.CustomTextBox_GothicFont.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_GothicFont.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_GothicFont.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_GothicFont.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_GothicFont.DisplayMember = ""
         Me.CustomTextBox_GothicFont.EnabledToVisibled = False
         Me.CustomTextBox_GothicFont.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -496,8 +496,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_GothicDefaultFont.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_GothicDefaultFont.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_GothicDefaultFont.DataSource = Nothing
-        Me.CustomTextBox_GothicDefaultFont.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_GothicDefaultFont.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_GothicDefaultFont.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_GothicDefaultFont.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_GothicDefaultFont.DisplayMember = ""
         Me.CustomTextBox_GothicDefaultFont.EnabledToVisibled = False
         Me.CustomTextBox_GothicDefaultFont.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -885,11 +885,11 @@ Partial Public Class Form_DefaultSettings
         '
         Me.CustomTextBox_ReadOnlySample.BackColor = System.Drawing.Color.FromArgb(CType(CType(255, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(204, Byte), Integer))
         Me.CustomTextBox_ReadOnlySample.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.CustomTextBox_ReadOnlySample.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.ALL
+        Me.CustomTextBox_ReadOnlySample.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_ReadOnlySample.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_ReadOnlySample.DataSource = Nothing
-        Me.CustomTextBox_ReadOnlySample.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_ReadOnlySample.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_ReadOnlySample.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_ReadOnlySample.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_ReadOnlySample.DisplayMember = ""
         Me.CustomTextBox_ReadOnlySample.EnabledToVisibled = False
         Me.CustomTextBox_ReadOnlySample.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -970,11 +970,11 @@ Partial Public Class Form_DefaultSettings
         'CustomTextBox_Sample
         '
         Me.CustomTextBox_Sample.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle
-        Me.CustomTextBox_Sample.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.ALL
+        Me.CustomTextBox_Sample.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_Sample.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_Sample.DataSource = Nothing
-        Me.CustomTextBox_Sample.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_Sample.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_Sample.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_Sample.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_Sample.DisplayMember = ""
         Me.CustomTextBox_Sample.EnabledToVisibled = False
         Me.CustomTextBox_Sample.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -1029,7 +1029,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabelCaution_Sample.ForcusedRect = False
         Me.CustomLabelCaution_Sample.ForcusedRectColor = System.Drawing.Color.Red
         Me.CustomLabelCaution_Sample.ForeColor = System.Drawing.SystemColors.Window
-        Me.CustomLabelCaution_Sample.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.CAUTION
+        Me.CustomLabelCaution_Sample.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.AnnotationLabel
         Me.CustomLabelCaution_Sample.Location = New System.Drawing.Point(24, 200)
         Me.CustomLabelCaution_Sample.Name = "CustomLabelCaution_Sample"
         Me.CustomLabelCaution_Sample.Size = New System.Drawing.Size(112, 23)
@@ -1067,8 +1067,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_SettingName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_SettingName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_SettingName.DataSource = Nothing
-        Me.CustomTextBox_SettingName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_SettingName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_SettingName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_SettingName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_SettingName.DisplayMember = ""
         Me.CustomTextBox_SettingName.EnabledToVisibled = False
         Me.CustomTextBox_SettingName.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -1242,7 +1242,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabel_Company.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_Company.ForcusedRect = False
         Me.CustomLabel_Company.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_Company.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.DEFAULT
+        Me.CustomLabel_Company.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel_Company.Location = New System.Drawing.Point(8, 4)
         Me.CustomLabel_Company.Name = "CustomLabel_Company"
         Me.CustomLabel_Company.Size = New System.Drawing.Size(116, 23)
@@ -1295,8 +1295,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_UserName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_UserName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_UserName.DataSource = Nothing
-        Me.CustomTextBox_UserName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_UserName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_UserName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_UserName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_UserName.DisplayMember = ""
         Me.CustomTextBox_UserName.EnabledToVisibled = False
         Me.CustomTextBox_UserName.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
@@ -1333,7 +1333,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabel_UserName.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_UserName.ForcusedRect = False
         Me.CustomLabel_UserName.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_UserName.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.DEFAULT
+        Me.CustomLabel_UserName.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel_UserName.Location = New System.Drawing.Point(8, 28)
         Me.CustomLabel_UserName.Name = "CustomLabel_UserName"
         Me.CustomLabel_UserName.Size = New System.Drawing.Size(116, 23)
@@ -1347,7 +1347,7 @@ Partial Public Class Form_DefaultSettings
         Me.CustomLabel_Password.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_Password.ForcusedRect = False
         Me.CustomLabel_Password.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_Password.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.DEFAULT
+        Me.CustomLabel_Password.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label
         Me.CustomLabel_Password.Location = New System.Drawing.Point(8, 52)
         Me.CustomLabel_Password.Name = "CustomLabel_Password"
         Me.CustomLabel_Password.Size = New System.Drawing.Size(116, 23)
@@ -1361,8 +1361,8 @@ Partial Public Class Form_DefaultSettings
         Me.CustomTextBox_Password.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None
         Me.CustomTextBox_Password.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE
         Me.CustomTextBox_Password.DataSource = Nothing
-        Me.CustomTextBox_Password.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD
-        Me.CustomTextBox_Password.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD
+        Me.CustomTextBox_Password.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None
+        Me.CustomTextBox_Password.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8
         Me.CustomTextBox_Password.DisplayMember = ""
         Me.CustomTextBox_Password.EnabledToVisibled = False
         Me.CustomTextBox_Password.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)

@@ -177,7 +177,7 @@ Partial Class Form_SystemEnginerSettings
         Me.CustomLabel_BoolFalse.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_BoolFalse.ForcusedRect = True
         Me.CustomLabel_BoolFalse.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_BoolFalse.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TITLE
+        Me.CustomLabel_BoolFalse.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption
         Me.CustomLabel_BoolFalse.Location = New System.Drawing.Point(0, 221)
         Me.CustomLabel_BoolFalse.Name = "CustomLabel_BoolFalse"
         Me.CustomLabel_BoolFalse.Size = New System.Drawing.Size(197, 23)
@@ -257,7 +257,7 @@ Partial Class Form_SystemEnginerSettings
         Me.CustomLabel_BoolTrue.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_BoolTrue.ForcusedRect = True
         Me.CustomLabel_BoolTrue.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_BoolTrue.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TITLE
+        Me.CustomLabel_BoolTrue.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption
         Me.CustomLabel_BoolTrue.Location = New System.Drawing.Point(0, 0)
         Me.CustomLabel_BoolTrue.Name = "CustomLabel_BoolTrue"
         Me.CustomLabel_BoolTrue.Size = New System.Drawing.Size(197, 23)
@@ -303,7 +303,7 @@ Partial Class Form_SystemEnginerSettings
         Me.CustomLabel_MenuItem.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_MenuItem.ForcusedRect = True
         Me.CustomLabel_MenuItem.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_MenuItem.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TITLE
+        Me.CustomLabel_MenuItem.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption
         Me.CustomLabel_MenuItem.Location = New System.Drawing.Point(0, 0)
         Me.CustomLabel_MenuItem.Name = "CustomLabel_MenuItem"
         Me.CustomLabel_MenuItem.Size = New System.Drawing.Size(170, 23)
@@ -431,7 +431,7 @@ Partial Class Form_SystemEnginerSettings
         Me.CustomLabel_Children.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_Children.ForcusedRect = True
         Me.CustomLabel_Children.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_Children.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TITLE
+        Me.CustomLabel_Children.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption
         Me.CustomLabel_Children.Location = New System.Drawing.Point(0, 0)
         Me.CustomLabel_Children.Name = "CustomLabel_Children"
         Me.CustomLabel_Children.Size = New System.Drawing.Size(214, 23)
@@ -602,7 +602,7 @@ Partial Class Form_SystemEnginerSettings
         Me.CustomLabel_Parent.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomLabel_Parent.ForcusedRect = True
         Me.CustomLabel_Parent.ForcusedRectColor = System.Drawing.Color.Red
-        Me.CustomLabel_Parent.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TITLE
+        Me.CustomLabel_Parent.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption
         Me.CustomLabel_Parent.Location = New System.Drawing.Point(0, 0)
         Me.CustomLabel_Parent.Name = "CustomLabel_Parent"
         Me.CustomLabel_Parent.Size = New System.Drawing.Size(214, 23)

@@ -101,7 +101,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel1.ForcusedRect = false;
 			this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel1.Location = new System.Drawing.Point(8, 8);
 			this.customLabel1.Name = "customLabel1";
 			this.customLabel1.Size = new System.Drawing.Size(375, 15);
@@ -112,10 +112,10 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			this.customTextBox_PassWord.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
 			this.customTextBox_PassWord.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-			this.customTextBox_PassWord.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NONE;
+			this.customTextBox_PassWord.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_PassWord.DataSource = null;
-			this.customTextBox_PassWord.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_PassWord.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.CurrentMonth;
+			this.customTextBox_PassWord.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_PassWord.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_PassWord.DisplayMember = "";
 			this.customTextBox_PassWord.EnabledToVisibled = false;
 			this.customTextBox_PassWord.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -152,7 +152,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel2.ForcusedRect = false;
 			this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel2.Location = new System.Drawing.Point(8, 24);
 			this.customLabel2.Name = "customLabel2";
 			this.customLabel2.Size = new System.Drawing.Size(190, 15);

@@ -138,7 +138,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel13.ForcusedRect = false;
 			this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel13.Location = new System.Drawing.Point(184, 4);
 			this.customLabel13.Name = "customLabel13";
 			this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -151,7 +151,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel12.ForcusedRect = false;
 			this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel12.Location = new System.Drawing.Point(128, 4);
 			this.customLabel12.Name = "customLabel12";
 			this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -161,10 +161,10 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_StartPointY
 			// 
 			this.customTextBox_StartPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
-			this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Normal;
+			this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_StartPointY.DataSource = null;
-			this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Normal;
+			this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_StartPointY.DisplayMember = "";
 			this.customTextBox_StartPointY.EnabledToVisibled = false;
@@ -200,10 +200,10 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_StartPointX
 			// 
 			this.customTextBox_StartPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
-			this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Normal;
+			this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_StartPointX.DataSource = null;
-			this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Normal;
+			this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_StartPointX.DisplayMember = "";
 			this.customTextBox_StartPointX.EnabledToVisibled = false;
@@ -242,7 +242,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel1.ForcusedRect = false;
 			this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel1.Location = new System.Drawing.Point(12, 26);
 			this.customLabel1.Name = "customLabel1";
 			this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -252,10 +252,10 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_EndPointY
 			// 
 			this.customTextBox_EndPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
-			this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Normal;
+			this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_EndPointY.DataSource = null;
-			this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Normal;
+			this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_EndPointY.DisplayMember = "";
 			this.customTextBox_EndPointY.EnabledToVisibled = false;
@@ -291,10 +291,10 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_EndPointX
 			// 
 			this.customTextBox_EndPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
-			this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Normal;
+			this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_EndPointX.DataSource = null;
-			this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Normal;
+			this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_EndPointX.DisplayMember = "";
 			this.customTextBox_EndPointX.EnabledToVisibled = false;
@@ -333,7 +333,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel2.ForcusedRect = false;
 			this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel2.Location = new System.Drawing.Point(12, 48);
 			this.customLabel2.Name = "customLabel2";
 			this.customLabel2.Size = new System.Drawing.Size(54, 15);
@@ -343,10 +343,10 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_DBLineWidth
 			// 
 			this.customTextBox_DBLineWidth.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_DBLineWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
-			this.customTextBox_DBLineWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Normal;
+			this.customTextBox_DBLineWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_DBLineWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_DBLineWidth.DataSource = null;
-			this.customTextBox_DBLineWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Normal;
+			this.customTextBox_DBLineWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_DBLineWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_DBLineWidth.DisplayMember = "";
 			this.customTextBox_DBLineWidth.EnabledToVisibled = false;
@@ -385,7 +385,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel3.ForcusedRect = false;
 			this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel3.Location = new System.Drawing.Point(12, 70);
 			this.customLabel3.Name = "customLabel3";
 			this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -406,7 +406,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel4.ForcusedRect = false;
 			this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel4.Location = new System.Drawing.Point(12, 92);
 			this.customLabel4.Name = "customLabel4";
 			this.customLabel4.Size = new System.Drawing.Size(42, 15);
@@ -427,7 +427,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel5.ForcusedRect = false;
 			this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel5.Location = new System.Drawing.Point(328, 92);
 			this.customLabel5.Name = "customLabel5";
 			this.customLabel5.Size = new System.Drawing.Size(42, 15);
@@ -437,10 +437,10 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_RowDiv
 			// 
 			this.customTextBox_RowDiv.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_RowDiv.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
-			this.customTextBox_RowDiv.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Normal;
+			this.customTextBox_RowDiv.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_RowDiv.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_RowDiv.DataSource = null;
-			this.customTextBox_RowDiv.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Normal;
+			this.customTextBox_RowDiv.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_RowDiv.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_RowDiv.DisplayMember = "";
 			this.customTextBox_RowDiv.EnabledToVisibled = false;
@@ -479,7 +479,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel16.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel16.ForcusedRect = false;
 			this.customLabel16.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel16.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel16.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel16.Location = new System.Drawing.Point(232, 48);
 			this.customLabel16.Name = "customLabel16";
 			this.customLabel16.Size = new System.Drawing.Size(29, 15);
@@ -489,10 +489,10 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_RowNumOfPage
 			// 
 			this.customTextBox_RowNumOfPage.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_RowNumOfPage.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
-			this.customTextBox_RowNumOfPage.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Normal;
+			this.customTextBox_RowNumOfPage.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_RowNumOfPage.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_RowNumOfPage.DataSource = null;
-			this.customTextBox_RowNumOfPage.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Normal;
+			this.customTextBox_RowNumOfPage.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_RowNumOfPage.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_RowNumOfPage.DisplayMember = "";
 			this.customTextBox_RowNumOfPage.EnabledToVisibled = false;
@@ -531,7 +531,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel15.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel15.ForcusedRect = false;
 			this.customLabel15.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel15.Location = new System.Drawing.Point(232, 26);
 			this.customLabel15.Name = "customLabel15";
 			this.customLabel15.Size = new System.Drawing.Size(110, 15);

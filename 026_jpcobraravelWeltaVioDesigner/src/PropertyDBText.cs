@@ -188,7 +188,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel1.ForcusedRect = false;
             this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel1.Location = new System.Drawing.Point(12, 26);
             this.customLabel1.Name = "customLabel1";
             this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -198,11 +198,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_LocationX
             // 
             this.customTextBox_LocationX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Int;
-            this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_LocationX.DataSource = null;
-            this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_LocationX.DisplayMember = "";
             this.customTextBox_LocationX.EnabledToVisibled = false;
             this.customTextBox_LocationX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -236,7 +236,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             // 
             // customFontComboBox_FontName
             // 
-            this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.NotExists;
+            this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.None;
             this.customFontComboBox_FontName.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed;
             this.customFontComboBox_FontName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
             this.customFontComboBox_FontName.EnabledToVisibled = false;
@@ -285,11 +285,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_SizeX
             // 
             this.customTextBox_SizeX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Int;
-            this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_SizeX.DataSource = null;
-            this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_SizeX.DisplayMember = "";
             this.customTextBox_SizeX.EnabledToVisibled = false;
             this.customTextBox_SizeX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -327,7 +327,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel2.ForcusedRect = false;
             this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel2.Location = new System.Drawing.Point(12, 48);
             this.customLabel2.Name = "customLabel2";
             this.customLabel2.Size = new System.Drawing.Size(42, 15);
@@ -340,7 +340,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel3.ForcusedRect = false;
             this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel3.Location = new System.Drawing.Point(12, 158);
             this.customLabel3.Name = "customLabel3";
             this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -350,11 +350,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_LineWidth
             // 
             this.customTextBox_LineWidth.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_LineWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Int;
-            this.customTextBox_LineWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_LineWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_LineWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_LineWidth.DataSource = null;
-            this.customTextBox_LineWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_LineWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_LineWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_LineWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_LineWidth.DisplayMember = "";
             this.customTextBox_LineWidth.EnabledToVisibled = false;
             this.customTextBox_LineWidth.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -391,7 +391,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel4.ForcusedRect = false;
             this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel4.Location = new System.Drawing.Point(12, 70);
             this.customLabel4.Name = "customLabel4";
             this.customLabel4.Size = new System.Drawing.Size(79, 15);
@@ -402,10 +402,10 @@ namespace jp.co.braravel.WeltaVioDesigner
             // 
             this.customTextBox_Text.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-            this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_Text.DataSource = null;
-            this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_Text.DisplayMember = "";
             this.customTextBox_Text.EnabledToVisibled = false;
             this.customTextBox_Text.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -440,7 +440,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel5.ForcusedRect = false;
             this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel5.Location = new System.Drawing.Point(12, 92);
             this.customLabel5.Name = "customLabel5";
             this.customLabel5.Size = new System.Drawing.Size(42, 15);
@@ -453,7 +453,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel6.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel6.ForcusedRect = false;
             this.customLabel6.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel6.Location = new System.Drawing.Point(12, 114);
             this.customLabel6.Name = "customLabel6";
             this.customLabel6.Size = new System.Drawing.Size(54, 15);
@@ -466,7 +466,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel7.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel7.ForcusedRect = false;
             this.customLabel7.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel7.Location = new System.Drawing.Point(12, 136);
             this.customLabel7.Name = "customLabel7";
             this.customLabel7.Size = new System.Drawing.Size(54, 15);
@@ -479,7 +479,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel8.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel8.ForcusedRect = false;
             this.customLabel8.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel8.Location = new System.Drawing.Point(280, 248);
             this.customLabel8.Name = "customLabel8";
             this.customLabel8.Size = new System.Drawing.Size(42, 15);
@@ -490,10 +490,10 @@ namespace jp.co.braravel.WeltaVioDesigner
             // 
             this.customTextBox_Format.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_Format.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-            this.customTextBox_Format.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_Format.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_Format.DataSource = null;
-            this.customTextBox_Format.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_Format.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_Format.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_Format.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_Format.DisplayMember = "";
             this.customTextBox_Format.EnabledToVisibled = false;
             this.customTextBox_Format.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -530,7 +530,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel9.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel9.ForcusedRect = false;
             this.customLabel9.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel9.Location = new System.Drawing.Point(272, 22);
             this.customLabel9.Name = "customLabel9";
             this.customLabel9.Size = new System.Drawing.Size(103, 15);
@@ -542,10 +542,10 @@ namespace jp.co.braravel.WeltaVioDesigner
             // 
             this.customTextBox_DBConnectName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_DBConnectName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-            this.customTextBox_DBConnectName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_DBConnectName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_DBConnectName.DataSource = null;
-            this.customTextBox_DBConnectName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_DBConnectName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_DBConnectName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_DBConnectName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_DBConnectName.DisplayMember = "";
             this.customTextBox_DBConnectName.EnabledToVisibled = false;
             this.customTextBox_DBConnectName.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -580,7 +580,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel10.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel10.ForcusedRect = false;
             this.customLabel10.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel10.Location = new System.Drawing.Point(4, 6);
             this.customLabel10.Name = "customLabel10";
             this.customLabel10.Size = new System.Drawing.Size(66, 15);
@@ -591,10 +591,10 @@ namespace jp.co.braravel.WeltaVioDesigner
             // 
             this.customTextBox_RowName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_RowName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-            this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_RowName.DataSource = null;
-            this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_RowName.DisplayMember = "";
             this.customTextBox_RowName.EnabledToVisibled = false;
             this.customTextBox_RowName.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -630,7 +630,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel11.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel11.ForcusedRect = false;
             this.customLabel11.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel11.Location = new System.Drawing.Point(4, 28);
             this.customLabel11.Name = "customLabel11";
             this.customLabel11.Size = new System.Drawing.Size(29, 15);
@@ -640,11 +640,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_LocationY
             // 
             this.customTextBox_LocationY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Int;
-            this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_LocationY.DataSource = null;
-            this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_LocationY.DisplayMember = "";
             this.customTextBox_LocationY.EnabledToVisibled = false;
             this.customTextBox_LocationY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -679,11 +679,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_SizeY
             // 
             this.customTextBox_SizeY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Int;
-            this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_SizeY.DataSource = null;
-            this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_SizeY.DisplayMember = "";
             this.customTextBox_SizeY.EnabledToVisibled = false;
             this.customTextBox_SizeY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -721,7 +721,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel12.ForcusedRect = false;
             this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel12.Location = new System.Drawing.Point(128, 4);
             this.customLabel12.Name = "customLabel12";
             this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -734,7 +734,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel13.ForcusedRect = false;
             this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel13.Location = new System.Drawing.Point(184, 4);
             this.customLabel13.Name = "customLabel13";
             this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -743,7 +743,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             // 
             // customComboBox_HorizontalAlign
             // 
-            this.customComboBox_HorizontalAlign.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.NotExists;
+            this.customComboBox_HorizontalAlign.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.None;
             this.customComboBox_HorizontalAlign.EnabledToVisibled = false;
             this.customComboBox_HorizontalAlign.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customComboBox_HorizontalAlign.ForcusedRect = true;
@@ -772,7 +772,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             // 
             // customComboBox_VerticalAlign
             // 
-            this.customComboBox_VerticalAlign.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.NotExists;
+            this.customComboBox_VerticalAlign.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.None;
             this.customComboBox_VerticalAlign.EnabledToVisibled = false;
             this.customComboBox_VerticalAlign.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customComboBox_VerticalAlign.ForcusedRect = true;
@@ -821,7 +821,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel14.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel14.ForcusedRect = false;
             this.customLabel14.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel14.Location = new System.Drawing.Point(12, 224);
             this.customLabel14.Name = "customLabel14";
             this.customLabel14.Size = new System.Drawing.Size(91, 15);
@@ -831,11 +831,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_FontSize
             // 
             this.customTextBox_FontSize.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Int;
-            this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_FontSize.DataSource = null;
-            this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_FontSize.DisplayMember = "";
             this.customTextBox_FontSize.EnabledToVisibled = false;
             this.customTextBox_FontSize.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -885,11 +885,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_RowDiv
             // 
             this.customTextBox_RowDiv.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_RowDiv.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Int;
-            this.customTextBox_RowDiv.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_RowDiv.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_RowDiv.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_RowDiv.DataSource = null;
-            this.customTextBox_RowDiv.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_RowDiv.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_RowDiv.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_RowDiv.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_RowDiv.DisplayMember = "";
             this.customTextBox_RowDiv.EnabledToVisibled = false;
             this.customTextBox_RowDiv.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -926,7 +926,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel16.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel16.ForcusedRect = false;
             this.customLabel16.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel16.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel16.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel16.Location = new System.Drawing.Point(4, 72);
             this.customLabel16.Name = "customLabel16";
             this.customLabel16.Size = new System.Drawing.Size(29, 15);
@@ -936,11 +936,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_RowNumOfPage
             // 
             this.customTextBox_RowNumOfPage.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_RowNumOfPage.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Int;
-            this.customTextBox_RowNumOfPage.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NotExists;
+            this.customTextBox_RowNumOfPage.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_RowNumOfPage.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_RowNumOfPage.DataSource = null;
-            this.customTextBox_RowNumOfPage.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DateTime;
-            this.customTextBox_RowNumOfPage.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DateTime;
+            this.customTextBox_RowNumOfPage.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_RowNumOfPage.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_RowNumOfPage.DisplayMember = "";
             this.customTextBox_RowNumOfPage.EnabledToVisibled = false;
             this.customTextBox_RowNumOfPage.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -977,7 +977,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel15.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel15.ForcusedRect = false;
             this.customLabel15.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel15.Location = new System.Drawing.Point(4, 50);
             this.customLabel15.Name = "customLabel15";
             this.customLabel15.Size = new System.Drawing.Size(110, 15);
@@ -986,7 +986,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             // 
             // customComboBox_FontStyle
             // 
-            this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.NotExists;
+            this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.None;
             this.customComboBox_FontStyle.EnabledToVisibled = false;
             this.customComboBox_FontStyle.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customComboBox_FontStyle.ForcusedRect = true;

@@ -145,7 +145,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel13.ForcusedRect = false;
 			this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Generic;
+			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel13.Location = new System.Drawing.Point(184, 4);
 			this.customLabel13.Name = "customLabel13";
 			this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -158,7 +158,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel12.ForcusedRect = false;
 			this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Generic;
+			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel12.Location = new System.Drawing.Point(128, 4);
 			this.customLabel12.Name = "customLabel12";
 			this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -168,11 +168,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_StartPointY
 			// 
 			this.customTextBox_StartPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Max;
-			this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Digit;
+			this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_StartPointY.DataSource = null;
-			this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.seireki;
-			this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.decode;
+			this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_StartPointY.DisplayMember = "";
 			this.customTextBox_StartPointY.EnabledToVisibled = false;
 			this.customTextBox_StartPointY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -207,11 +207,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_StartPointX
 			// 
 			this.customTextBox_StartPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Max;
-			this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Digit;
+			this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_StartPointX.DataSource = null;
-			this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.seireki;
-			this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.decode;
+			this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_StartPointX.DisplayMember = "";
 			this.customTextBox_StartPointX.EnabledToVisibled = false;
 			this.customTextBox_StartPointX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -249,7 +249,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel1.ForcusedRect = false;
 			this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Generic;
+			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel1.Location = new System.Drawing.Point(12, 26);
 			this.customLabel1.Name = "customLabel1";
 			this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -259,11 +259,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_EndPointY
 			// 
 			this.customTextBox_EndPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Max;
-			this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Digit;
+			this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_EndPointY.DataSource = null;
-			this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.seireki;
-			this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.decode;
+			this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_EndPointY.DisplayMember = "";
 			this.customTextBox_EndPointY.EnabledToVisibled = false;
 			this.customTextBox_EndPointY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -298,11 +298,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_EndPointX
 			// 
 			this.customTextBox_EndPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Max;
-			this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Digit;
+			this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_EndPointX.DataSource = null;
-			this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.seireki;
-			this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.decode;
+			this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_EndPointX.DisplayMember = "";
 			this.customTextBox_EndPointX.EnabledToVisibled = false;
 			this.customTextBox_EndPointX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -340,7 +340,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel2.ForcusedRect = false;
 			this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Generic;
+			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel2.Location = new System.Drawing.Point(12, 48);
 			this.customLabel2.Name = "customLabel2";
 			this.customLabel2.Size = new System.Drawing.Size(54, 15);
@@ -350,11 +350,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_LineWidth
 			// 
 			this.customTextBox_LineWidth.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LineWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Max;
-			this.customTextBox_LineWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Digit;
+			this.customTextBox_LineWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_LineWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_LineWidth.DataSource = null;
-			this.customTextBox_LineWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.seireki;
-			this.customTextBox_LineWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.decode;
+			this.customTextBox_LineWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_LineWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_LineWidth.DisplayMember = "";
 			this.customTextBox_LineWidth.EnabledToVisibled = false;
 			this.customTextBox_LineWidth.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -392,7 +392,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel3.ForcusedRect = false;
 			this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Generic;
+			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel3.Location = new System.Drawing.Point(12, 70);
 			this.customLabel3.Name = "customLabel3";
 			this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -413,7 +413,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel4.ForcusedRect = false;
 			this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Generic;
+			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel4.Location = new System.Drawing.Point(12, 92);
 			this.customLabel4.Name = "customLabel4";
 			this.customLabel4.Size = new System.Drawing.Size(42, 15);
@@ -434,7 +434,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel5.ForcusedRect = false;
 			this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Generic;
+			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel5.Location = new System.Drawing.Point(328, 92);
 			this.customLabel5.Name = "customLabel5";
 			this.customLabel5.Size = new System.Drawing.Size(42, 15);

@@ -150,7 +150,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel13.ForcusedRect = false;
 			this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TYPE1;
+			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel13.Location = new System.Drawing.Point(184, 4);
 			this.customLabel13.Name = "customLabel13";
 			this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -163,7 +163,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel12.ForcusedRect = false;
 			this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TYPE1;
+			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel12.Location = new System.Drawing.Point(128, 4);
 			this.customLabel12.Name = "customLabel12";
 			this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -173,11 +173,11 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_StartPointY
 			// 
 			this.customTextBox_StartPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CHECK_NONE;
-			this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.REBYTE;
+			this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_StartPointY.DataSource = null;
-			this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DATE_JAPANESE;
-			this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DECODE_JAPANESE;
+			this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Long;
+			this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_StartPointY.DisplayMember = "";
 			this.customTextBox_StartPointY.EnabledToVisibled = false;
 			this.customTextBox_StartPointY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -212,11 +212,11 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_StartPointX
 			// 
 			this.customTextBox_StartPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CHECK_NONE;
-			this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.REBYTE;
+			this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_StartPointX.DataSource = null;
-			this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DATE_JAPANESE;
-			this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DECODE_JAPANESE;
+			this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Long;
+			this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_StartPointX.DisplayMember = "";
 			this.customTextBox_StartPointX.EnabledToVisibled = false;
 			this.customTextBox_StartPointX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -254,7 +254,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel1.ForcusedRect = false;
 			this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TYPE1;
+			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel1.Location = new System.Drawing.Point(12, 26);
 			this.customLabel1.Name = "customLabel1";
 			this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -264,11 +264,11 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_EndPointY
 			// 
 			this.customTextBox_EndPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CHECK_NONE;
-			this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.REBYTE;
+			this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_EndPointY.DataSource = null;
-			this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DATE_JAPANESE;
-			this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DECODE_JAPANESE;
+			this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Long;
+			this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_EndPointY.DisplayMember = "";
 			this.customTextBox_EndPointY.EnabledToVisibled = false;
 			this.customTextBox_EndPointY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -303,11 +303,11 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_EndPointX
 			// 
 			this.customTextBox_EndPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CHECK_NONE;
-			this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.REBYTE;
+			this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_EndPointX.DataSource = null;
-			this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DATE_JAPANESE;
-			this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DECODE_JAPANESE;
+			this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Long;
+			this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_EndPointX.DisplayMember = "";
 			this.customTextBox_EndPointX.EnabledToVisibled = false;
 			this.customTextBox_EndPointX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -345,7 +345,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel2.ForcusedRect = false;
 			this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TYPE1;
+			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel2.Location = new System.Drawing.Point(12, 48);
 			this.customLabel2.Name = "customLabel2";
 			this.customLabel2.Size = new System.Drawing.Size(54, 15);
@@ -355,11 +355,11 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_PictureWidth
 			// 
 			this.customTextBox_PictureWidth.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_PictureWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CHECK_NONE;
-			this.customTextBox_PictureWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.REBYTE;
+			this.customTextBox_PictureWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_PictureWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_PictureWidth.DataSource = null;
-			this.customTextBox_PictureWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DATE_JAPANESE;
-			this.customTextBox_PictureWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DECODE_JAPANESE;
+			this.customTextBox_PictureWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Long;
+			this.customTextBox_PictureWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_PictureWidth.DisplayMember = "";
 			this.customTextBox_PictureWidth.EnabledToVisibled = false;
 			this.customTextBox_PictureWidth.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -397,7 +397,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel3.ForcusedRect = false;
 			this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TYPE1;
+			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel3.Location = new System.Drawing.Point(12, 70);
 			this.customLabel3.Name = "customLabel3";
 			this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -418,7 +418,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel4.ForcusedRect = false;
 			this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TYPE1;
+			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel4.Location = new System.Drawing.Point(12, 92);
 			this.customLabel4.Name = "customLabel4";
 			this.customLabel4.Size = new System.Drawing.Size(42, 15);
@@ -428,11 +428,11 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// customTextBox_FilePath
 			// 
 			this.customTextBox_FilePath.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_FilePath.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CHECK_NONE;
-			this.customTextBox_FilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.REBYTE;
+			this.customTextBox_FilePath.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_FilePath.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_FilePath.DataSource = null;
-			this.customTextBox_FilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DATE_JAPANESE;
-			this.customTextBox_FilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DECODE_JAPANESE;
+			this.customTextBox_FilePath.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Long;
+			this.customTextBox_FilePath.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
 			this.customTextBox_FilePath.DisplayMember = "";
 			this.customTextBox_FilePath.EnabledToVisibled = false;
 			this.customTextBox_FilePath.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -469,7 +469,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			this.customLabel6.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel6.ForcusedRect = false;
 			this.customLabel6.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.TYPE1;
+			this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel6.Location = new System.Drawing.Point(244, 26);
 			this.customLabel6.Name = "customLabel6";
 			this.customLabel6.Size = new System.Drawing.Size(79, 15);

@@ -139,7 +139,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel13.ForcusedRect = false;
             this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NONE;
+            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel13.Location = new System.Drawing.Point(184, 4);
             this.customLabel13.Name = "customLabel13";
             this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -152,7 +152,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel12.ForcusedRect = false;
             this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NONE;
+            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel12.Location = new System.Drawing.Point(128, 4);
             this.customLabel12.Name = "customLabel12";
             this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -162,11 +162,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_StartPointY
             // 
             this.customTextBox_StartPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NORMAL;
-            this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.BYTE;
+            this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_StartPointY.DataSource = null;
-            this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD;
-            this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD;
+            this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_StartPointY.DisplayMember = "";
             this.customTextBox_StartPointY.EnabledToVisibled = false;
             this.customTextBox_StartPointY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -201,11 +201,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_StartPointX
             // 
             this.customTextBox_StartPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NORMAL;
-            this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.BYTE;
+            this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_StartPointX.DataSource = null;
-            this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD;
-            this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD;
+            this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_StartPointX.DisplayMember = "";
             this.customTextBox_StartPointX.EnabledToVisibled = false;
             this.customTextBox_StartPointX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -243,7 +243,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel1.ForcusedRect = false;
             this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NONE;
+            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel1.Location = new System.Drawing.Point(12, 26);
             this.customLabel1.Name = "customLabel1";
             this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -253,11 +253,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_EndPointY
             // 
             this.customTextBox_EndPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NORMAL;
-            this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.BYTE;
+            this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_EndPointY.DataSource = null;
-            this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD;
-            this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD;
+            this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_EndPointY.DisplayMember = "";
             this.customTextBox_EndPointY.EnabledToVisibled = false;
             this.customTextBox_EndPointY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -292,11 +292,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_EndPointX
             // 
             this.customTextBox_EndPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NORMAL;
-            this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.BYTE;
+            this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_EndPointX.DataSource = null;
-            this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD;
-            this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD;
+            this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_EndPointX.DisplayMember = "";
             this.customTextBox_EndPointX.EnabledToVisibled = false;
             this.customTextBox_EndPointX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -334,7 +334,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel2.ForcusedRect = false;
             this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NONE;
+            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel2.Location = new System.Drawing.Point(12, 48);
             this.customLabel2.Name = "customLabel2";
             this.customLabel2.Size = new System.Drawing.Size(54, 15);
@@ -344,11 +344,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_RectWidth
             // 
             this.customTextBox_RectWidth.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_RectWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NORMAL;
-            this.customTextBox_RectWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.BYTE;
+            this.customTextBox_RectWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_RectWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_RectWidth.DataSource = null;
-            this.customTextBox_RectWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYY_MM_DD;
-            this.customTextBox_RectWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYY_MM_DD;
+            this.customTextBox_RectWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_RectWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_RectWidth.DisplayMember = "";
             this.customTextBox_RectWidth.EnabledToVisibled = false;
             this.customTextBox_RectWidth.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -386,7 +386,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel3.ForcusedRect = false;
             this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NONE;
+            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel3.Location = new System.Drawing.Point(12, 70);
             this.customLabel3.Name = "customLabel3";
             this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -407,7 +407,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel4.ForcusedRect = false;
             this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NONE;
+            this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel4.Location = new System.Drawing.Point(12, 92);
             this.customLabel4.Name = "customLabel4";
             this.customLabel4.Size = new System.Drawing.Size(42, 15);
@@ -428,7 +428,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel5.ForcusedRect = false;
             this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NONE;
+            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel5.Location = new System.Drawing.Point(328, 92);
             this.customLabel5.Name = "customLabel5";
             this.customLabel5.Size = new System.Drawing.Size(42, 15);

@@ -181,7 +181,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel1.ForcusedRect = false;
 			this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel1.Location = new System.Drawing.Point(12, 26);
 			this.customLabel1.Name = "customLabel1";
 			this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -191,11 +191,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_LocationX
 			// 
 			this.customTextBox_LocationX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.IsNumber;
-			this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_LocationX.DataSource = null;
-			this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_LocationX.DisplayMember = "";
 			this.customTextBox_LocationX.EnabledToVisibled = false;
 			this.customTextBox_LocationX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -229,7 +229,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			// customFontComboBox_FontName
 			// 
-			this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Byte;
+			this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customFontComboBox_FontName.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed;
 			this.customFontComboBox_FontName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
 			this.customFontComboBox_FontName.EnabledToVisibled = false;
@@ -278,11 +278,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_SizeX
 			// 
 			this.customTextBox_SizeX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.IsNumber;
-			this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_SizeX.DataSource = null;
-			this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_SizeX.DisplayMember = "";
 			this.customTextBox_SizeX.EnabledToVisibled = false;
 			this.customTextBox_SizeX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -320,7 +320,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel2.ForcusedRect = false;
 			this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel2.Location = new System.Drawing.Point(12, 48);
 			this.customLabel2.Name = "customLabel2";
 			this.customLabel2.Size = new System.Drawing.Size(42, 15);
@@ -333,7 +333,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel3.ForcusedRect = false;
 			this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel3.Location = new System.Drawing.Point(12, 158);
 			this.customLabel3.Name = "customLabel3";
 			this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -343,11 +343,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_LineWidth
 			// 
 			this.customTextBox_LineWidth.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LineWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.IsNumber;
-			this.customTextBox_LineWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_LineWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_LineWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_LineWidth.DataSource = null;
-			this.customTextBox_LineWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_LineWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_LineWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_LineWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_LineWidth.DisplayMember = "";
 			this.customTextBox_LineWidth.EnabledToVisibled = false;
 			this.customTextBox_LineWidth.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -384,7 +384,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel4.ForcusedRect = false;
 			this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel4.Location = new System.Drawing.Point(12, 70);
 			this.customLabel4.Name = "customLabel4";
 			this.customLabel4.Size = new System.Drawing.Size(79, 15);
@@ -395,10 +395,10 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			this.customTextBox_Text.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
 			this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-			this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_Text.DataSource = null;
-			this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_Text.DisplayMember = "";
 			this.customTextBox_Text.EnabledToVisibled = false;
 			this.customTextBox_Text.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -433,7 +433,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel5.ForcusedRect = false;
 			this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel5.Location = new System.Drawing.Point(12, 92);
 			this.customLabel5.Name = "customLabel5";
 			this.customLabel5.Size = new System.Drawing.Size(42, 15);
@@ -446,7 +446,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel6.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel6.ForcusedRect = false;
 			this.customLabel6.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel6.Location = new System.Drawing.Point(12, 114);
 			this.customLabel6.Name = "customLabel6";
 			this.customLabel6.Size = new System.Drawing.Size(54, 15);
@@ -459,7 +459,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel7.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel7.ForcusedRect = false;
 			this.customLabel7.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel7.Location = new System.Drawing.Point(12, 136);
 			this.customLabel7.Name = "customLabel7";
 			this.customLabel7.Size = new System.Drawing.Size(54, 15);
@@ -472,7 +472,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel8.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel8.ForcusedRect = false;
 			this.customLabel8.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel8.Location = new System.Drawing.Point(280, 248);
 			this.customLabel8.Name = "customLabel8";
 			this.customLabel8.Size = new System.Drawing.Size(42, 15);
@@ -483,10 +483,10 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			this.customTextBox_Format.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
 			this.customTextBox_Format.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-			this.customTextBox_Format.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_Format.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_Format.DataSource = null;
-			this.customTextBox_Format.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_Format.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_Format.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_Format.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_Format.DisplayMember = "";
 			this.customTextBox_Format.EnabledToVisibled = false;
 			this.customTextBox_Format.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -523,7 +523,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel9.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel9.ForcusedRect = false;
 			this.customLabel9.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel9.Location = new System.Drawing.Point(292, 14);
 			this.customLabel9.Name = "customLabel9";
 			this.customLabel9.Size = new System.Drawing.Size(103, 15);
@@ -535,10 +535,10 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			this.customTextBox_DBConnectName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
 			this.customTextBox_DBConnectName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-			this.customTextBox_DBConnectName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_DBConnectName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_DBConnectName.DataSource = null;
-			this.customTextBox_DBConnectName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_DBConnectName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_DBConnectName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_DBConnectName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_DBConnectName.DisplayMember = "";
 			this.customTextBox_DBConnectName.EnabledToVisibled = false;
 			this.customTextBox_DBConnectName.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -573,7 +573,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel10.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel10.ForcusedRect = false;
 			this.customLabel10.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel10.Location = new System.Drawing.Point(4, 6);
 			this.customLabel10.Name = "customLabel10";
 			this.customLabel10.Size = new System.Drawing.Size(66, 15);
@@ -584,10 +584,10 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			this.customTextBox_RowName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
 			this.customTextBox_RowName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-			this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_RowName.DataSource = null;
-			this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_RowName.DisplayMember = "";
 			this.customTextBox_RowName.EnabledToVisibled = false;
 			this.customTextBox_RowName.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -622,7 +622,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel11.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel11.ForcusedRect = false;
 			this.customLabel11.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel11.Location = new System.Drawing.Point(4, 28);
 			this.customLabel11.Name = "customLabel11";
 			this.customLabel11.Size = new System.Drawing.Size(29, 15);
@@ -632,11 +632,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_LocationY
 			// 
 			this.customTextBox_LocationY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.IsNumber;
-			this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_LocationY.DataSource = null;
-			this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_LocationY.DisplayMember = "";
 			this.customTextBox_LocationY.EnabledToVisibled = false;
 			this.customTextBox_LocationY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -671,11 +671,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_SizeY
 			// 
 			this.customTextBox_SizeY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.IsNumber;
-			this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_SizeY.DataSource = null;
-			this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_SizeY.DisplayMember = "";
 			this.customTextBox_SizeY.EnabledToVisibled = false;
 			this.customTextBox_SizeY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -713,7 +713,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel12.ForcusedRect = false;
 			this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel12.Location = new System.Drawing.Point(128, 4);
 			this.customLabel12.Name = "customLabel12";
 			this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -726,7 +726,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel13.ForcusedRect = false;
 			this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel13.Location = new System.Drawing.Point(184, 4);
 			this.customLabel13.Name = "customLabel13";
 			this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -735,7 +735,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			// customComboBox_HorizontalAlign
 			// 
-			this.customComboBox_HorizontalAlign.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Byte;
+			this.customComboBox_HorizontalAlign.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_HorizontalAlign.EnabledToVisibled = false;
 			this.customComboBox_HorizontalAlign.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_HorizontalAlign.ForcusedRect = true;
@@ -764,7 +764,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			// customComboBox_VerticalAlign
 			// 
-			this.customComboBox_VerticalAlign.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Byte;
+			this.customComboBox_VerticalAlign.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_VerticalAlign.EnabledToVisibled = false;
 			this.customComboBox_VerticalAlign.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_VerticalAlign.ForcusedRect = true;
@@ -813,7 +813,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.customLabel14.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel14.ForcusedRect = false;
 			this.customLabel14.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+			this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
 			this.customLabel14.Location = new System.Drawing.Point(12, 224);
 			this.customLabel14.Name = "customLabel14";
 			this.customLabel14.Size = new System.Drawing.Size(91, 15);
@@ -823,11 +823,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// customTextBox_FontSize
 			// 
 			this.customTextBox_FontSize.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.IsNumber;
-			this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+			this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_FontSize.DataSource = null;
-			this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.Y4MMDD;
-			this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Y4MMDD_ToDate;
+			this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
 			this.customTextBox_FontSize.DisplayMember = "";
 			this.customTextBox_FontSize.EnabledToVisibled = false;
 			this.customTextBox_FontSize.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -873,7 +873,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// 
 			// customComboBox_FontStyle
 			// 
-			this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Byte;
+			this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_FontStyle.EnabledToVisibled = false;
 			this.customComboBox_FontStyle.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_FontStyle.ForcusedRect = true;

@@ -628,7 +628,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.browserLabel.ForcusedRect = false;
 			this.browserLabel.ForcusedRectColor = System.Drawing.Color.Red;
 			this.browserLabel.ForeColor = System.Drawing.SystemColors.Window;
-			this.browserLabel.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Title;
+			this.browserLabel.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption;
 			this.browserLabel.Location = new System.Drawing.Point(1, 0);
 			this.browserLabel.Name = "browserLabel";
 			this.browserLabel.Size = new System.Drawing.Size(229, 15);
@@ -668,7 +668,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.propertyLabel.ForcusedRect = false;
 			this.propertyLabel.ForcusedRectColor = System.Drawing.Color.Red;
 			this.propertyLabel.ForeColor = System.Drawing.SystemColors.Window;
-			this.propertyLabel.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Title;
+			this.propertyLabel.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption;
 			this.propertyLabel.Location = new System.Drawing.Point(2, 0);
 			this.propertyLabel.Name = "propertyLabel";
 			this.propertyLabel.Size = new System.Drawing.Size(228, 15);
@@ -938,7 +938,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.SQLlabel.ForcusedRect = false;
 			this.SQLlabel.ForcusedRectColor = System.Drawing.Color.Red;
 			this.SQLlabel.ForeColor = System.Drawing.SystemColors.Window;
-			this.SQLlabel.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Title;
+			this.SQLlabel.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Caption;
 			this.SQLlabel.Location = new System.Drawing.Point(0, 0);
 			this.SQLlabel.Name = "SQLlabel";
 			this.SQLlabel.Size = new System.Drawing.Size(497, 15);

@@ -187,7 +187,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel1.ForcusedRect = false;
             this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.GothicMedium;
+            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel1.Location = new System.Drawing.Point(8, 8);
             this.customLabel1.Name = "customLabel1";
             this.customLabel1.Size = new System.Drawing.Size(375, 15);
@@ -197,11 +197,11 @@ namespace jp.co.braravel.CyriVioDesigner
             // customTextBox_PassWord
             // 
             this.customTextBox_PassWord.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_PassWord.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_PassWord.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Byte;
+            this.customTextBox_PassWord.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_PassWord.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_PassWord.DataSource = null;
-            this.customTextBox_PassWord.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-            this.customTextBox_PassWord.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMD;
+            this.customTextBox_PassWord.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_PassWord.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_PassWord.DisplayMember = "";
             this.customTextBox_PassWord.EnabledToVisibled = false;
             this.customTextBox_PassWord.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -238,7 +238,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel2.ForcusedRect = false;
             this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.GothicMedium;
+            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel2.Location = new System.Drawing.Point(8, 24);
             this.customLabel2.Name = "customLabel2";
             this.customLabel2.Size = new System.Drawing.Size(190, 15);

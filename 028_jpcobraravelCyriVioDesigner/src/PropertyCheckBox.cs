@@ -198,11 +198,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_LocationX
 			// 
 			this.customTextBox_LocationX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
+			this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
 			this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_LocationX.DataSource = null;
-			this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.IncorrectFormat;
+			this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_LocationX.DisplayMember = "";
 			this.customTextBox_LocationX.EnabledToVisibled = false;
 			this.customTextBox_LocationX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -285,11 +285,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_SizeX
 			// 
 			this.customTextBox_SizeX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
+			this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
 			this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_SizeX.DataSource = null;
-			this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.IncorrectFormat;
+			this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_SizeX.DisplayMember = "";
 			this.customTextBox_SizeX.EnabledToVisibled = false;
 			this.customTextBox_SizeX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -353,8 +353,8 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
 			this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_Text.DataSource = null;
-			this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.IncorrectFormat;
+			this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_Text.DisplayMember = "";
 			this.customTextBox_Text.EnabledToVisibled = false;
 			this.customTextBox_Text.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -412,11 +412,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_LocationY
 			// 
 			this.customTextBox_LocationY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
+			this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
 			this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_LocationY.DataSource = null;
-			this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.IncorrectFormat;
+			this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_LocationY.DisplayMember = "";
 			this.customTextBox_LocationY.EnabledToVisibled = false;
 			this.customTextBox_LocationY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -451,11 +451,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_SizeY
 			// 
 			this.customTextBox_SizeY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
+			this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
 			this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_SizeY.DataSource = null;
-			this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.IncorrectFormat;
+			this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_SizeY.DisplayMember = "";
 			this.customTextBox_SizeY.EnabledToVisibled = false;
 			this.customTextBox_SizeY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -545,11 +545,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_FontSize
 			// 
 			this.customTextBox_FontSize.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.HalfSize;
+			this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
 			this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_FontSize.DataSource = null;
-			this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.IncorrectFormat;
+			this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_FontSize.DisplayMember = "";
 			this.customTextBox_FontSize.EnabledToVisibled = false;
 			this.customTextBox_FontSize.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -633,8 +633,8 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customTextBox_RowName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
 			this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_RowName.DataSource = null;
-			this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.IncorrectFormat;
+			this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_RowName.DisplayMember = "";
 			this.customTextBox_RowName.EnabledToVisibled = false;
 			this.customTextBox_RowName.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -766,8 +766,8 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customTextBox_CheckedValue.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
 			this.customTextBox_CheckedValue.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
 			this.customTextBox_CheckedValue.DataSource = null;
-			this.customTextBox_CheckedValue.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-			this.customTextBox_CheckedValue.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.IncorrectFormat;
+			this.customTextBox_CheckedValue.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_CheckedValue.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_CheckedValue.DisplayMember = "";
 			this.customTextBox_CheckedValue.EnabledToVisibled = false;
 			this.customTextBox_CheckedValue.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);

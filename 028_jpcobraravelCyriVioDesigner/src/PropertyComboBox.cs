@@ -320,7 +320,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel8.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel8.ForcusedRect = false;
             this.customLabel8.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel8.Location = new System.Drawing.Point(280, 200);
             this.customLabel8.Name = "customLabel8";
             this.customLabel8.Size = new System.Drawing.Size(42, 15);
@@ -356,10 +356,10 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             this.customTextBox_FontSize.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
-            this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_FontSize.DataSource = null;
-            this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_FontSize.DisplayMember = "";
             this.customTextBox_FontSize.EnabledToVisibled = false;
             this.customTextBox_FontSize.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -393,7 +393,7 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             // customComboBox_FontStyle
             // 
-            this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Char;
+            this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.UniCode;
             this.customComboBox_FontStyle.EnabledToVisibled = false;
             this.customComboBox_FontStyle.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customComboBox_FontStyle.ForcusedRect = true;
@@ -423,7 +423,7 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             // customFontComboBox_FontName
             // 
-            this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Char;
+            this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.UniCode;
             this.customFontComboBox_FontName.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed;
             this.customFontComboBox_FontName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
             this.customFontComboBox_FontName.EnabledToVisibled = false;
@@ -471,7 +471,7 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             // customComboBox_ValueType
             // 
-            this.customComboBox_ValueType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Char;
+            this.customComboBox_ValueType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.UniCode;
             this.customComboBox_ValueType.EnabledToVisibled = false;
             this.customComboBox_ValueType.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customComboBox_ValueType.ForcusedRect = true;
@@ -500,7 +500,7 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             // customComboBox_ANDOR
             // 
-            this.customComboBox_ANDOR.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Char;
+            this.customComboBox_ANDOR.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.UniCode;
             this.customComboBox_ANDOR.EnabledToVisibled = false;
             this.customComboBox_ANDOR.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customComboBox_ANDOR.ForcusedRect = true;
@@ -533,7 +533,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel6.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel6.ForcusedRect = false;
             this.customLabel6.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel6.Location = new System.Drawing.Point(16, 128);
             this.customLabel6.Name = "customLabel6";
             this.customLabel6.Size = new System.Drawing.Size(54, 15);
@@ -546,7 +546,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel4.ForcusedRect = false;
             this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel4.Location = new System.Drawing.Point(16, 108);
             this.customLabel4.Name = "customLabel4";
             this.customLabel4.Size = new System.Drawing.Size(42, 15);
@@ -559,7 +559,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel14.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel14.ForcusedRect = false;
             this.customLabel14.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel14.Location = new System.Drawing.Point(16, 196);
             this.customLabel14.Name = "customLabel14";
             this.customLabel14.Size = new System.Drawing.Size(91, 15);
@@ -572,7 +572,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel3.ForcusedRect = false;
             this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel3.Location = new System.Drawing.Point(16, 148);
             this.customLabel3.Name = "customLabel3";
             this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -590,11 +590,11 @@ namespace jp.co.braravel.CyriVioDesigner
             // customTextBox_RowName
             // 
             this.customTextBox_RowName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_RowName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_RowName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_RowName.DataSource = null;
-            this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_RowName.DisplayMember = "";
             this.customTextBox_RowName.EnabledToVisibled = false;
             this.customTextBox_RowName.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -629,7 +629,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel11.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel11.ForcusedRect = false;
             this.customLabel11.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel11.Location = new System.Drawing.Point(16, 88);
             this.customLabel11.Name = "customLabel11";
             this.customLabel11.Size = new System.Drawing.Size(54, 15);
@@ -642,7 +642,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel13.ForcusedRect = false;
             this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel13.Location = new System.Drawing.Point(188, 8);
             this.customLabel13.Name = "customLabel13";
             this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -655,7 +655,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel12.ForcusedRect = false;
             this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel12.Location = new System.Drawing.Point(132, 8);
             this.customLabel12.Name = "customLabel12";
             this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -666,10 +666,10 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             this.customTextBox_SizeY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
-            this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_SizeY.DataSource = null;
-            this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_SizeY.DisplayMember = "";
             this.customTextBox_SizeY.EnabledToVisibled = false;
             this.customTextBox_SizeY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -705,10 +705,10 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             this.customTextBox_LocationY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
-            this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_LocationY.DataSource = null;
-            this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_LocationY.DisplayMember = "";
             this.customTextBox_LocationY.EnabledToVisibled = false;
             this.customTextBox_LocationY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -743,11 +743,11 @@ namespace jp.co.braravel.CyriVioDesigner
             // customTextBox_Text
             // 
             this.customTextBox_Text.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_Text.DataSource = null;
-            this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_Text.DisplayMember = "";
             this.customTextBox_Text.EnabledToVisibled = false;
             this.customTextBox_Text.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -782,7 +782,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel5.ForcusedRect = false;
             this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel5.Location = new System.Drawing.Point(16, 68);
             this.customLabel5.Name = "customLabel5";
             this.customLabel5.Size = new System.Drawing.Size(42, 15);
@@ -793,10 +793,10 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             this.customTextBox_SizeX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
-            this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_SizeX.DataSource = null;
-            this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_SizeX.DisplayMember = "";
             this.customTextBox_SizeX.EnabledToVisibled = false;
             this.customTextBox_SizeX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -834,7 +834,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel2.ForcusedRect = false;
             this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel2.Location = new System.Drawing.Point(16, 48);
             this.customLabel2.Name = "customLabel2";
             this.customLabel2.Size = new System.Drawing.Size(42, 15);
@@ -845,10 +845,10 @@ namespace jp.co.braravel.CyriVioDesigner
             // 
             this.customTextBox_LocationX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
-            this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_LocationX.DataSource = null;
-            this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_LocationX.DisplayMember = "";
             this.customTextBox_LocationX.EnabledToVisibled = false;
             this.customTextBox_LocationX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -886,7 +886,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel1.ForcusedRect = false;
             this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel1.Location = new System.Drawing.Point(16, 28);
             this.customLabel1.Name = "customLabel1";
             this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -916,11 +916,11 @@ namespace jp.co.braravel.CyriVioDesigner
             // customTextBox_TableName
             // 
             this.customTextBox_TableName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_TableName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_TableName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_TableName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_TableName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_TableName.DataSource = null;
-            this.customTextBox_TableName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_TableName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_TableName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_TableName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_TableName.DisplayMember = "";
             this.customTextBox_TableName.EnabledToVisibled = false;
             this.customTextBox_TableName.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -957,7 +957,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel15.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel15.ForcusedRect = false;
             this.customLabel15.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel15.Location = new System.Drawing.Point(16, 72);
             this.customLabel15.Name = "customLabel15";
             this.customLabel15.Size = new System.Drawing.Size(66, 15);
@@ -1009,11 +1009,11 @@ namespace jp.co.braravel.CyriVioDesigner
             // customTextBox_ValueMember
             // 
             this.customTextBox_ValueMember.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_ValueMember.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_ValueMember.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_ValueMember.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_ValueMember.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_ValueMember.DataSource = null;
-            this.customTextBox_ValueMember.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_ValueMember.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_ValueMember.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_ValueMember.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_ValueMember.DisplayMember = "";
             this.customTextBox_ValueMember.EnabledToVisibled = false;
             this.customTextBox_ValueMember.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -1050,7 +1050,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel10.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel10.ForcusedRect = false;
             this.customLabel10.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel10.Location = new System.Drawing.Point(16, 52);
             this.customLabel10.Name = "customLabel10";
             this.customLabel10.Size = new System.Drawing.Size(103, 15);
@@ -1060,11 +1060,11 @@ namespace jp.co.braravel.CyriVioDesigner
             // customTextBox_DisplayMember
             // 
             this.customTextBox_DisplayMember.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_DisplayMember.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_DisplayMember.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_DisplayMember.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_DisplayMember.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_DisplayMember.DataSource = null;
-            this.customTextBox_DisplayMember.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_DisplayMember.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_DisplayMember.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_DisplayMember.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_DisplayMember.DisplayMember = "";
             this.customTextBox_DisplayMember.EnabledToVisibled = false;
             this.customTextBox_DisplayMember.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -1101,7 +1101,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel9.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel9.ForcusedRect = false;
             this.customLabel9.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel9.Location = new System.Drawing.Point(16, 32);
             this.customLabel9.Name = "customLabel9";
             this.customLabel9.Size = new System.Drawing.Size(79, 15);
@@ -1111,11 +1111,11 @@ namespace jp.co.braravel.CyriVioDesigner
             // customTextBox_DataSourceSQL
             // 
             this.customTextBox_DataSourceSQL.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_DataSourceSQL.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_DataSourceSQL.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Char;
+            this.customTextBox_DataSourceSQL.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_DataSourceSQL.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_DataSourceSQL.DataSource = null;
-            this.customTextBox_DataSourceSQL.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YMD;
-            this.customTextBox_DataSourceSQL.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD;
+            this.customTextBox_DataSourceSQL.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_DataSourceSQL.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code8;
             this.customTextBox_DataSourceSQL.DisplayMember = "";
             this.customTextBox_DataSourceSQL.EnabledToVisibled = false;
             this.customTextBox_DataSourceSQL.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -1152,7 +1152,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel7.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel7.ForcusedRect = false;
             this.customLabel7.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Normal;
+            this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel7.Location = new System.Drawing.Point(16, 12);
             this.customLabel7.Name = "customLabel7";
             this.customLabel7.Size = new System.Drawing.Size(134, 15);

@@ -254,7 +254,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel1.ForcusedRect = false;
 			this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel1.Location = new System.Drawing.Point(12, 26);
 			this.customLabel1.Name = "customLabel1";
 			this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -264,11 +264,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_LocationX
 			// 
 			this.customTextBox_LocationX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NUMBERALLCHECK;
-			this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_LocationX.DataSource = null;
-			this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_LocationX.DisplayMember = "";
 			this.customTextBox_LocationX.EnabledToVisibled = false;
 			this.customTextBox_LocationX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -302,7 +302,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			// 
 			// customFontComboBox_FontName
 			// 
-			this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.LCT_STANDARD;
+			this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customFontComboBox_FontName.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed;
 			this.customFontComboBox_FontName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
 			this.customFontComboBox_FontName.EnabledToVisibled = false;
@@ -351,11 +351,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_SizeX
 			// 
 			this.customTextBox_SizeX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NONE;
-			this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_SizeX.DataSource = null;
-			this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_SizeX.DisplayMember = "";
 			this.customTextBox_SizeX.EnabledToVisibled = false;
 			this.customTextBox_SizeX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -393,7 +393,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel2.ForcusedRect = false;
 			this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel2.Location = new System.Drawing.Point(12, 48);
 			this.customLabel2.Name = "customLabel2";
 			this.customLabel2.Size = new System.Drawing.Size(42, 15);
@@ -406,7 +406,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel3.ForcusedRect = false;
 			this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel3.Location = new System.Drawing.Point(12, 158);
 			this.customLabel3.Name = "customLabel3";
 			this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -416,11 +416,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_Text
 			// 
 			this.customTextBox_Text.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NONE;
-			this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_Text.DataSource = null;
-			this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_Text.DisplayMember = "";
 			this.customTextBox_Text.EnabledToVisibled = false;
 			this.customTextBox_Text.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -455,7 +455,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel5.ForcusedRect = false;
 			this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel5.Location = new System.Drawing.Point(12, 70);
 			this.customLabel5.Name = "customLabel5";
 			this.customLabel5.Size = new System.Drawing.Size(42, 15);
@@ -468,7 +468,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel8.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel8.ForcusedRect = false;
 			this.customLabel8.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel8.Location = new System.Drawing.Point(280, 226);
 			this.customLabel8.Name = "customLabel8";
 			this.customLabel8.Size = new System.Drawing.Size(42, 15);
@@ -478,11 +478,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_LocationY
 			// 
 			this.customTextBox_LocationY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NONE;
-			this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_LocationY.DataSource = null;
-			this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_LocationY.DisplayMember = "";
 			this.customTextBox_LocationY.EnabledToVisibled = false;
 			this.customTextBox_LocationY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -517,11 +517,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_SizeY
 			// 
 			this.customTextBox_SizeY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NONE;
-			this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_SizeY.DataSource = null;
-			this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_SizeY.DisplayMember = "";
 			this.customTextBox_SizeY.EnabledToVisibled = false;
 			this.customTextBox_SizeY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -559,7 +559,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel12.ForcusedRect = false;
 			this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel12.Location = new System.Drawing.Point(128, 4);
 			this.customLabel12.Name = "customLabel12";
 			this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -572,7 +572,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel13.ForcusedRect = false;
 			this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel13.Location = new System.Drawing.Point(184, 4);
 			this.customLabel13.Name = "customLabel13";
 			this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -601,7 +601,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel14.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel14.ForcusedRect = false;
 			this.customLabel14.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel14.Location = new System.Drawing.Point(12, 202);
 			this.customLabel14.Name = "customLabel14";
 			this.customLabel14.Size = new System.Drawing.Size(91, 15);
@@ -611,11 +611,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_FontSize
 			// 
 			this.customTextBox_FontSize.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NONE;
-			this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_FontSize.DataSource = null;
-			this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_FontSize.DisplayMember = "";
 			this.customTextBox_FontSize.EnabledToVisibled = false;
 			this.customTextBox_FontSize.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -649,7 +649,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			// 
 			// customComboBox_FontStyle
 			// 
-			this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.LCT_STANDARD;
+			this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_FontStyle.EnabledToVisibled = false;
 			this.customComboBox_FontStyle.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_FontStyle.ForcusedRect = true;
@@ -696,11 +696,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_ColumnName
 			// 
 			this.customTextBox_ColumnName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_ColumnName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NONE;
-			this.customTextBox_ColumnName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_ColumnName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_ColumnName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_ColumnName.DataSource = null;
-			this.customTextBox_ColumnName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_ColumnName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_ColumnName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_ColumnName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_ColumnName.DisplayMember = "";
 			this.customTextBox_ColumnName.EnabledToVisibled = false;
 			this.customTextBox_ColumnName.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -736,7 +736,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel11.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel11.ForcusedRect = false;
 			this.customLabel11.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel11.Location = new System.Drawing.Point(12, 92);
 			this.customLabel11.Name = "customLabel11";
 			this.customLabel11.Size = new System.Drawing.Size(54, 15);
@@ -745,7 +745,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			// 
 			// customComboBox_ANDOR
 			// 
-			this.customComboBox_ANDOR.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.LCT_STANDARD;
+			this.customComboBox_ANDOR.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_ANDOR.EnabledToVisibled = false;
 			this.customComboBox_ANDOR.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_ANDOR.ForcusedRect = true;
@@ -774,7 +774,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			// 
 			// customComboBox_ValueType
 			// 
-			this.customComboBox_ValueType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.LCT_STANDARD;
+			this.customComboBox_ValueType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_ValueType.EnabledToVisibled = false;
 			this.customComboBox_ValueType.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_ValueType.ForcusedRect = true;
@@ -807,7 +807,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel4.ForcusedRect = false;
 			this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel4.Location = new System.Drawing.Point(12, 114);
 			this.customLabel4.Name = "customLabel4";
 			this.customLabel4.Size = new System.Drawing.Size(42, 15);
@@ -820,7 +820,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel6.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel6.ForcusedRect = false;
 			this.customLabel6.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel6.Location = new System.Drawing.Point(12, 136);
 			this.customLabel6.Name = "customLabel6";
 			this.customLabel6.Size = new System.Drawing.Size(54, 15);
@@ -833,7 +833,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel7.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel7.ForcusedRect = false;
 			this.customLabel7.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel7.Location = new System.Drawing.Point(284, 28);
 			this.customLabel7.Name = "customLabel7";
 			this.customLabel7.Size = new System.Drawing.Size(54, 15);
@@ -842,7 +842,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			// 
 			// customComboBox_InputType
 			// 
-			this.customComboBox_InputType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.LCT_STANDARD;
+			this.customComboBox_InputType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_InputType.EnabledToVisibled = false;
 			this.customComboBox_InputType.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_InputType.ForcusedRect = true;
@@ -877,11 +877,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_MaxLength
 			// 
 			this.customTextBox_MaxLength.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_MaxLength.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NONE;
-			this.customTextBox_MaxLength.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_MaxLength.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_MaxLength.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_MaxLength.DataSource = null;
-			this.customTextBox_MaxLength.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_MaxLength.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_MaxLength.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_MaxLength.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_MaxLength.DisplayMember = "";
 			this.customTextBox_MaxLength.EnabledToVisibled = false;
 			this.customTextBox_MaxLength.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -918,7 +918,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel9.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel9.ForcusedRect = false;
 			this.customLabel9.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel9.Location = new System.Drawing.Point(284, 50);
 			this.customLabel9.Name = "customLabel9";
 			this.customLabel9.Size = new System.Drawing.Size(54, 15);
@@ -948,7 +948,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel10.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel10.ForcusedRect = false;
 			this.customLabel10.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel10.Location = new System.Drawing.Point(284, 72);
 			this.customLabel10.Name = "customLabel10";
 			this.customLabel10.Size = new System.Drawing.Size(48, 15);
@@ -957,7 +957,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			// 
 			// customComboBox_FEP
 			// 
-			this.customComboBox_FEP.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.LCT_STANDARD;
+			this.customComboBox_FEP.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_FEP.EnabledToVisibled = false;
 			this.customComboBox_FEP.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_FEP.ForcusedRect = true;
@@ -990,11 +990,11 @@ namespace jp.co.braravel.CyriVioDesigner
 			// customTextBox_InputFormat
 			// 
 			this.customTextBox_InputFormat.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_InputFormat.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.CM_NONE;
-			this.customTextBox_InputFormat.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.LCT_STANDARD;
+			this.customTextBox_InputFormat.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_InputFormat.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_InputFormat.DataSource = null;
-			this.customTextBox_InputFormat.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.DF_YYMMDD;
-			this.customTextBox_InputFormat.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.DDF_NONE;
+			this.customTextBox_InputFormat.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+			this.customTextBox_InputFormat.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
 			this.customTextBox_InputFormat.DisplayMember = "";
 			this.customTextBox_InputFormat.EnabledToVisibled = false;
 			this.customTextBox_InputFormat.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -1030,7 +1030,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			this.customLabel15.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel15.ForcusedRect = false;
 			this.customLabel15.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.LT_NONE;
+			this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel15.Location = new System.Drawing.Point(284, 4);
 			this.customLabel15.Name = "customLabel15";
 			this.customLabel15.Size = new System.Drawing.Size(103, 15);

@@ -1854,7 +1854,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             // customComboBox_FontFamily
             // 
-            this.customComboBox_FontFamily.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.NONE;
+            this.customComboBox_FontFamily.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.None;
             this.customComboBox_FontFamily.EnabledToVisibled = false;
             this.customComboBox_FontFamily.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F, System.Drawing.FontStyle.Regular);
             this.customComboBox_FontFamily.ForcusedRect = false;

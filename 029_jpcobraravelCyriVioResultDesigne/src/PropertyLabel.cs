@@ -179,7 +179,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel1.ForcusedRect = false;
             this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Outside;
+            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel1.Location = new System.Drawing.Point(12, 26);
             this.customLabel1.Name = "customLabel1";
             this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -189,11 +189,11 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // customTextBox_LocationX
             // 
             this.customTextBox_LocationX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Integer;
-            this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.zenkaku;
+            this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_LocationX.DataSource = null;
-            this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-            this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD_Wareki;
+            this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_LocationX.DisplayMember = "";
             this.customTextBox_LocationX.EnabledToVisibled = false;
             this.customTextBox_LocationX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -227,7 +227,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             // customFontComboBox_FontName
             // 
-            this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.zenkaku;
+            this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
             this.customFontComboBox_FontName.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed;
             this.customFontComboBox_FontName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
             this.customFontComboBox_FontName.EnabledToVisibled = false;
@@ -276,11 +276,11 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // customTextBox_SizeX
             // 
             this.customTextBox_SizeX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Integer;
-            this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.zenkaku;
+            this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_SizeX.DataSource = null;
-            this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-            this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD_Wareki;
+            this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_SizeX.DisplayMember = "";
             this.customTextBox_SizeX.EnabledToVisibled = false;
             this.customTextBox_SizeX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -318,7 +318,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel2.ForcusedRect = false;
             this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Outside;
+            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel2.Location = new System.Drawing.Point(12, 48);
             this.customLabel2.Name = "customLabel2";
             this.customLabel2.Size = new System.Drawing.Size(42, 15);
@@ -331,7 +331,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel3.ForcusedRect = false;
             this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Outside;
+            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel3.Location = new System.Drawing.Point(12, 92);
             this.customLabel3.Name = "customLabel3";
             this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -342,10 +342,10 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             this.customTextBox_Text.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
             this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
-            this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.zenkaku;
+            this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_Text.DataSource = null;
-            this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-            this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD_Wareki;
+            this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_Text.DisplayMember = "";
             this.customTextBox_Text.EnabledToVisibled = false;
             this.customTextBox_Text.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -380,7 +380,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel5.ForcusedRect = false;
             this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Outside;
+            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel5.Location = new System.Drawing.Point(12, 70);
             this.customLabel5.Name = "customLabel5";
             this.customLabel5.Size = new System.Drawing.Size(42, 15);
@@ -393,7 +393,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel8.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel8.ForcusedRect = false;
             this.customLabel8.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Outside;
+            this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel8.Location = new System.Drawing.Point(280, 160);
             this.customLabel8.Name = "customLabel8";
             this.customLabel8.Size = new System.Drawing.Size(42, 15);
@@ -403,11 +403,11 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // customTextBox_LocationY
             // 
             this.customTextBox_LocationY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Integer;
-            this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.zenkaku;
+            this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_LocationY.DataSource = null;
-            this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-            this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD_Wareki;
+            this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_LocationY.DisplayMember = "";
             this.customTextBox_LocationY.EnabledToVisibled = false;
             this.customTextBox_LocationY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -442,11 +442,11 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // customTextBox_SizeY
             // 
             this.customTextBox_SizeY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Integer;
-            this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.zenkaku;
+            this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_SizeY.DataSource = null;
-            this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-            this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD_Wareki;
+            this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_SizeY.DisplayMember = "";
             this.customTextBox_SizeY.EnabledToVisibled = false;
             this.customTextBox_SizeY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -484,7 +484,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel12.ForcusedRect = false;
             this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Outside;
+            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel12.Location = new System.Drawing.Point(128, 4);
             this.customLabel12.Name = "customLabel12";
             this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -497,7 +497,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel13.ForcusedRect = false;
             this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Outside;
+            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel13.Location = new System.Drawing.Point(184, 4);
             this.customLabel13.Name = "customLabel13";
             this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -526,7 +526,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel14.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel14.ForcusedRect = false;
             this.customLabel14.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Outside;
+            this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel14.Location = new System.Drawing.Point(12, 136);
             this.customLabel14.Name = "customLabel14";
             this.customLabel14.Size = new System.Drawing.Size(91, 15);
@@ -536,11 +536,11 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // customTextBox_FontSize
             // 
             this.customTextBox_FontSize.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Integer;
-            this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.zenkaku;
+            this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
             this.customTextBox_FontSize.DataSource = null;
-            this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.YYYYMMDD;
-            this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.YYYYMMDD_Wareki;
+            this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_FontSize.DisplayMember = "";
             this.customTextBox_FontSize.EnabledToVisibled = false;
             this.customTextBox_FontSize.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -574,7 +574,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             // customComboBox_FontStyle
             // 
-            this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.zenkaku;
+            this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
             this.customComboBox_FontStyle.EnabledToVisibled = false;
             this.customComboBox_FontStyle.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customComboBox_FontStyle.ForcusedRect = true;

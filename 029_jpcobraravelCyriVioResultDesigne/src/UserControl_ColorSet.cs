@@ -51,7 +51,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             // customPaintListBox
             // 
-            this.customPaintListBox.ColorType = jp.co.braravel.SystemPaints.ColorType.SystemColor;
+            this.customPaintListBox.ColorType = jp.co.braravel.SystemPaints.ColorType.SystemColors;
             this.customPaintListBox.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed;
             this.customPaintListBox.ItemHeight = 25;
             this.customPaintListBox.Location = new System.Drawing.Point(76, 20);
@@ -63,8 +63,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // customTextBox_R
             // 
             this.customTextBox_R.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_R.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_R.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NonCountMember;
+            this.customTextBox_R.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_R.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_R.DataSource = null;
             this.customTextBox_R.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
             this.customTextBox_R.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
@@ -102,7 +102,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             // customComboBox_ColorSet
             // 
-            this.customComboBox_ColorSet.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.NonCountMember;
+            this.customComboBox_ColorSet.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.None;
             this.customComboBox_ColorSet.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
             this.customComboBox_ColorSet.EnabledToVisibled = false;
             this.customComboBox_ColorSet.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -134,8 +134,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // customTextBox_B
             // 
             this.customTextBox_B.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_B.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_B.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NonCountMember;
+            this.customTextBox_B.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_B.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_B.DataSource = null;
             this.customTextBox_B.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
             this.customTextBox_B.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
@@ -174,8 +174,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // customTextBox_G
             // 
             this.customTextBox_G.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_G.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.NonCheck;
-            this.customTextBox_G.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.NonCountMember;
+            this.customTextBox_G.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+            this.customTextBox_G.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.None;
             this.customTextBox_G.DataSource = null;
             this.customTextBox_G.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
             this.customTextBox_G.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.None;
@@ -217,7 +217,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel1.ForcusedRect = false;
             this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NonFocus;
+            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel1.Location = new System.Drawing.Point(0, 4);
             this.customLabel1.Name = "customLabel1";
             this.customLabel1.Size = new System.Drawing.Size(17, 15);
@@ -230,7 +230,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel2.ForcusedRect = false;
             this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NonFocus;
+            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel2.Location = new System.Drawing.Point(0, 24);
             this.customLabel2.Name = "customLabel2";
             this.customLabel2.Size = new System.Drawing.Size(17, 15);
@@ -243,7 +243,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel3.ForcusedRect = false;
             this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.NonFocus;
+            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
             this.customLabel3.Location = new System.Drawing.Point(0, 44);
             this.customLabel3.Name = "customLabel3";
             this.customLabel3.Size = new System.Drawing.Size(17, 15);
@@ -422,7 +422,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 
 					customPaintListBox.Enabled = true;
 
-					customPaintListBox.ColorType = ColorType.SystemColor;
+					customPaintListBox.ColorType = ColorType.SystemColors;
 
 					break;
 				case 2:
@@ -432,7 +432,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 
 					customPaintListBox.Enabled = true;
 
-					customPaintListBox.ColorType = ColorType.NamedColor;
+					customPaintListBox.ColorType = ColorType.NamedColors;
 
 					break;
 			}
