@@ -400,10 +400,12 @@ Public Class CustomComboBox
             ' This runs on every message, not only paints, so BackColor and ForeColor set directly
             ' are replaced by the next message. Use ReadOnlyBackColor/ReadOnlyForeColor and
             ' NonReadOnlyBackColor/NonReadOnlyForeColor instead.
+            ' An empty colour is skipped: on Mono setting it again repaints, and the repaint comes
+            ' back here without end.
             If Me.ReadOnly Then
                 Me.BackColor = Me.ReadOnlyBackColor
                 Me.ForeColor = Me.ReadOnlyForeColor
-            Else
+            ElseIf Not m_colorWorkBackColor.IsEmpty Then
                 Me.BackColor = m_colorWorkBackColor
                 Me.ForeColor = m_colorWorkForeColor
             End If

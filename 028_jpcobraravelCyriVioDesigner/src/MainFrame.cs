@@ -9,9 +9,9 @@ namespace jp.co.braravel.CyriVioDesigner
 	using System.Data;
 
 	using System.Drawing.Printing;
-	using jp.co.braravel.SSMessageBox;
 	using jp.co.braravel.KibanSystemCommon;
 	using jp.co.braravel.CyriVio;
+	using jp.co.braravel.CyriVioResultDesigner;
 	using jp.co.braravel.SSXMLCommon;
 	using jp.co.braravel.VBUtil;
 	using jp.co.braravel.FormColorSettings;
@@ -184,6 +184,10 @@ namespace jp.co.braravel.CyriVioDesigner
 			CopyObject = new ArrayList();
 
 			InitializeComponent();
+			// The toolbar images are blank placeholders: Mono can't hold an ImageListStreamer in a
+			// .resx, and its buttons throw on an ImageIndex past the list (the highest used is 13).
+			while (this.toolBarCommandImageList.Images.Count < 14)
+				this.toolBarCommandImageList.Images.Add(new Bitmap(16, 16));
 			Arrange();
 			SetFontInfo();
 

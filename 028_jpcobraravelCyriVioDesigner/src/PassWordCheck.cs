@@ -6,7 +6,7 @@ using System.Data.SqlClient;
 using jp.co.braravel.CustomComponent;
 using jp.co.braravel.KibanSystemCommon;
 using jp.co.braravel.CyriVio;
-using jp.co.braravel.Util;
+using jp.co.braravel.CyriVioResultDesigner;
 
 namespace jp.co.braravel.CyriVioDesigner
 {

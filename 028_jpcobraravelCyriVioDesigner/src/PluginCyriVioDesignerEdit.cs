@@ -4,7 +4,6 @@ using System.Runtime.InteropServices;
 using System.Windows.Forms;
 using jp.co.braravel;
 using jp.co.braravel.CyriVio;
-using jp.co.braravel.CyriVioDBConnect;
 using jp.co.braravel.Plugin;
 
 using jp.co.braravel.SSLicenseProvider;

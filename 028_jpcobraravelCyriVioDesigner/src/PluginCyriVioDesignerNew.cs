@@ -5,7 +5,6 @@ using System.Runtime.InteropServices;
 using System.Windows.Forms;
 
 using jp.co.braravel.Plugin;
-using jp.co.braravel.SSMessageBox ;
 
 namespace jp.co.braravel.CyriVioDesigner {
 	[Guid("14F85AEA-6F9C-4762-A4ED-B351528128CB")]

@@ -7,6 +7,7 @@ namespace jp.co.braravel.CyriVioDesigner
 	using System.Security.Cryptography;
 	using jp.co.braravel.KibanSystemCommon;
 	using jp.co.braravel.CyriVio;
+	using jp.co.braravel.CyriVioResultDesigner;
 	using jp.co.braravel.CustomComponent;
 	using jp.co.braravel.FormColorSettings;
 
@@ -914,7 +915,7 @@ namespace jp.co.braravel.CyriVioDesigner
 				case jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.AND:
 					this.customComboBox_ANDOR.Text = "AND";
 					break;
-				case jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.NONE:
+				case jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.OR:
 					this.customComboBox_ANDOR.Text = "NO";
 					break;
 			}
@@ -924,10 +925,10 @@ namespace jp.co.braravel.CyriVioDesigner
 				case jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.NULL:
 					this.customComboBox_CheckedValue.Text = "NULL";
 					break;
-				case jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.SuuJi:
+				case jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.NumValue:
 					this.customComboBox_CheckedValue.Text = "数字";
 					break;
-				case jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.StrinG:
+				case jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.StringValue:
 					this.customComboBox_CheckedValue.Text = "文字列";
 					break;
 			}
@@ -991,7 +992,7 @@ namespace jp.co.braravel.CyriVioDesigner
 						checkBoxField.ANDOR = jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.AND;
 						break;
 					case "NO":
-						checkBoxField.ANDOR = jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.NONE;
+						checkBoxField.ANDOR = jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.OR;
 						break;
 				}
 
@@ -1001,10 +1002,10 @@ namespace jp.co.braravel.CyriVioDesigner
 						checkBoxField.CheckedValue = jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.NULL;
 						break;
 					case "数字":
-						checkBoxField.CheckedValue = jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.SuuJi;
+						checkBoxField.CheckedValue = jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.NumValue;
 						break;
 					case "文字列":
-						checkBoxField.CheckedValue = jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.StrinG;
+						checkBoxField.CheckedValue = jp.co.braravel.CyriVio.CheckBoxField.enumCheckedValue.StringValue;
 						break;
 				}
 

@@ -4,6 +4,7 @@ using System.ComponentModel;
 using System.Data;
 using System.Windows.Forms;
 using jp.co.braravel.CyriVio;
+using jp.co.braravel.CyriVioResultDesigner;
 using jp.co.braravel.SSXMLCommon;
 
 namespace jp.co.braravel.CyriVioDesigner
@@ -173,7 +174,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel8 = new jp.co.braravel.CustomComponent.CustomLabel();
             this.checkBox_StrikeOut = new System.Windows.Forms.CheckBox();
             this.checkBox_UnderLine = new System.Windows.Forms.CheckBox();
-            this.userControl_ColorSet_BackColor = new CyriVioDesigner.UserControl_ColorSet();
+            this.userControl_ColorSet_BackColor = new CyriVioResultDesigner.UserControl_ColorSet();
             this.customTextBox_FontSize = new jp.co.braravel.CustomComponent.CustomTextBox();
             this.customComboBox_FontStyle = new jp.co.braravel.CustomComponent.CustomComboBox();
             this.customFontComboBox_FontName = new jp.co.braravel.CustomComponent.CustomFontComboBox();
@@ -183,7 +184,7 @@ namespace jp.co.braravel.CyriVioDesigner
             this.customLabel4 = new jp.co.braravel.CustomComponent.CustomLabel();
             this.customLabel14 = new jp.co.braravel.CustomComponent.CustomLabel();
             this.customLabel3 = new jp.co.braravel.CustomComponent.CustomLabel();
-            this.userControl_ColorSet_ForeColor = new CyriVioDesigner.UserControl_ColorSet();
+            this.userControl_ColorSet_ForeColor = new CyriVioResultDesigner.UserControl_ColorSet();
             this.customTextBox_RowName = new jp.co.braravel.CustomComponent.CustomTextBox();
             this.customLabel11 = new jp.co.braravel.CustomComponent.CustomLabel();
             this.customLabel13 = new jp.co.braravel.CustomComponent.CustomLabel();
@@ -1201,10 +1202,10 @@ namespace jp.co.braravel.CyriVioDesigner
 			customTextBox_Text.Text = comboBoxField.Text;
 			switch(comboBoxField.ANDOR)
 			{
-				case ICustomPaint.enumANDOR.And:
+				case ICustomPaint.enumANDOR.AND:
 					customComboBox_ANDOR.Text="AND";
 					break;
-				case ICustomPaint.enumANDOR.NO:
+				case ICustomPaint.enumANDOR.OR:
 					customComboBox_ANDOR.Text="OR";
 					break;
 			}
@@ -1213,7 +1214,7 @@ namespace jp.co.braravel.CyriVioDesigner
 				case CyriVio.ComboBoxField.enumValueType.String:
 					customComboBox_ValueType.Text="文字列";
 					break;
-				case CyriVio.ComboBoxField.enumValueType.Int:
+				case CyriVio.ComboBoxField.enumValueType.Num:
 					customComboBox_ValueType.Text="数字";
 					break;
 			}
@@ -1265,21 +1266,21 @@ namespace jp.co.braravel.CyriVioDesigner
 				comboBoxField.Width = int.Parse(customTextBox_SizeX.Text);
 				comboBoxField.Height = int.Parse(customTextBox_SizeY.Text);
 				comboBoxField.Text = customTextBox_Text.Text;
-				// OR maps to enumANDOR.NO in both LoadInputData and SaveInputData, so keep the two
+				// OR maps to enumANDOR.OR in both LoadInputData and SaveInputData, so keep the two
 				// in step. Text matching neither case leaves ANDOR unchanged.
 				switch(customComboBox_ANDOR.Text)
 				{
 					case "AND":
-						comboBoxField.ANDOR=ICustomPaint.enumANDOR.And;
+						comboBoxField.ANDOR=ICustomPaint.enumANDOR.AND;
 						break;
 					case "OR":
-						comboBoxField.ANDOR=ICustomPaint.enumANDOR.NO;
+						comboBoxField.ANDOR=ICustomPaint.enumANDOR.OR;
 						break;
 				}
 				switch(customComboBox_ValueType.Text)
 				{
 					case "数字":
-						comboBoxField.ValueType=CyriVio.ComboBoxField.enumValueType.Int;
+						comboBoxField.ValueType=CyriVio.ComboBoxField.enumValueType.Num;
 						break;
 					case "文字列":
 						comboBoxField.ValueType=CyriVio.ComboBoxField.enumValueType.String;

@@ -1,6 +1,7 @@
 using System;
 using System.Drawing;
 using jp.co.braravel.FormColorSettings;
+using jp.co.braravel.CyriVioResultDesigner;
 
 namespace jp.co.braravel.CyriVioDesigner
 {

@@ -1,7 +1,7 @@
 using System.Windows.Forms;
 
 using jp.co.braravel.CyriVio;
-using jp.co.braravel.CyriVioDBConnect;
+using jp.co.braravel.CyriVioResultDesigner;
 
 namespace jp.co.braravel.CyriVioDesigner
 {

@@ -4,6 +4,7 @@ using System.Collections;
 using System.ComponentModel;
 using System.Windows.Forms;
 using jp.co.braravel.CyriVio;
+using jp.co.braravel.CyriVioResultDesigner;
 using jp.co.braravel.CyriVioDesigner;
 using jp.co.braravel.FormColorSettings;
 
@@ -1117,19 +1118,19 @@ namespace jp.co.braravel.CyriVioDesigner
 			// placeholder text in the combo. The same holds for each switch in this method.
 			switch (textField.ANDOR)
 			{
-				case CyriVio.TextField.enumANDOR.ANDOR_AND:
+				case CyriVio.TextField.enumANDOR.AND:
 					customComboBox_ANDOR.Text = "AND";
 					break;
-				case CyriVio.TextField.enumANDOR.ANDOR_NO:
+				case CyriVio.TextField.enumANDOR.OR:
 					customComboBox_ANDOR.Text = "OR";
 					break;
 			}
 			switch (textField.ValueType)
 			{
-				case CyriVio.TextField.enumValueType.TC_VALUE_FLD:
+				case CyriVio.TextField.enumValueType.String:
 					customComboBox_ValueType.Text = "文字列";
 					break;
-				case CyriVio.TextField.enumValueType.TC_VALUE_NUM:
+				case CyriVio.TextField.enumValueType.Num:
 					customComboBox_ValueType.Text = "数字";
 					break;
 			}
@@ -1159,22 +1160,22 @@ namespace jp.co.braravel.CyriVioDesigner
 			// values below then overwrite what it forced.
 			switch (textField.InputType)
 			{
-				case CyriVio.TextField.enumInputType.IT_STANDARD:
+				case CyriVio.TextField.enumInputType.None:
 					customComboBox_InputType.Text = "指定無し";
 					break;
-				case CyriVio.TextField.enumInputType.IT_NUMBER:
+				case CyriVio.TextField.enumInputType.Number:
 					customComboBox_InputType.Text = "数字";
 					break;
-				case CyriVio.TextField.enumInputType.IT_HALFCODE:
+				case CyriVio.TextField.enumInputType.Alpha:
 					customComboBox_InputType.Text = "英字";
 					break;
-				case CyriVio.TextField.enumInputType.IT_DATE:
+				case CyriVio.TextField.enumInputType.DateOnly:
 					customComboBox_InputType.Text = "日付";
 					break;
-				case CyriVio.TextField.enumInputType.IT_NARROW:
+				case CyriVio.TextField.enumInputType.Hankaku:
 					customComboBox_InputType.Text = "半角文字";
 					break;
-				case CyriVio.TextField.enumInputType.IT_WIDE:
+				case CyriVio.TextField.enumInputType.Zenkaku:
 					customComboBox_InputType.Text = "全角文字";
 					break;
 			}
@@ -1182,19 +1183,19 @@ namespace jp.co.braravel.CyriVioDesigner
 			customTextBox_MaxLength.Text = textField.MaxLength.ToString();
 			switch (textField.IMEMode)
 			{
-				case CyriVio.TextField.enumIMEMode.IM_STANDARD:
+				case CyriVio.TextField.enumIMEMode.NoControl:
 					customComboBox_FEP.Text = "指定無し";
 					break;
-				case CyriVio.TextField.enumIMEMode.IM_OFF:
+				case CyriVio.TextField.enumIMEMode.Disable:
 					customComboBox_FEP.Text = "無効";
 					break;
-				case CyriVio.TextField.enumIMEMode.IM_NARROW:
+				case CyriVio.TextField.enumIMEMode.Off:
 					customComboBox_FEP.Text = "半角";
 					break;
-				case CyriVio.TextField.enumIMEMode.IM_NK:
+				case CyriVio.TextField.enumIMEMode.KatakanaHalf:
 					customComboBox_FEP.Text = "半角ｶﾅ";
 					break;
-				case CyriVio.TextField.enumIMEMode.IM_HIRAGANA:
+				case CyriVio.TextField.enumIMEMode.Hiragana:
 					customComboBox_FEP.Text = "ひらがな";
 					break;
 			}
@@ -1224,19 +1225,19 @@ namespace jp.co.braravel.CyriVioDesigner
 				switch (customComboBox_ANDOR.Text)
 				{
 					case "AND":
-						textField.ANDOR = CyriVio.TextField.enumANDOR.ANDOR_AND;
+						textField.ANDOR = CyriVio.TextField.enumANDOR.AND;
 						break;
 					case "OR":
-						textField.ANDOR = CyriVio.TextField.enumANDOR.ANDOR_NO;
+						textField.ANDOR = CyriVio.TextField.enumANDOR.OR;
 						break;
 				}
 				switch (customComboBox_ValueType.Text)
 				{
 					case "数字":
-						textField.ValueType = CyriVio.TextField.enumValueType.TC_VALUE_NUM;
+						textField.ValueType = CyriVio.TextField.enumValueType.Num;
 						break;
 					case "文字列":
-						textField.ValueType = CyriVio.TextField.enumValueType.TC_VALUE_FLD;
+						textField.ValueType = CyriVio.TextField.enumValueType.String;
 						break;
 				}
 				// This rebuilds the bit set that LoadInputData took apart. The combo index gives
@@ -1259,22 +1260,22 @@ namespace jp.co.braravel.CyriVioDesigner
 				switch (customComboBox_InputType.Text)
 				{
 					case "指定無し":
-						textField.InputType = CyriVio.TextField.enumInputType.IT_STANDARD;
+						textField.InputType = CyriVio.TextField.enumInputType.None;
 						break;
 					case "数字":
-						textField.InputType = CyriVio.TextField.enumInputType.IT_NUMBER;
+						textField.InputType = CyriVio.TextField.enumInputType.Number;
 						break;
 					case "英字":
-						textField.InputType = CyriVio.TextField.enumInputType.IT_HALFCODE;
+						textField.InputType = CyriVio.TextField.enumInputType.Alpha;
 						break;
 					case "日付":
-						textField.InputType = CyriVio.TextField.enumInputType.IT_DATE;
+						textField.InputType = CyriVio.TextField.enumInputType.DateOnly;
 						break;
 					case "半角文字":
-						textField.InputType = CyriVio.TextField.enumInputType.IT_NARROW;
+						textField.InputType = CyriVio.TextField.enumInputType.Hankaku;
 						break;
 					case "全角文字":
-						textField.InputType = CyriVio.TextField.enumInputType.IT_WIDE;
+						textField.InputType = CyriVio.TextField.enumInputType.Zenkaku;
 						break;
 				}
 				textField.InputFormat = customTextBox_InputFormat.Text;
@@ -1282,19 +1283,19 @@ namespace jp.co.braravel.CyriVioDesigner
 				switch (customComboBox_FEP.Text)
 				{
 					case "指定無し":
-						textField.IMEMode = CyriVio.TextField.enumIMEMode.IM_STANDARD;
+						textField.IMEMode = CyriVio.TextField.enumIMEMode.NoControl;
 						break;
 					case "無効":
-						textField.IMEMode = CyriVio.TextField.enumIMEMode.IM_OFF;
+						textField.IMEMode = CyriVio.TextField.enumIMEMode.Disable;
 						break;
 					case "半角":
-						textField.IMEMode = CyriVio.TextField.enumIMEMode.IM_NARROW;
+						textField.IMEMode = CyriVio.TextField.enumIMEMode.Off;
 						break;
 					case "半角ｶﾅ":
-						textField.IMEMode = CyriVio.TextField.enumIMEMode.IM_NK;
+						textField.IMEMode = CyriVio.TextField.enumIMEMode.KatakanaHalf;
 						break;
 					case "ひらがな":
-						textField.IMEMode = CyriVio.TextField.enumIMEMode.IM_HIRAGANA;
+						textField.IMEMode = CyriVio.TextField.enumIMEMode.Hiragana;
 						break;
 				}
 				textField.InputMaxLengthNextFocus = checkBox_MaxLengthFocus.Checked;

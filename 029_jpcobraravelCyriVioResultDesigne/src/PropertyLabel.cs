@@ -3,13 +3,11 @@ using System.Drawing;
 using System.ComponentModel;
 using System.Windows.Forms;
 
-using jp.co.braravel.utility;
 using jp.co.braravel.FormColorSettings;
 using jp.co.braravel.KibanSystemCommon;
 using jp.co.braravel.SSErrorDialog;
-using jp.co.braravel.CyriVioResult;
+using jp.co.braravel.CyriVio;
 using jp.co.braravel.CustomComponent;
-using jp.co.braravel.SSMessageBox;
 
 namespace jp.co.braravel.CyriVioResultDesigner
 {
