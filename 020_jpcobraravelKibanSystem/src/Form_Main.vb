@@ -477,7 +477,7 @@ Partial Public Class Form_Main
         Dim booleanEnabled As Boolean = True
         Dim stringFileName As String
         Dim Connection As String
-        stringFileName = Application.StartupPath & "\\data.dat"
+        stringFileName = Application.StartupPath & "\\data.mdb"
         '指定されたパスのファイルが存在する場合
         If Not File.Exists(stringFileName) Then
 
@@ -485,7 +485,7 @@ Partial Public Class Form_Main
             booleanEnabled = False
         End If
 
-        ' Substring drops the last four characters, so data.dat is checked as data.ldb. An
+        ' Substring drops the last four characters, so data.mdb is checked as data.ldb. An
         ' existing lock file means another session has the database open.
         If booleanEnabled And File.Exists(stringFileName.Substring(0, Len(stringFileName) - 4) + ".ldb") Then
             SSMessageBox.Show("データベースファイルが排他的にロックされているため処理を実行できません。", "", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -1,6 +1,6 @@
 using System;
 using System.Collections;
-using jp.co.gardavel.VBUtil;
+using jp.co.braravel.VBUtil;
 
 
 namespace jp.co.braravel.KibanSystemCommon

@@ -1,5 +1,5 @@
 using System;
-using jp.co.gardavel.VBUtil;
+using jp.co.braravel.VBUtil;
 
 
 namespace jp.co.braravel.KibanSystemCommon

@@ -308,7 +308,7 @@ namespace jp.co.braravel.KibanSystemCommon
 				}
 				// Only the first returned row is copied, so this sort decides which row that is
 				// when several match.
-				selectDataSet = dbamstKengenGroupControl.SelectTable("AAmst権限グループ", selectFields, whereFields, "権限グループCD ASC");
+				selectDataSet = dbamstKengenGroupControl.SelectTable("AAmst権限グループ", selectFields, whereFields, "権限グループID ASC");
 
 				if (selectDataSet.Tables.Count <= 0)
 				{

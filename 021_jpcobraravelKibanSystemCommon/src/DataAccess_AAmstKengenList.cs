@@ -310,7 +310,7 @@ namespace jp.co.braravel.KibanSystemCommon
 				}
 				// This order decides which row is copied when more than one row has the same group
 				// ID.
-				selectDataSet = dbamstKengenListControl.SelectTable("AAmst権限一覧", selectFields, whereFields, "権限グループCD ASC");
+				selectDataSet = dbamstKengenListControl.SelectTable("AAmst権限一覧", selectFields, whereFields, "権限グループID ASC");
 
 				if (selectDataSet.Tables.Count <= 0)
 				{

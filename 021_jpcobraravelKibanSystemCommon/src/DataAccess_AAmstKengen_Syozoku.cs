@@ -432,7 +432,7 @@ namespace jp.co.braravel.KibanSystemCommon
                     DB.Open();
                 }
                 //データベースから該当する値を取得
-                ds = DB.SelectTable("AAmst権限_所属", returnDBFields, whereDBFields, "権限_所属CD ASC");
+                ds = DB.SelectTable("AAmst権限_所属", returnDBFields, whereDBFields, "所属権限ID ASC");
   
                 //該当データ数の取得
                 if (ds.Tables.Count <= 0)

@@ -363,7 +363,7 @@ namespace jp.co.braravel.KibanSystemCommon
 				}
 				// The sort text is passed to SelectTable as given, and only the first row is
 				// copied out, so which row is used when several match depends on this order.
-				selectDataSet = dbamstKengen_TantouControl.SelectTable("AAmst権限_担当", selectFields, whereFields, "権限_担当CD ASC");
+				selectDataSet = dbamstKengen_TantouControl.SelectTable("AAmst権限_担当", selectFields, whereFields, "担当権限ID ASC");
 
 				if (selectDataSet.Tables.Count <= 0)
 				{

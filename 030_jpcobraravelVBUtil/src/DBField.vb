@@ -12,6 +12,12 @@ Public Class DBField
         DataIsBoolean
         DataIsDataTime
         DataIsNull
+        KeyField = DataIsString
+        Number = DataIsNumber
+        FormatString = DataIsString
+        [String] = DataIsString
+        TEXT = DataIsString
+        NONE = DataIsString
     End Enum
 
     Public Enum ListEqualType
@@ -25,7 +31,16 @@ Public Class DBField
         NotEqualNullSign
         LikeSign
         NotLikeSign
+        Start
+        Equal = EqualSign
+        [Like] = LikeSign
+        GREATER_THAN_OR_EQUAL = GreaterThanEqualSign
     End Enum
+
+    ''' <summary>
+    '''  Like（値に % を含めたパターン）
+    ''' </summary>
+    Public Const EQUAL_LIKE As ListEqualType = ListEqualType.LikeSign
     Private m_StringFieldName As String = String.Empty
     Private m_StringFieldValue As String = String.Empty
     Private m_ListEqualTypeValue As ListEqualType = ListEqualType.EqualSign
@@ -57,6 +72,20 @@ Public Class DBField
             m_listDataFormatValue = ListDataFormat.DataIsNumber
             m_ListEqualTypeValue = ListEqualType.EqualSign
         End If
+    End Sub
+
+    ''' <summary>
+    '''  文字列の等号条件のコンストラクタ
+    ''' </summary>
+    Public Sub New(ByVal stringFieldName As String, ByVal stringFieldValue As String)
+        Me.New(stringFieldName, stringFieldValue, ListEqualType.EqualSign, ListDataFormat.DataIsString)
+    End Sub
+
+    ''' <summary>
+    '''  文字列の条件（等号の種類を指定）のコンストラクタ
+    ''' </summary>
+    Public Sub New(ByVal stringFieldName As String, ByVal stringFieldValue As String, ByVal listEqualType As ListEqualType)
+        Me.New(stringFieldName, stringFieldValue, listEqualType, ListDataFormat.DataIsString)
     End Sub
 
     ''' <summary>
@@ -152,6 +181,24 @@ Public Class DBField
             ' フィールド値の文字列を返す
             Return dataValue
 
+        End Get
+    End Property
+
+    ''' <summary>
+    '''  等号の種類
+    ''' </summary>
+    Public ReadOnly Property EqualType() As ListEqualType
+        Get
+            Return m_ListEqualTypeValue
+        End Get
+    End Property
+
+    ''' <summary>
+    '''  データ型
+    ''' </summary>
+    Public ReadOnly Property DataFormat() As ListDataFormat
+        Get
+            Return m_listDataFormatValue
         End Get
     End Property
 

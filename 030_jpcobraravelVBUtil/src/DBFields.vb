@@ -5,6 +5,13 @@
 Public Class DBFields
     Implements System.Collections.IEnumerable
 
+    ''' <summary>
+    '''  フィールドの使い方（値はDBFieldの個数になる）
+    ''' </summary>
+    Public Enum FieldType
+        ONLY_READ = 1
+    End Enum
+
     '''【フィールド】DBFieldクラスの配列
     Private m_DBFieldFields As DBField()
     '''【フィールド】

@@ -58,7 +58,7 @@ Public Class KeyCodeGenerator
             DBFieldsControlDB.AddField(New DBField("法人CD", stringHojinCD, DBField.ListEqualType.EqualSign, DBField.ListDataFormat.DataIsString))
 
             'コード生成情報テーブルのデータセットの取得
-            DataSet_CodeGeneratorControlDB = DBControlKibanDB.SelectTable("AAmstコード生成情報", DBFieldsControlDB, Nothing, "")
+            DataSet_CodeGeneratorControlDB = DBControlKibanDB.SelectTable("AAmstコード生成情報", Nothing, DBFieldsControlDB, "")
 
 
             If DataSet_CodeGeneratorControlDB.Tables(0).Rows.Count > 1 Then
@@ -79,7 +79,7 @@ Public Class KeyCodeGenerator
             DBFieldsDataDB.AddField(New DBField("法人CD", stringHojinCD, DBField.ListEqualType.EqualSign, DBField.ListDataFormat.DataIsString))
 
             'コード生成定義情報テーブルのデータセットの取得　
-            DataSet_CodeGeneratorDataDB = DBControlKibanDB.SelectTable("AAmstコード生成定義情報", DBFieldsDataDB, Nothing, "")
+            DataSet_CodeGeneratorDataDB = DBControlKibanDB.SelectTable("AAmstコード生成定義情報", Nothing, DBFieldsDataDB, "")
 
             If DataSet_CodeGeneratorDataDB.Tables(0).Rows.Count > 1 Then
                 SSMessageBox.Show("コード生成定義情報レコードが重複しています。" & vbCrLf & _
@@ -177,7 +177,7 @@ Public Class KeyCodeGenerator
             DBFieldsControlDB.AddField(New DBField("法人CD", stringHojinCD, DBField.ListEqualType.EqualSign, DBField.ListDataFormat.DataIsString))
 
             'コード生成情報テーブルのデータセットの取得
-            DataSet_CodeGeneratorControlDB = DBControlKibanDB.SelectTable("AAmstコード生成情報", DBFieldsControlDB, Nothing, "")
+            DataSet_CodeGeneratorControlDB = DBControlKibanDB.SelectTable("AAmstコード生成情報", Nothing, DBFieldsControlDB, "")
 
 
             If DataSet_CodeGeneratorControlDB.Tables(0).Rows.Count > 1 Then
@@ -198,7 +198,7 @@ Public Class KeyCodeGenerator
             DBFieldsDataDB.AddField(New DBField("法人CD", stringHojinCD, DBField.ListEqualType.EqualSign, DBField.ListDataFormat.DataIsString))
 
             'コード生成定義情報テーブルのデータセットの取得　
-            DataSet_CodeGeneratorDataDB = DBControlKibanDB.SelectTable("AAmstコード生成定義情報", DBFieldsDataDB, Nothing, "")
+            DataSet_CodeGeneratorDataDB = DBControlKibanDB.SelectTable("AAmstコード生成定義情報", Nothing, DBFieldsDataDB, "")
 
             If DataSet_CodeGeneratorDataDB.Tables(0).Rows.Count > 1 Then
                 SSMessageBox.Show("コード生成定義情報レコードが重複しています。" & vbCrLf & _
@@ -295,7 +295,7 @@ Public Class KeyCodeGenerator
             End Select
 
             ' 通番データ取得
-            DataSet_CodeTuubanKanri = DBControlKibanDB.SelectTable("AAmstコード通番管理", DBFields_CodeTuubanKanri, Nothing, "")
+            DataSet_CodeTuubanKanri = DBControlKibanDB.SelectTable("AAmstコード通番管理", Nothing, DBFields_CodeTuubanKanri, "")
 
             If DataSet_CodeTuubanKanri.Tables(0).Rows.Count = 0 Then
 
@@ -419,7 +419,7 @@ Public Class KeyCodeGenerator
             End Select
 
             ' 通番データ取得
-            DataSet_CodeTuubanKanri = DBControlKibanDB.SelectTable("AAmstコード通番管理", DBFields_CodeTuubanKanri, Nothing, "")
+            DataSet_CodeTuubanKanri = DBControlKibanDB.SelectTable("AAmstコード通番管理", Nothing, DBFields_CodeTuubanKanri, "")
 
             DataRow_CodeTuubanKanri = DataSet_CodeTuubanKanri.Tables(0).Rows(0)
 
