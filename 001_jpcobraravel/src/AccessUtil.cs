@@ -21,11 +21,11 @@ namespace jp.co.braravel
 
             try
             {
-                String stringNewMDBFilePath = stringApplicationPath + "\\" + stringOptimizeDirName + "\\" + stringOptimizeMDBFileName;
+                String stringNewMDBFilePath = Path.Combine(stringApplicationPath, stringOptimizeDirName, stringOptimizeMDBFileName);
 
-                if (!Directory.Exists(stringApplicationPath + "\\" + stringOptimizeDirName))
+                if (!Directory.Exists(Path.Combine(stringApplicationPath, stringOptimizeDirName)))
                 {
-                    Directory.CreateDirectory(stringApplicationPath + "\\" + stringOptimizeDirName);
+                    Directory.CreateDirectory(Path.Combine(stringApplicationPath, stringOptimizeDirName));
                 }
 
                 //不要領域削除
@@ -42,7 +42,7 @@ namespace jp.co.braravel
 
                 //古いファイルを差し替える
 
-                String backfile = stringApplicationPath + "\\" + stringOptimizeDirName + "\\Optimize_" + string.Format("{0:yyyyMMdd_HHmmss}", System.DateTime.Now) + ".mdb";
+                String backfile = Path.Combine(stringApplicationPath, stringOptimizeDirName, "Optimize_" + string.Format("{0:yyyyMMdd_HHmmss}", System.DateTime.Now) + ".mdb");
                 // The original must be moved away first, because MoveTo fails when the target name
                 // is already taken. Backup names resolve only to the second, so two runs in the
                 // same second collide.

@@ -1,7 +1,6 @@
 // Stand-in for the COM class JRO.JetEngine (Jet and Replication Objects), which can't be had here:
 // the database is an SQLite file, so CompactDatabase writes a compacted copy of it with VACUUM INTO.
 using System.Data.Common;
-using System.IO;
 using Mono.Data.Sqlite;
 
 namespace JRO
@@ -24,11 +23,11 @@ namespace JRO
             }
         }
 
-        // The file of a connection string, with Windows separators turned into this system's.
+        // The file named by a connection string.
         private static string DataSource(string stringConnection)
         {
             DbConnectionStringBuilder builder = new DbConnectionStringBuilder { ConnectionString = stringConnection };
-            return ((string)builder["Data Source"]).Replace('\\', Path.DirectorySeparatorChar);
+            return (string)builder["Data Source"];
         }
     }
 }
