@@ -69,6 +69,10 @@ Public Class DBControlTests
         Assert.Equal("ABmst担当", ds.Tables(0).TableName)
         Assert.Equal("管理者", ds.Tables(0).Rows(0)(0))
         Assert.Equal("0001", ds.Tables(0).Rows(0)(1))
+        ' Main.vb selects again after closing the connection.
+        m_db.Close()
+        Assert.Single(m_db.SelectTable("AAmstコンスタント", Nothing, Nothing, "").Tables(0).Rows)
+        Assert.False(m_db.IsConnected)
         ' An empty Like is no filter; Start matches the beginning; ONLY_READ holds one field.
         Dim all As New DBFields(DBFields.FieldType.ONLY_READ)
         all.AddField(New DBField("処理ID", "", DBField.ListEqualType.Like, DBField.ListDataFormat.KeyField))
