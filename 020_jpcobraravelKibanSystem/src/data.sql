@@ -53,10 +53,11 @@ INSERT INTO AAmst業務メニュー VALUES ('40010003', 'SAFM903', '2', '初期�
 INSERT INTO AAmst処理 VALUES ('SAFM903', '初期設定');
 INSERT INTO AAmst処理権限 VALUES ('SAFM903', '11', '', '0', '1', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0');
 INSERT INTO AAmst業務メニュー VALUES ('40020000', '', '1', 'けんさくくん', '0', '', '', '');
-INSERT INTO AAmst業務メニュー VALUES ('40020001', 'ZBFM001', '2', '検索', '1', '', '', '');
+-- The groups of the search screens the designer (028) saves: ZBFM001 rows from 40130001, ZBFM002 rows from 40140001.
+INSERT INTO AAmst業務メニュー VALUES ('40130000', '', '1', '検索', '0', '', '', '');
 INSERT INTO AAmst処理 VALUES ('ZBFM001', '検索');
 INSERT INTO AAmst処理権限 VALUES ('ZBFM001', '11', '', '0', '1', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0');
-INSERT INTO AAmst業務メニュー VALUES ('40020002', 'ZBFM002', '2', '検索フォーム編集', '1', '', '', '');
+INSERT INTO AAmst業務メニュー VALUES ('40140000', '', '1', '検索フォーム編集', '0', '', '', '');
 INSERT INTO AAmst処理 VALUES ('ZBFM002', '検索フォーム編集');
 INSERT INTO AAmst処理権限 VALUES ('ZBFM002', '11', '', '0', '1', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0');
 INSERT INTO AAmst業務メニュー VALUES ('40020003', 'ZBFM003', '2', '検索フォーム新規作成', '1', '', '', '');
