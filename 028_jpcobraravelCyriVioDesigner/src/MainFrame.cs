@@ -816,6 +816,7 @@ namespace jp.co.braravel.CyriVioDesigner
 
 			this.addRowInfoToCheckBoxFieldMenuItem.Index = 2;
 			this.addRowInfoToCheckBoxFieldMenuItem.Text = "チェックボックスを追加";
+			this.addRowInfoToCheckBoxFieldMenuItem.Click += new System.EventHandler(this.addRowInfoToCheckBoxFieldMenuItem_Click);
 
 			this.printPreviewDialog.AutoScrollMargin = new System.Drawing.Size(0, 0);
 			this.printPreviewDialog.AutoScrollMinSize = new System.Drawing.Size(0, 0);
