@@ -400,14 +400,13 @@ Public Class CustomComboBox
             ' This runs on every message, not only paints, so BackColor and ForeColor set directly
             ' are replaced by the next message. Use ReadOnlyBackColor/ReadOnlyForeColor and
             ' NonReadOnlyBackColor/NonReadOnlyForeColor instead.
-            ' An empty colour is skipped: on Mono setting it again repaints, and the repaint comes
-            ' back here without end.
             If Me.ReadOnly Then
                 Me.BackColor = Me.ReadOnlyBackColor
                 Me.ForeColor = Me.ReadOnlyForeColor
-            ElseIf Not m_colorWorkBackColor.IsEmpty Then
-                Me.BackColor = m_colorWorkBackColor
-                Me.ForeColor = m_colorWorkForeColor
+            Else
+                ' Empty (the default colour) set again would repaint without end on Mono.
+                If Not m_colorWorkBackColor.IsEmpty Then Me.BackColor = m_colorWorkBackColor
+                If Not m_colorWorkForeColor.IsEmpty Then Me.ForeColor = m_colorWorkForeColor
             End If
             ' WM_PAINT is the standard Windows paint message.
             If m.Msg = WM_PAINT Then
