@@ -7,7 +7,7 @@ namespace jp.co.braravel.SSXMLCommon
     /// <summary>
     /// 接続定義: a connection definition file (.TCD/.KCD, the XML of Dataset_ConnectInfo) with
     /// its named SQL, and the connection it describes. 接続種別 CSV (the file read by SplitCSV),
-    /// ODBC (a DSN), ORACLE, MDB (the data file opened as SQLite, the Access replacement).
+    /// ODBC (a DSN), ORACLE (stubs/OracleConnection.cs here), MDB (the data file opened as SQLite, the Access replacement).
     /// </summary>
     public class DBConnectDefine : IDisposable
     {
@@ -144,8 +144,6 @@ namespace jp.co.braravel.SSXMLCommon
             DbDataAdapter adapter;
             if (m_connection is System.Data.Odbc.OdbcConnection)
                 adapter = new System.Data.Odbc.OdbcDataAdapter(stringSQL, (System.Data.Odbc.OdbcConnection)m_connection);
-            else if (m_connection is System.Data.OracleClient.OracleConnection)
-                adapter = new System.Data.OracleClient.OracleDataAdapter(stringSQL, (System.Data.OracleClient.OracleConnection)m_connection);
             else
                 adapter = new Mono.Data.Sqlite.SqliteDataAdapter(stringSQL, (Mono.Data.Sqlite.SqliteConnection)m_connection);
             DataSet dataset = new DataSet();
