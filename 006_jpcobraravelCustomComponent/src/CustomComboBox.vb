@@ -404,8 +404,9 @@ Public Class CustomComboBox
                 Me.BackColor = Me.ReadOnlyBackColor
                 Me.ForeColor = Me.ReadOnlyForeColor
             Else
-                Me.BackColor = m_colorWorkBackColor
-                Me.ForeColor = m_colorWorkForeColor
+                ' Empty (the default colour) set again would repaint without end on Mono.
+                If Not m_colorWorkBackColor.IsEmpty Then Me.BackColor = m_colorWorkBackColor
+                If Not m_colorWorkForeColor.IsEmpty Then Me.ForeColor = m_colorWorkForeColor
             End If
             ' WM_PAINT is the standard Windows paint message.
             If m.Msg = WM_PAINT Then
