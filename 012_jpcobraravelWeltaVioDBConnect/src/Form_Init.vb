@@ -55,6 +55,206 @@ Partial Public Class Form_New
         End If
     End Sub
 
+    Private Sub CustomButton_CSVFileSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomButton_CSVFileSearch.Click
+        If Me.RadioButton_CSV.Checked = True Then
+            If Me.OpenFileDialog_CSV.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Me.CustomTextBox_CSVFilePath.Text = Me.OpenFileDialog_CSV.FileName
+            End If
+        End If
+    End Sub
+
+    Private Sub CustomButton_MDBDataFileSearch_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomButton_MDBDataFileSearch.Click
+        If Me.RadioButton_MDB.Checked = True Then
+            If Me.OpenFileDialog_MDB.ShowDialog = Windows.Forms.DialogResult.OK Then
+                Me.CustomTextBox_MDBDataFilePath.Text = Me.OpenFileDialog_MDB.FileName
+            End If
+        End If
+    End Sub
+
+    Private Sub DataGrid_MDBList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid_MDBList.Click
+        Try
+            Dim bindingManager As BindingManagerBase = DataGrid_MDBList.BindingContext(DataGrid_MDBList.DataSource, DataGrid_MDBList.DataMember)
+            Dim r As DataRow = CType(bindingManager.Current, DataRowView).Row
+            Me.CustomTextBox_MDBDataFilePath.Text = r.Item(0).ToString
+            Me.CustomTextBox_MDBUserID.Text = r.Item(1).ToString
+            Me.CustomTextBox_MDBPassword.Text = r.Item(2).ToString
+            Me.CustomTextBox_MDBWorkGroupFilePath.Text = r.Item(3).ToString
+        Catch ex As Exception
+            Dim clas As New VBUtil.OutputError(ex, "")
+        End Try
+    End Sub
+
+    Private Sub DataGrid_ODBCList_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGrid_ODBCList.Click
+        Try
+            Dim bindingManager As BindingManagerBase = DataGrid_ODBCList.BindingContext(DataGrid_ODBCList.DataSource, DataGrid_ODBCList.DataMember)
+            Dim r As DataRow = CType(bindingManager.Current, DataRowView).Row
+            Me.CustomComboBox_ODBCDSNName.Text = r.Item(0).ToString
+            Me.CustomTextBox_ODBCUserID.Text = r.Item(1).ToString
+            Me.CustomTextBox_ODBCPassword.Text = r.Item(2).ToString
+        Catch ex As Exception
+            Dim clas As New VBUtil.OutputError(ex, "")
+        End Try
+    End Sub
+
+    Private Sub Form_New_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Me.CustomComboBox_ODBCDSNName.Items.AddRange(ODBCUTIL.DSN.EnumDSNs(ODBCUTIL.DSN.enumDSNTypes.dsn_User).ToArray)
+        Me.CustomComboBox_ODBCDSNName.Items.AddRange(ODBCUTIL.DSN.EnumDSNs(ODBCUTIL.DSN.enumDSNTypes.dsn_System).ToArray)
+        If IO.File.Exists(Dataset_ConnectSaveList.FilePath) Then
+            Me.Dataset_ConnectSaveList1.ReadXml(Dataset_ConnectSaveList.FilePath)
+        End If
+        ' The chosen type's panel takes the place of Panel_Property.
+        Me.ClientSize = New Drawing.Size(Me.Panel_Def.Right + 16, Me.Panel_Property.Bottom + 8 + Me.Panel_Button.Height)
+        Select Case DBConnectDefine.ConnectType
+            Case "ODBC"
+                Me.RadioButton_ODBC.Checked = True
+            Case "ORACLE"
+                Me.RadioButton_Oracle.Checked = True
+            Case "MDB"
+                Me.RadioButton_MDB.Checked = True
+            Case Else
+                Me.RadioButton_CSV.Checked = True
+        End Select
+        RadioButton_CheckedChanged(Me, EventArgs.Empty)
+    End Sub
+
+    Private Sub RadioButton_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles RadioButton_CSV.CheckedChanged, RadioButton_ODBC.CheckedChanged, RadioButton_Oracle.CheckedChanged, RadioButton_MDB.CheckedChanged, RadioButton_DataSet.CheckedChanged
+        Dim radios As RadioButton() = {RadioButton_CSV, RadioButton_ODBC, RadioButton_Oracle, RadioButton_MDB, RadioButton_DataSet}
+        Dim panels As Panel() = {Panel_CSV, Panel_ODBC, Panel_ORACLE, Panel_MDB, Panel_DATASET}
+        For index As Integer = 0 To radios.Length - 1
+            panels(index).Location = Me.Panel_Property.Location
+            panels(index).Visible = radios(index).Checked
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The one dialog; Dispose clears it, so the next call builds a fresh one.
+    ''' </summary>
+    Public Shared Function GetInstance() As Form_New
+        If instance Is Nothing Then
+            instance = New Form_New
+        End If
+        Return instance
+    End Function
+
+    ''' <summary>
+    ''' 接続定義フォルダ: DATA\ちょうひょうくん\接続定義\ (.TCD) or DATA\けんさくくん\接続定義\ (.KCD)
+    ''' </summary>
+    Public Shared Function GetDefineFilePath(ByVal editType As enumEditType, ByVal stringConnectName As String) As String
+        If editType = enumEditType.KensakuKun Then
+            Return Application.StartupPath & "\DATA\けんさくくん\接続定義\" & stringConnectName & ".KCD"
+        End If
+        Return Application.StartupPath & "\DATA\ちょうひょうくん\接続定義\" & stringConnectName & ".TCD"
+    End Function
+
+    ''' <summary>
+    ''' 編集: loads a saved definition (its named SQL is kept when saved again).
+    ''' </summary>
+    Public Sub OpenDefine(ByVal stringConnectName As String)
+        DBConnectDefine = New SSXMLCommon.DBConnectDefine(GetDefineFilePath(EditType, stringConnectName))
+        Me.CustomTextBox_ConnectName.Text = DBConnectDefine.ConnectName
+        Select Case DBConnectDefine.ConnectType
+            Case "CSV"
+                Me.CustomTextBox_CSVFilePath.Text = DBConnectDefine.DataSource
+            Case "ODBC"
+                Me.CustomComboBox_ODBCDSNName.Text = DBConnectDefine.DataSource
+                Me.CustomTextBox_ODBCUserID.Text = DBConnectDefine.UserID
+                Me.CustomTextBox_ODBCPassword.Text = DBConnectDefine.Password
+            Case "ORACLE"
+                Me.CustomTextBox_OracleDatasouceName.Text = DBConnectDefine.DataSource
+                Me.CustomTextBox_OracleUserID.Text = DBConnectDefine.UserID
+                Me.CustomTextBox_OraclePassword.Text = DBConnectDefine.Password
+            Case "MDB"
+                Me.CustomTextBox_MDBDataFilePath.Text = DBConnectDefine.DataSource
+                Me.CustomTextBox_MDBUserID.Text = DBConnectDefine.UserID
+                Me.CustomTextBox_MDBPassword.Text = DBConnectDefine.Password
+                Me.CustomTextBox_MDBWorkGroupFilePath.Text = DBConnectDefine.WorkGroupFilePath
+        End Select
+    End Sub
+
+    ''' <summary>
+    ''' Copies the chosen type's boxes into the definition.
+    ''' </summary>
+    Private Sub SetDefine(ByVal define As SSXMLCommon.DBConnectDefine)
+        define.ConnectName = Me.CustomTextBox_ConnectName.Text
+        define.UserID = ""
+        define.Password = ""
+        define.WorkGroupFilePath = ""
+        If Me.RadioButton_ODBC.Checked Then
+            define.ConnectType = "ODBC"
+            define.DataSource = Me.CustomComboBox_ODBCDSNName.Text
+            define.UserID = Me.CustomTextBox_ODBCUserID.Text
+            define.Password = Me.CustomTextBox_ODBCPassword.Text
+        ElseIf Me.RadioButton_Oracle.Checked Then
+            define.ConnectType = "ORACLE"
+            define.DataSource = Me.CustomTextBox_OracleDatasouceName.Text
+            define.UserID = Me.CustomTextBox_OracleUserID.Text
+            define.Password = Me.CustomTextBox_OraclePassword.Text
+        ElseIf Me.RadioButton_MDB.Checked Then
+            define.ConnectType = "MDB"
+            define.DataSource = Me.CustomTextBox_MDBDataFilePath.Text
+            define.UserID = Me.CustomTextBox_MDBUserID.Text
+            define.Password = Me.CustomTextBox_MDBPassword.Text
+            define.WorkGroupFilePath = Me.CustomTextBox_MDBWorkGroupFilePath.Text
+        Else
+            define.ConnectType = "CSV"
+            define.DataSource = Me.CustomTextBox_CSVFilePath.Text
+        End If
+    End Sub
+
+    Private Sub CustomButton_ConnectTest_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomButton_ConnectTest.Click
+        Dim define As New SSXMLCommon.DBConnectDefine
+        SetDefine(define)
+        If define.Open() Then
+            SSMessageBox.Show("接続に成功しました。", "接続テスト", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            SSMessageBox.Show("接続に失敗しました。", "接続テスト", MessageBoxButtons.OK, MessageBoxIcon.Error)
+        End If
+        define.Dispose()
+    End Sub
+
+    Private Sub CustomButton_OK_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomButton_OK.Click
+        If Me.CustomTextBox_ConnectName.Text.Trim.Length = 0 Then
+            SSMessageBox.Show("接続定義名が入力されていません。", "接続定義名未入力", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Return
+        End If
+        Try
+            SetDefine(DBConnectDefine)
+            Dim stringFilePath As String = GetDefineFilePath(EditType, DBConnectDefine.ConnectName)
+            IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(stringFilePath))
+            DBConnectDefine.Save(stringFilePath)
+
+            ' 設定を保存する: the entry joins the saved list of its type once.
+            If Me.RadioButton_MDB.Checked And Me.CheckBox_MDBListAdd.Checked Then
+                AddSaveList(Dataset_ConnectSaveList1.MDB, DBConnectDefine.DataSource, DBConnectDefine.UserID, DBConnectDefine.Password, DBConnectDefine.WorkGroupFilePath)
+            ElseIf Me.RadioButton_Oracle.Checked And Me.CheckBox_OracleListAdd.Checked Then
+                AddSaveList(Dataset_ConnectSaveList1.ORACLE, DBConnectDefine.DataSource, DBConnectDefine.UserID, DBConnectDefine.Password)
+            ElseIf Me.RadioButton_ODBC.Checked And Me.CheckBox_ODBCListAdd.Checked Then
+                AddSaveList(Dataset_ConnectSaveList1.ODBC, DBConnectDefine.DataSource, DBConnectDefine.UserID, DBConnectDefine.Password)
+            End If
+
+            Me.DialogResult = Windows.Forms.DialogResult.OK
+            Me.Close()
+        Catch ex As Exception
+            Dim ErrorDialog As New SSErrorDialog.Form_ErrorCodeDialog("ZCFM004-00001", Me.Icon, ex)
+            ErrorDialog.ShowDialog()
+        End Try
+    End Sub
+
+    Private Sub AddSaveList(ByVal table As DataTable, ByVal ParamArray values As Object())
+        For Each row As DataRow In table.Rows
+            If row.Item(0).ToString = values(0).ToString And row.Item(1).ToString = values(1).ToString Then
+                table.Rows.Remove(row)
+                Exit For
+            End If
+        Next
+        table.Rows.Add(values)
+        Dataset_ConnectSaveList1.WriteXml(Dataset_ConnectSaveList.FilePath)
+    End Sub
+
+    Private Sub CustomButton_Cancel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles CustomButton_Cancel.Click
+        Me.Close()
+    End Sub
+
 #End Region
 
 End Class
