@@ -26,8 +26,16 @@ namespace jp.co.braravel.SSXMLCommon
         /// <param name="stringFilePath">接続定義ファイルパス</param>
         public DBConnectDefine(string stringFilePath)
         {
-            m_dataset_ConnectInfo.ReadXml(stringFilePath);
-            m_stringFilePath = stringFilePath;
+            try
+            {
+                m_dataset_ConnectInfo.ReadXml(stringFilePath);
+                m_stringFilePath = stringFilePath;
+            }
+            catch (System.Exception ex)
+            {
+                // Logged like SSReportsInfo; Open then returns false.
+                new jp.co.braravel.VBUtil.OutputError(ex, ex.ToString());
+            }
         }
 
         #region プロパティ
@@ -131,6 +139,7 @@ namespace jp.co.braravel.SSXMLCommon
             }
             catch (System.Exception ex)
             {
+                new jp.co.braravel.VBUtil.OutputError(ex, ex.ToString());
                 Close();
                 return false;
             }
