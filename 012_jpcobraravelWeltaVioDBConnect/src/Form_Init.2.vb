@@ -42,13 +42,16 @@ Public Class Form_Init
         Me.CustomButton_Edit = New CustomButton
         Me.CustomButton_Delete = New CustomButton
         Me.CustomButton_Close = New CustomButton
+        Me.RadioButton_TyouhyouKun.Name = "RadioButton_TyouhyouKun"
         Me.RadioButton_TyouhyouKun.Location = New System.Drawing.Point(16, 12)
         Me.RadioButton_TyouhyouKun.Size = New System.Drawing.Size(140, 24)
         Me.RadioButton_TyouhyouKun.Text = "ちょうひょうくん"
         Me.RadioButton_TyouhyouKun.Checked = True
+        Me.RadioButton_KensakuKun.Name = "RadioButton_KensakuKun"
         Me.RadioButton_KensakuKun.Location = New System.Drawing.Point(164, 12)
         Me.RadioButton_KensakuKun.Size = New System.Drawing.Size(140, 24)
         Me.RadioButton_KensakuKun.Text = "けんさくくん"
+        Me.ListBox_ConnectList.Name = "ListBox_ConnectList"
         Me.ListBox_ConnectList.Location = New System.Drawing.Point(16, 44)
         Me.ListBox_ConnectList.Size = New System.Drawing.Size(288, 244)
         Dim buttons As CustomButton() = {CustomButton_New, CustomButton_Edit, CustomButton_Delete, CustomButton_Close}

@@ -98,6 +98,15 @@ Public Class WeltaVioDBConnectTests
             Assert.True(mdb.Open())
             Assert.Equal("りんご", mdb.RunSQLName("売上一覧").Tables(0).Rows(0)("商品名"))
             mdb.Dispose()
+
+            ' The plug-in's start screen lists them; けんさくくん (.KCD) has none.
+            Dim init As Form_Init = Form_Init.GetInstance
+            init.Show()
+            Dim list As ListBox = CType(init.Controls.Find("ListBox_ConnectList", True)(0), ListBox)
+            Assert.Equal({"CSV定義", "MDB定義", "ODBC定義"}, list.Items.Cast(Of String).OrderBy(Function(n) n))
+            CType(init.Controls.Find("RadioButton_KensakuKun", True)(0), RadioButton).Checked = True
+            Assert.Equal(0, list.Items.Count)
+            init.Close()
         Finally
             CleanUp()
         End Try
