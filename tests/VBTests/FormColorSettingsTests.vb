@@ -2,6 +2,8 @@ Imports System.IO
 Imports jp.co.braravel.CustomComponent
 Imports jp.co.braravel.FormColorSettings
 
+' In the DataBase collection: its lock keeps the C# designer test, which also uses StartupPath\COLORSETTING, from running meanwhile.
+<Collection("DataBase")>
 Public Class FormColorSettingsTests
     <Fact>
     Public Sub DefaultSchemeColoursControlsByKind()

@@ -1,0 +1,166 @@
+using System;
+using System.Collections.Generic;
+using System.Drawing;
+using System.IO;
+using System.Reflection;
+using System.Windows.Forms;
+using jp.co.braravel;
+using jp.co.braravel.CyriVio;
+using jp.co.braravel.CyriVioDesigner;
+using Mono.Data.Sqlite;
+using Xunit;
+
+// The designer behind the licence check: MainFrame is built directly. StartupPath gets SSKEY.DAT,
+// data.mdb (from the shipped data.sql), COLORSETTING\Default.XML and DATA\けんさくくん\検索フォーム定義,
+// all removed after.
+public class CyriVioDesignerTests : IDisposable
+{
+    readonly string keyPath = Application.StartupPath + @"\SSKEY.DAT";
+    readonly byte[] savedKey;
+    readonly string dbPath = Path.Combine(Application.StartupPath, "data.mdb");
+    readonly string formDir = Application.StartupPath + @"\DATA\けんさくくん\検索フォーム定義";
+    // The VB database and colour tests take the same lock, so the two runs don't share these files at once.
+    readonly SqliteConnection dbLock = new SqliteConnection("Data Source=" + Path.Combine(Path.GetTempPath(), "kiban-dbtest.lock") + ";Default Timeout=600");
+
+    public CyriVioDesignerTests()
+    {
+        dbLock.Open();
+        Execute(dbLock, "BEGIN EXCLUSIVE");
+        savedKey = File.Exists(keyPath) ? File.ReadAllBytes(keyPath) : null;
+        byte[] key = new byte[17];
+        for (int i = 0; i < 16; i += 2) key[i] = (byte)(i == 0 ? 195 : 197);
+        for (int i = 1; i < 16; i += 2) key[i] = (byte)('1' + i / 2);
+        File.WriteAllBytes(keyPath, key);
+        File.Delete(dbPath);
+        using (SqliteConnection db = new SqliteConnection("Data Source=" + dbPath))
+        {
+            db.Open();
+            Execute(db, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data.sql")));
+        }
+        Directory.CreateDirectory(formDir);
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "COLORSETTING"));
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "COLORSETTING", "Default.XML"), Path.Combine(Application.StartupPath, "COLORSETTING", "Default.XML"), true);
+    }
+
+    public void Dispose()
+    {
+        jp.co.braravel.VBUtil.DBControl.GetInstance().Close();
+        File.Delete(dbPath);
+        if (savedKey != null) File.WriteAllBytes(keyPath, savedKey); else File.Delete(keyPath);
+        Directory.Delete(Application.StartupPath + @"\DATA", true);
+        Directory.Delete(Path.Combine(Application.StartupPath, "COLORSETTING"), true);
+        dbLock.Close();
+    }
+
+    static void Execute(SqliteConnection connection, string sql)
+    {
+        using (SqliteCommand command = connection.CreateCommand())
+        {
+            command.CommandText = sql;
+            command.ExecuteNonQuery();
+        }
+    }
+
+    static object Call(object target, string name, params object[] args)
+    {
+        return target.GetType().GetMethod(name, BindingFlags.Instance | BindingFlags.NonPublic | BindingFlags.Public).Invoke(target, args);
+    }
+
+    static T Field<T>(object target, string name)
+    {
+        return (T)target.GetType().GetField(name, BindingFlags.Instance | BindingFlags.NonPublic).GetValue(target);
+    }
+
+    static void Mouse(DesignPane pane, string what, int x, int y)
+    {
+        Call(pane, what, new MouseEventArgs(MouseButtons.Left, 1, x, y, 0));
+    }
+
+    List<string> MenuRows(string name)
+    {
+        List<string> rows = new List<string>();
+        using (SqliteConnection db = new SqliteConnection("Data Source=" + dbPath))
+        {
+            db.Open();
+            SqliteCommand command = db.CreateCommand();
+            command.CommandText = "SELECT メニュー番号 || ' ' || 処理ID FROM AAmst業務メニュー WHERE メニュー名称 = ? ORDER BY メニュー番号";
+            command.Parameters.Add(new SqliteParameter { Value = name });
+            using (SqliteDataReader reader = command.ExecuteReader())
+                while (reader.Read()) rows.Add(reader.GetString(0));
+        }
+        return rows;
+    }
+
+    // Answers every SSMessageBox that the action opens with OK.
+    static void AnsweringOK(Action action)
+    {
+        using (Timer closer = new Timer { Interval = 200 })
+        {
+            closer.Tick += delegate
+            {
+                foreach (Form f in Application.OpenForms)
+                    if (f is SSMessageBox) { f.DialogResult = DialogResult.OK; break; }
+            };
+            closer.Start();
+            action();
+        }
+    }
+
+    [Fact]
+    public void SearchScreenDrawnSavedReopenedAndDeleted()
+    {
+        MainFrame frame = new MainFrame();
+        int remakes = 0;
+        frame.OnMenuReMake += delegate { remakes++; };
+        frame.Show();
+        frame.NewDoc();
+        DesignPane pane = Field<DesignPane>(frame, "designPane");
+
+        // Each tool draws its object on the pane.
+        DesignPane.DesignToolType[] tools = { DesignPane.DesignToolType.Label, DesignPane.DesignToolType.TextField,
+            DesignPane.DesignToolType.ComboBoxField, DesignPane.DesignToolType.CheckBoxField, DesignPane.DesignToolType.Rectangle };
+        for (int i = 0; i < tools.Length; i++)
+        {
+            pane.ActiveTool = tools[i];
+            Mouse(pane, "OnMouseDown", 8, 8 + i * 40);
+            Mouse(pane, "OnMouseMove", 128, 32 + i * 40);
+            Mouse(pane, "OnMouseUp", 128, 32 + i * 40);
+        }
+        pane.ActiveTool = DesignPane.DesignToolType.Pointer;
+        PelveVan doc = Field<PelveVan>(frame, "mPelveVanDocument");
+        Assert.Equal(new[] { "LabelField", "TextField", "ComboBoxField", "CheckBoxField", "Rect" },
+            Array.ConvertAll(doc.StaticObjects, o => o.GetType().Name));
+        Assert.Equal(new Rectangle(8, 48, 120, 24), doc.StaticObjects[1].GetRegion());
+
+        // The last drawn object is selected: the right arrow moves it one pixel (a new form has no grid).
+        Call(pane, "OnKeyUp", new KeyEventArgs(Keys.Right));
+        Assert.Equal(9, doc.StaticObjects[4].X);
+
+        // Saving needs a setting name; it writes the .KFD and one menu row for the viewer (ZBFM001)
+        // and one for the designer (ZBFM002), then asks the host to remake its menu.
+        doc.SettingName = "顧客検索";
+        doc.DataTable = "顧客";
+        ((TextField)doc.StaticObjects[1]).ColumnName = "CODE";
+        Assert.True((bool)Call(frame, "saveMenu"));
+        string file = formDir + @"\顧客検索.KFD";
+        Assert.True(File.Exists(file));
+        Assert.Equal(new[] { "40130001 ZBFM001", "40140001 ZBFM002" }, MenuRows("顧客検索"));
+        Assert.Equal(1, remakes);
+        frame.Dispose();
+
+        // Reopened, the document holds the same objects.
+        MainFrame reopened = new MainFrame();
+        reopened.Show();
+        Assert.True(reopened.Open(file));
+        PelveVan loaded = Field<PelveVan>(reopened, "mPelveVanDocument");
+        Assert.Equal("顧客", loaded.DataTable);
+        Assert.Equal(Array.ConvertAll(doc.StaticObjects, o => o.GetType().Name + o.GetRegion()),
+            Array.ConvertAll(loaded.StaticObjects, o => o.GetType().Name + o.GetRegion()));
+        Assert.Equal("CODE", loaded.StaticObjects[1].ColumnName);
+
+        // 検索定義削除 removes the menu rows and the file.
+        AnsweringOK(() => Call(reopened, "menuItem9_Click_1", null, EventArgs.Empty));
+        Assert.False(File.Exists(file));
+        Assert.Empty(MenuRows("顧客検索"));
+    }
+}
