@@ -10,33 +10,23 @@ using jp.co.braravel.CyriVioDesigner;
 using Mono.Data.Sqlite;
 using Xunit;
 
-// The designer behind the licence check: MainFrame is built directly. StartupPath gets SSKEY.DAT,
-// data.mdb (from the shipped data.sql), COLORSETTING\Default.XML and DATA\けんさくくん\検索フォーム定義,
-// all removed after.
+// The designer behind the licence check: MainFrame is built directly. StartupPath gets data.mdb (the
+// DataBase collection's), SSKEY.DAT, COLORSETTING\Default.XML and DATA\けんさくくん\検索フォーム定義, all removed after.
+[Collection("DataBase")]
 public class CyriVioDesignerTests : IDisposable
 {
     readonly string keyPath = Application.StartupPath + @"\SSKEY.DAT";
     readonly byte[] savedKey;
     readonly string dbPath = Path.Combine(Application.StartupPath, "data.mdb");
     readonly string formDir = Application.StartupPath + @"\DATA\けんさくくん\検索フォーム定義";
-    // The VB database and colour tests take the same lock, so the two runs don't share these files at once.
-    readonly SqliteConnection dbLock = new SqliteConnection("Data Source=" + Path.Combine(Path.GetTempPath(), "kiban-dbtest.lock") + ";Default Timeout=600");
 
     public CyriVioDesignerTests()
     {
-        dbLock.Open();
-        Execute(dbLock, "BEGIN EXCLUSIVE");
         savedKey = File.Exists(keyPath) ? File.ReadAllBytes(keyPath) : null;
         byte[] key = new byte[17];
         for (int i = 0; i < 16; i += 2) key[i] = (byte)(i == 0 ? 195 : 197);
         for (int i = 1; i < 16; i += 2) key[i] = (byte)('1' + i / 2);
         File.WriteAllBytes(keyPath, key);
-        File.Delete(dbPath);
-        using (SqliteConnection db = new SqliteConnection("Data Source=" + dbPath))
-        {
-            db.Open();
-            Execute(db, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data.sql")));
-        }
         Directory.CreateDirectory(formDir);
         Directory.CreateDirectory(Path.Combine(Application.StartupPath, "COLORSETTING"));
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "COLORSETTING", "Default.XML"), Path.Combine(Application.StartupPath, "COLORSETTING", "Default.XML"), true);
@@ -44,21 +34,10 @@ public class CyriVioDesignerTests : IDisposable
 
     public void Dispose()
     {
-        jp.co.braravel.VBUtil.DBControl.GetInstance().Close();
-        File.Delete(dbPath);
         if (savedKey != null) File.WriteAllBytes(keyPath, savedKey); else File.Delete(keyPath);
-        Directory.Delete(Application.StartupPath + @"\DATA", true);
+        // Only this folder: the VB tests may be using other DATA folders at the same time.
+        Directory.Delete(formDir, true);
         Directory.Delete(Path.Combine(Application.StartupPath, "COLORSETTING"), true);
-        dbLock.Close();
-    }
-
-    static void Execute(SqliteConnection connection, string sql)
-    {
-        using (SqliteCommand command = connection.CreateCommand())
-        {
-            command.CommandText = sql;
-            command.ExecuteNonQuery();
-        }
     }
 
     static object Call(object target, string name, params object[] args)
