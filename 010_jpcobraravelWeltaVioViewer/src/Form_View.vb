@@ -323,7 +323,7 @@ Public Class Form_View
 
             ' Pages go beside the chosen name with a counter, e.g. C:\out\rep.jpg gives
             ' C:\out\rep_1.jpg, C:\out\rep_2.jpg. The chosen path itself is never written.
-            pictureBoxDest.Image.Save(stringDirectory + "\" + stringFileNameWithoutExt + _
+            pictureBoxDest.Image.Save(stringDirectory + System.IO.Path.DirectorySeparatorChar + stringFileNameWithoutExt + _
                     "_" + counter.ToString + stringFileNameExt, saveFormat)
             counter = counter + 1
 

@@ -3,7 +3,7 @@ System.ComponentModel.LicenseProvider(GetType(jp.co.braravel.SSLicenseProvider.S
 Public Class PluginWeltaVioViewer
     Implements Plugin.IPlugin
 
-    Public Event OnPluginRaiseEvent As Plugin.PluginRaiseEventHandler
+    Public Event OnPluginRaiseEvent As Plugin.PluginRaiseEventHandler Implements Plugin.IPlugin.OnPluginRaiseEvent
 
     Private _host As Plugin.IPluginHost  'プラグインがアクセスするアプリケーションのホストください。プラグイン登録を行った段階で UI 等を設定します
 
@@ -80,7 +80,7 @@ Public Class PluginWeltaVioViewer
         Run("")
     End Sub
 
-    Public Overloads Sub Run(ByVal stringTemp As String)
+    Public Overloads Sub Run(ByVal stringTemp As String) Implements Plugin.IPlugin.Run
         ' Host must be set first, or this throws. Every child window of the host is closed,
         ' including an earlier viewer. MdiChildren returns an array, so closing children inside
         ' the loop does not disturb it.
