@@ -948,30 +948,30 @@ Partial Public Class Form_Main
                 Select Case plugin.ClassLabel
 
 
-                    Case "m_plugincyriVioViewer"
+                    Case "PluginCyriVioViewer"
                         booleanKcd = True
                         booleanKfd = True
                         booleanKrd = True
 
-                    Case "m_plugincyriVioDesignerEdit"
+                    Case "PluginCyriVioDesignerEdit"
                         booleanKcd = True
                         booleanKfd = True
                         booleanKrd = True
 
-                    Case "m_plugincyriVioDBConectInit"
+                    Case "PluginCyriVioDBConectInit"
                         booleanKcd = True
 
-                    Case "m_pluginweltaVioViewer"
+                    Case "PluginWeltaVioViewer"
                         booleanTcd = True
                         booleanTrd = True
                         booleanReport = True
 
-                    Case "m_pluginweltaVioDesignerEdit"
+                    Case "PluginWeltaVioDesignerEdit"
                         booleanTcd = True
                         booleanTrd = True
                         booleanReport = True
 
-                    Case "m_pluginweltaVioDBConectInit"
+                    Case "PluginWeltaVioDBConectInit"
                         booleanTcd = True
                         booleanTrd = True
 

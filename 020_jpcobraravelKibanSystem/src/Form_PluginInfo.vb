@@ -119,7 +119,17 @@ Public Class Form_PluginInfo
 #End Region
 
 	Private Sub CustomButton_Install_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CustomButton_Install.Click
-
+		'選択したプラグインファイル(.PLG)をインストールする
+		Dim dialogPLG As New System.Windows.Forms.OpenFileDialog
+		dialogPLG.Filter = "プラグインファイル (*.PLG)|*.PLG;*.plg"
+		dialogPLG.Multiselect = True
+		If dialogPLG.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
+			If New PluginSmartInstaller().PluginSmartInstall(dialogPLG.FileNames) Then
+				SSMessageBox.Show("インストールが完了しました。", "インストール")
+			Else
+				SSMessageBox.Show("インストールできませんでした。", "インストール")
+			End If
+		End If
 	End Sub
 
 End Class
