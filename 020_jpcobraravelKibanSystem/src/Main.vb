@@ -28,6 +28,7 @@ Public Class Main
            Dim ReLogin As Boolean = True
            Dim run As Boolean = False
            Dim NeedLoginCheck As Boolean = True
+           Dim AutoLoginFailed As Boolean = False
            Dim HojinCode As String = ""
            Dim WorkerCode As String = ""
            Dim WorkerName As String = ""
@@ -84,7 +85,7 @@ Public Class Main
                            NeedLoginCheck = True
                        Else
                            Dim ds As System.Data.DataSet = New System.Data.DataSet
-                           ds.ReadXml(System.Windows.Forms.Application.StartupPath & "\\" & "Settings.XML")
+                           ds.ReadXml(New Uri(New Uri(System.Windows.Forms.Application.StartupPath & "\"), System.Configuration.ConfigurationSettings.AppSettings("SettingsFilePath")).LocalPath)
 
                            'ログインチェックの設定
                            Try
@@ -111,6 +112,10 @@ Public Class Main
                ' both settings above.
                If Not IO.File.Exists(stringLoginInfoFilePath) Then
                    '生成前なので問答無用でログイン画面起動
+                   NeedLoginCheck = True
+               End If
+               ' After a failed automatic login the login screen comes, not the same failure again.
+               If AutoLoginFailed Then
                    NeedLoginCheck = True
                End If
                If NeedLoginCheck = True Then
@@ -164,6 +169,7 @@ Public Class Main
                            SSMessageBox.Show("ログイン情報に不備があるため、ログイン画面を開きます。", "データ異常", Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning)
                            ReLogin = True
                            NeedLoginCheck = True
+                           AutoLoginFailed = True
                            Exit Try
                        End If
                        ' The saved password must match the master record exactly, case included.
@@ -171,6 +177,7 @@ Public Class Main
                            SSMessageBox.Show("ログイン情報に不備があるため、ログイン画面を開きます。", "データ異常", Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning)
                            ReLogin = True
                            NeedLoginCheck = True
+                           AutoLoginFailed = True
                            Exit Try
                        Else
                            WorkerCode = singletonLoginUser.ABmstSyainData.SyainCD
@@ -184,6 +191,7 @@ Public Class Main
                        SSMessageBox.Show("ログイン情報に不備があるため、ログイン画面を開きます。", "データ異常", Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning)
                        ReLogin = True
                        NeedLoginCheck = True
+                       AutoLoginFailed = True
                    Finally
                    End Try
                End If
