@@ -203,7 +203,7 @@ Partial Public Class Form_Main
 
 
         'Pluginフォルダ内のPluginファイルを調査し、取得する。
-        PluginInfos = PluginInfo.FindPlugins(Application.StartupPath & "\Plugins")
+        PluginInfos = PluginInfo.FindPlugins(Path.Combine(Application.StartupPath, "Plugins"))
         '取得したプラグインの内、利用するプラグインを「プラグインコレクション」に登録する。
         Me.m_plugins.Clear()
         ' Every plugin found is instantiated with this form as host; none is filtered out here.
@@ -505,7 +505,7 @@ Partial Public Class Form_Main
 
             ' The Optimize folder under the start-up path must exist, or GetFiles throws. The
             ' folder is emptied whether compaction succeeded or not.
-            For Each strFileName In Directory.GetFiles(Application.StartupPath & "\Optimize")
+            For Each strFileName In Directory.GetFiles(Path.Combine(Application.StartupPath, "Optimize"))
                 File.Delete(strFileName)
             Next
 

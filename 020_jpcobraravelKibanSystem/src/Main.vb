@@ -35,7 +35,7 @@ Public Class Main
            Dim UserPower As String = ""
            Dim UserID As String = ""
            Dim UserPassWord As String = ""
-           Dim stringLoginInfoFilePath As String = System.Windows.Forms.Application.StartupPath & "\\" & "LoginInfo.DAT"
+           Dim stringLoginInfoFilePath As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "LoginInfo.DAT")
 
            ' UBound is the count minus one, so this copy alone gives 0; with one other copy
            ' running, two processes match and it gives 1.
@@ -139,7 +139,7 @@ Public Class Main
                Else
                    'ログイン情報から法人コードを取得
                    Dim CK As CryptFLSSKey = New CryptFLSSKey
-                   Dim Pass As String = System.Windows.Forms.Application.StartupPath & "\\" & "SSKEY.DAT"
+                   Dim Pass As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "SSKEY.DAT")
                    ' Without the key file the saved login cannot be decoded, so the application
                    ' stops instead of showing the login screen.
                    If Not System.IO.File.Exists(Pass) Then

@@ -7,7 +7,7 @@ Imports System.IO
 Public Class PluginSmartInstaller
 
     'プラグインスマートインストーラー作業フォルダ
-    Private m_stringPluginSmartInstallerFolder = System.Windows.Forms.Application.StartupPath & "\PluginSmartInstaller"
+    Private m_stringPluginSmartInstallerFolder = Path.Combine(System.Windows.Forms.Application.StartupPath, "PluginSmartInstaller")
     'プラグインスマートインストーラー拡張子
     Private Const m_stringExtName As String = ".PLG"
 
@@ -63,7 +63,7 @@ Public Class PluginSmartInstaller
         Try
 
             'dataset_PluginSmartInstaller読み込み
-            Dim stringPluginSmartInstallerDAT As String = m_stringPluginSmartInstallerFolder & "\PluginSmartInstaller.DAT"
+            Dim stringPluginSmartInstallerDAT As String = Path.Combine(m_stringPluginSmartInstallerFolder, "PluginSmartInstaller.DAT")
 
 
             ' A package without the manifest is rejected rather than installed unchecked.
@@ -87,7 +87,7 @@ Public Class PluginSmartInstaller
 
                 ' FileName is appended to the working folder, so manifest names must be relative
                 ' to the package root.
-                If CheckPluginFile(m_stringPluginSmartInstallerFolder & "\" & datarowPluginFile("FileName"), datarowPluginFile("Version").ToString, datarowPluginFile("FileSize").ToString) = False Then
+                If CheckPluginFile(Path.Combine(m_stringPluginSmartInstallerFolder, datarowPluginFile("FileName")), datarowPluginFile("Version").ToString, datarowPluginFile("FileSize").ToString) = False Then
 
                     Return False
                 End If
@@ -138,7 +138,7 @@ Public Class PluginSmartInstaller
             Dim objCryptFLSSKey As Object = New CryptFLSSKey
 
             'キーファイル名
-            Dim stringKeyFilePath As String = System.Windows.Forms.Application.StartupPath & "\SSKEY.DAT"
+            Dim stringKeyFilePath As String = Path.Combine(System.Windows.Forms.Application.StartupPath, "SSKEY.DAT")
 
             If System.IO.File.Exists(stringKeyFilePath) = False Then
                 Dim form_ErrorCodeDialog As New jp.co.braravel.SSErrorDialog.Form_ErrorCodeDialog("ZAMD001-10004", Nothing, New System.Exception("キーファイルが見つかりません。"))
