@@ -10,8 +10,9 @@ Imports System.Configuration
 Public Class Class_BackUp
 
 #Region "メンバー変数"
-    Dim dataset_BackUpInfo As New DataSet
-    Dim stringBackUpInfoFilePath As String
+    Friend dataset_BackUpInfo As New DataSet
+    Friend stringBackUpInfoFilePath As String
+    Friend stringBackUpFolderPath As String
 #End Region
     Dim owner As System.Windows.Forms.Form
 
@@ -36,7 +37,7 @@ Public Class Class_BackUp
     ''' When the file is missing, the defaults come from app settings and are kept only in
     ''' memory; nothing is written back.
     ''' </summary>
-    Private Sub CommandCheckNewBackUpInfo()
+    Friend Sub CommandCheckNewBackUpInfo()
         Try
             'バックアップ設定情報存在チェック
             stringBackUpInfoFilePath = _
@@ -78,6 +79,11 @@ Public Class Class_BackUp
                 dataset_BackUpInfo.AcceptChanges()
 
             End If
+            'バックアップフォルダ(相対パスは起動フォルダから)
+            stringBackUpFolderPath = New Uri(New Uri(Application.StartupPath & "\"), _
+                                             dataset_BackUpInfo.Tables(0).Rows(0).Item("バックアップフォルダ").ToString _
+                                            ).LocalPath
+            Directory.CreateDirectory(stringBackUpFolderPath)
 
 
         Catch objException As Exception
@@ -101,7 +107,7 @@ Public Class Class_BackUp
         ' off. "False" or a blank value leaves it on.
         If dataset_BackUpInfo.Tables(0).Rows(0).Item("自動バックアップの使用可否").ToString <> "false" Then
 
-            For Each stringBackUpFile As String In Directory.GetFiles(Application.StartupPath & "\\BackUp", "*.bak")
+            For Each stringBackUpFile As String In Directory.GetFiles(stringBackUpFolderPath, "*.bak")
                 ' Names are expected as data_yyyyMMdd_HHmmss.bak. Part 1 is the date and the
                 ' first six characters of part 2 are the time. The loop keeps the latest date
                 ' and the latest time on that date. A .bak name with fewer than two
@@ -169,14 +175,14 @@ Public Class Class_BackUp
 #End Region
 
 #Region "バックアップ処理メソッド"
-    Public Sub CommandBackUp()
+    Public Sub CommandBackUp(Optional ByVal booleanCheckBackUpDo As Boolean = True)
         Dim objProgressWindowDialog As ProgressDialog.ProgressWindowDialog = Nothing
         Try
             '設定情報存在チェック
             CommandCheckNewBackUpInfo()
 
             'バックアップするか判定
-            If CommandCheckBackUpDo() = False Then
+            If booleanCheckBackUpDo AndAlso CommandCheckBackUpDo() = False Then
                 Exit Sub
             End If
 
@@ -195,7 +201,7 @@ Public Class Class_BackUp
             Dim stringBackUpFilePath As String
             Dim stringMDBFilePath As String = ""
 
-            stringBackUpFilePath = dataset_BackUpInfo.Tables(0).Rows(0).Item("バックアップフォルダ").ToString
+            stringBackUpFilePath = stringBackUpFolderPath
             stringMDBFilePath = Application.StartupPath & "\\data.mdb"
 
             '最適化処理
