@@ -45,7 +45,8 @@ End Class
 Public Class KibanSystemTests
 
     ' Runs the action while a timer on this thread closes the message boxes it shows (their text
-    ' is returned) and the windows named, handing each window to the check first.
+    ' is returned), other dialogs (their type is returned) and the main and login windows, handing
+    ' each window to the check first.
     Private Shared Function WithDialogs(ByVal action As Action, Optional ByVal check As Action(Of Form) = Nothing) As String
         Dim messages As String = ""
         Using closer As New Timer With {.Interval = 200}
@@ -62,6 +63,10 @@ Public Class KibanSystemTests
                                                 f.Close()
                                             ElseIf (TypeOf f Is Form_Main OrElse TypeOf f Is Form_Login) AndAlso f.Visible Then
                                                 If check IsNot Nothing Then check(f)
+                                                f.Close()
+                                            ElseIf f.Modal Then
+                                                ' Any other dialog (an error) is closed and reported.
+                                                messages &= f.GetType().Name & vbLf
                                                 f.Close()
                                             End If
                                         Next
@@ -90,6 +95,9 @@ Public Class KibanSystemTests
         Dim keyPath As String = Path.Combine(Application.StartupPath, "SSKEY.DAT")
         Dim infoPath As String = Path.Combine(Application.StartupPath, "LoginInfo.DAT")
         Dim settingsPath As String = Path.Combine(Application.StartupPath, "Settings.XML")
+        Dim colorPath As String = Path.Combine(Application.StartupPath, "COLORSETTING")
+        Directory.CreateDirectory(colorPath)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "COLORSETTING", "Default.XML"), Path.Combine(colorPath, "Default.XML"), True)
         ' Key file: even-position bytes sum to 1574, odd-position bytes are the key.
         File.WriteAllBytes(keyPath, New Byte() {197, 1, 197, 2, 197, 3, 197, 4, 197, 5, 197, 6, 197, 7, 195, 8, 10})
         File.WriteAllText(settingsPath, "<Dataset_DefaultSettings><ログイン画面><自動ログイン>1</自動ログイン></ログイン画面></Dataset_DefaultSettings>")
@@ -102,7 +110,7 @@ Public Class KibanSystemTests
                              shown.Add(f.GetType().Name & If(TypeOf f Is Form_Main, ":" & CType(f, Form_Main).HojinCode & ":" & CType(f, Form_Main).UserPower, ""))
                          End Sub
             writeLoginInfo("pass")
-            WithDialogs(Sub() Main.Main(New String() {}), record)
+            Assert.Equal("", WithDialogs(Sub() Main.Main(New String() {}), record))
             Assert.Equal(New String() {"Form_Main:0001:11"}, shown.ToArray())
 
             shown.Clear()
@@ -113,6 +121,7 @@ Public Class KibanSystemTests
             File.Delete(keyPath)
             File.Delete(infoPath)
             File.Delete(settingsPath)
+            Directory.Delete(colorPath, True)
         End Try
     End Sub
 
