@@ -203,7 +203,7 @@ Partial Public Class Form_Main
 
 
         'Pluginフォルダ内のPluginファイルを調査し、取得する。
-        PluginInfos = PluginInfo.FindPlugins(Application.StartupPath & "\Plugins")
+        PluginInfos = PluginInfo.FindPlugins(Path.Combine(Application.StartupPath, "Plugins"))
         '取得したプラグインの内、利用するプラグインを「プラグインコレクション」に登録する。
         Me.m_plugins.Clear()
         ' Every plugin found is instantiated with this form as host; none is filtered out here.
@@ -477,7 +477,7 @@ Partial Public Class Form_Main
         Dim booleanEnabled As Boolean = True
         Dim stringFileName As String
         Dim Connection As String
-        stringFileName = Application.StartupPath & "\\data.mdb"
+        stringFileName = Path.Combine(Application.StartupPath, "data.mdb")
         '指定されたパスのファイルが存在する場合
         If Not File.Exists(stringFileName) Then
 
@@ -505,7 +505,7 @@ Partial Public Class Form_Main
 
             ' The Optimize folder under the start-up path must exist, or GetFiles throws. The
             ' folder is emptied whether compaction succeeded or not.
-            For Each strFileName In Directory.GetFiles(Application.StartupPath & "\Optimize")
+            For Each strFileName In Directory.GetFiles(Path.Combine(Application.StartupPath, "Optimize"))
                 File.Delete(strFileName)
             Next
 
@@ -948,30 +948,30 @@ Partial Public Class Form_Main
                 Select Case plugin.ClassLabel
 
 
-                    Case "m_plugincyriVioViewer"
+                    Case "PluginCyriVioViewer"
                         booleanKcd = True
                         booleanKfd = True
                         booleanKrd = True
 
-                    Case "m_plugincyriVioDesignerEdit"
+                    Case "PluginCyriVioDesignerEdit"
                         booleanKcd = True
                         booleanKfd = True
                         booleanKrd = True
 
-                    Case "m_plugincyriVioDBConectInit"
+                    Case "PluginCyriVioDBConectInit"
                         booleanKcd = True
 
-                    Case "m_pluginweltaVioViewer"
+                    Case "PluginWeltaVioViewer"
                         booleanTcd = True
                         booleanTrd = True
                         booleanReport = True
 
-                    Case "m_pluginweltaVioDesignerEdit"
+                    Case "PluginWeltaVioDesignerEdit"
                         booleanTcd = True
                         booleanTrd = True
                         booleanReport = True
 
-                    Case "m_pluginweltaVioDBConectInit"
+                    Case "PluginWeltaVioDBConectInit"
                         booleanTcd = True
                         booleanTrd = True
 
