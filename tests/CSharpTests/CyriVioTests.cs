@@ -11,6 +11,8 @@ using Xunit;
 // Tests here write StartupPath\SSKEY.DAT and remove it after: run the test classes one at a time.
 [assembly: CollectionBehavior(DisableTestParallelization = true)]
 
+// In the DataBase collection: its lock keeps the VB tests that use StartupPath\SSKEY.DAT from running meanwhile.
+[Collection("DataBase")]
 public class CyriVioTests : IDisposable
 {
     // .KFD is encrypted with StartupPath\SSKEY.DAT: even-position bytes sum to 1574, odd-position bytes are the key.

@@ -11,6 +11,8 @@ using jp.co.braravel;
 using jp.co.braravel.WeltaVio;
 using Xunit;
 
+// In the DataBase collection: its lock keeps the VB tests that use StartupPath\SSKEY.DAT from running meanwhile.
+[Collection("DataBase")]
 public class WeltaVioTests
 {
     // A .TRD with a title, a line, a frame, and a DB text with its DB rect: 3 rows a page, 40 apart.

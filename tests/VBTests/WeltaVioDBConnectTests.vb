@@ -3,6 +3,8 @@ Imports System.Text
 Imports jp.co.braravel.SSXMLCommon
 Imports jp.co.braravel.WeltaVioDBConnect
 
+' In the DataBase collection: its lock keeps the other tests that use StartupPath (SSKEY.DAT, DATA) from running meanwhile.
+<Collection("DataBase")>
 Public Class WeltaVioDBConnectTests
     ' unixODBC reads ODBCSYSINI once per process, so the folder is fixed.
     Private Shared ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "WeltaVioDBConnectTests")

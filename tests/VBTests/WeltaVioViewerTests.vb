@@ -4,6 +4,8 @@ Imports jp.co.braravel
 Imports jp.co.braravel.SSXMLCommon
 Imports jp.co.braravel.WeltaVioViewer
 
+' In the DataBase collection: its lock keeps the other tests that use StartupPath (SSKEY.DAT, DATA) from running meanwhile.
+<Collection("DataBase")>
 Public Class WeltaVioViewerTests
     ' A title, a line and a frame, and a DB text over the CSV's columns with its DB rect: 3 rows a page.
     Const Trd As String = "<jp.co.braravel.WeltaVio SettingName=""Sales"" PaperWidth=""827"" PaperHeight=""1169"" layout=""Portrait"" DBConnectName=""SalesCSV"" SQLName="""">" & _
