@@ -238,7 +238,7 @@ Partial Public Class Form_DefaultSettings
                     rowNewLogin.BeginEdit()
                     Select Case tableSettings.TableName
                         Case "ログイン画面"
-                            rowNewLogin.Item("タイプ") = LoginInfoType.LocalFile
+                            rowNewLogin.Item("タイプ") = LoginInfoType.LocalFile.ToString
                             rowNewLogin.Item("URL") = System.Configuration.ConfigurationSettings.AppSettings("LoginFormURL_Default")
                             rowNewLogin.Item("ローカルファイルパス") = System.Configuration.ConfigurationSettings.AppSettings("LoginFormLocalFilePath_Default")
                     End Select
@@ -256,6 +256,32 @@ Partial Public Class Form_DefaultSettings
             Dim errorOutput As New OutputError(ex, "")
         End Try
     End Function
+    ''' <summary>
+    ''' ログイン画面設定タブの表示処理
+    ''' 以下の処理を実行する
+    ''' 1.法人コンボボックスに法人の一覧を設定
+    ''' 2.ログイン設定情報の取得と設定
+    ''' </summary>
+    Private Function CommandFormLoad_LoginSetting() As Boolean
+        Try
+            CommandFormLoad_LoginSetting = False
+
+            m_abmstHojinCollection.Clear()
+            m_abmstHojinCollection.SelectABmstHojin()
+            Me.FlatComboBox_Company.DataSource = New ArrayList(m_abmstHojinCollection.Values)
+            Me.FlatComboBox_Company.DisplayMember = "HojinName"
+            Me.FlatComboBox_Company.ValueMember = "HojinCD"
+
+            If GetLoginSettings() = False Then
+                Exit Function
+            End If
+            CommandFormLoad_LoginSetting = True
+        Catch ex As Exception
+            ' 例外情報を書き込む
+            Dim errorOutput As New OutputError(ex, "")
+        End Try
+    End Function
+
     ''' <summary>
     ''' ログイン設定情報の取得と設定
     ''' </summary>
@@ -442,7 +468,7 @@ Partial Public Class Form_DefaultSettings
                 File.Delete(stringLoginInfoFilePath)
             End If
 
-            Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).Item("タイプ") = Me.enumLoginInfoType
+            Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).Item("タイプ") = Me.enumLoginInfoType.ToString
             Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).Item("URL") = CustomTextBox_LoginURL.Text
             Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).Item("ローカルファイルパス") = CustomTextBox_LoginLocalFilePath.Text
             Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).EndEdit()
@@ -614,18 +640,19 @@ Partial Public Class Form_DefaultSettings
                 Exit Function
             End If
 
+            ' 配色設定ファイルから読み込んだ行は残し、行が無いテーブルだけ既定の行を作る
             ColorSetting_InputBox.ColorData = Dataset_DefaultColorSettings.入力項目配色
-            ColorSetting_InputBox.NewRow()
+            If Dataset_DefaultColorSettings.入力項目配色.Rows.Count = 0 Then ColorSetting_InputBox.NewRow()
             ColorSetting_CautionLabel.ColorData = Dataset_DefaultColorSettings.注釈ラベル配色
-            ColorSetting_CautionLabel.NewRow()
+            If Dataset_DefaultColorSettings.注釈ラベル配色.Rows.Count = 0 Then ColorSetting_CautionLabel.NewRow()
             ColorSetting_Label.ColorData = Dataset_DefaultColorSettings.ラベル配色
-            ColorSetting_Label.NewRow()
+            If Dataset_DefaultColorSettings.ラベル配色.Rows.Count = 0 Then ColorSetting_Label.NewRow()
             ColorSetting_Base.ColorData = Dataset_DefaultColorSettings.基本配色
-            ColorSetting_Base.NewRow()
+            If Dataset_DefaultColorSettings.基本配色.Rows.Count = 0 Then ColorSetting_Base.NewRow()
             ColorSetting_DataGrid.ColorData = Dataset_DefaultColorSettings.データグリッド配色
-            ColorSetting_DataGrid.NewRow()
+            If Dataset_DefaultColorSettings.データグリッド配色.Rows.Count = 0 Then ColorSetting_DataGrid.NewRow()
             ColorSetting_Button.ColorData = Dataset_DefaultColorSettings.ボタン配色
-            ColorSetting_Button.NewRow()
+            If Dataset_DefaultColorSettings.ボタン配色.Rows.Count = 0 Then ColorSetting_Button.NewRow()
 
             Dim dataTable_SampleData As New DataTable("SAMPLE")
             dataTable_SampleData.Columns.Add("サンプル１")
@@ -645,7 +672,9 @@ Partial Public Class Form_DefaultSettings
             If SetComboBox_SettingNames() = False Then
                 Exit Function
             End If
-            CustomComboBox_SettingNames.SelectedIndex = 0
+            If CustomComboBox_SettingNames.Items.Count > 0 Then
+                CustomComboBox_SettingNames.SelectedIndex = 0
+            End If
 
             CustomTextBox_ReadOnlySample.ReadOnly = True
             CustomComboBox_ReadOnlySample.ReadOnly = True

@@ -60,16 +60,7 @@ Partial Public Class Form_DefaultSettings
                 boolOverwrite = True
             End If
 
-            'データセットにコレクションを追加してXML出力
-            Dataset_DefaultColorSettings.Tables.Clear()
-            ' The dataset's tables are cleared first so that it holds only the six colour tables
-            ' below. A DataTable can belong to only one DataSet at a time.
-            Dataset_DefaultColorSettings.Tables.Add(ColorSetting_Base.ColorData)
-            Dataset_DefaultColorSettings.Tables.Add(ColorSetting_Button.ColorData)
-            Dataset_DefaultColorSettings.Tables.Add(ColorSetting_CautionLabel.ColorData)
-            Dataset_DefaultColorSettings.Tables.Add(ColorSetting_DataGrid.ColorData)
-            Dataset_DefaultColorSettings.Tables.Add(ColorSetting_InputBox.ColorData)
-            Dataset_DefaultColorSettings.Tables.Add(ColorSetting_Label.ColorData)
+            'XML出力（配色オブジェクトはデータセットのテーブルそのものを編集している）
 
             ' The file path is the folder plus the typed name plus ".XML", for example "Blue"
             ' becomes StartupPath\COLORSETTING\Blue.XML. WriteXml writes every table now in the

@@ -96,16 +96,19 @@ Public Class Form_SystemEnginerSettings
             ' changes. Parents and children come from the same table and are sent as two separate
             ' updates.
             If m_dataSet_MenuParent.HasChanges Then
+                Call SplitRenumberedRows(m_dataSet_MenuParent.Tables(0))
                 Call DBControlKibanDB.UpdateDataSet(m_dataSet_MenuParent, m_dataSet_MenuParent.Tables(0).TableName)
             End If
 
 
             If m_dataSet_MenuChildren.HasChanges Then
+                Call SplitRenumberedRows(m_dataSet_MenuChildren.Tables(0))
                 Call DBControlKibanDB.UpdateDataSet(m_dataSet_MenuChildren, m_dataSet_MenuChildren.Tables(0).TableName)
             End If
 
-            If m_dataSet_MenuPower.HasChanges Then
-                Call DBControlKibanDB.UpdateDataSet(m_dataSet_MenuPower, m_dataSet_MenuPower.Tables(0).TableName)
+            ' 権限の編集は一覧の元の m_dataSet_MenuPowerTemp に入るので、それを保存する
+            If m_dataSet_MenuPowerTemp.HasChanges Then
+                Call DBControlKibanDB.UpdateDataSet(m_dataSet_MenuPowerTemp, m_dataSet_MenuPowerTemp.Tables(0).TableName)
             End If
 
 
@@ -153,13 +156,13 @@ Public Class Form_SystemEnginerSettings
                 m_dataSet_MenuChildren.AcceptChanges()
             End If
 
-            If m_dataSet_MenuPower.HasErrors Then
+            If m_dataSet_MenuPowerTemp.HasErrors Then
 
                 Dim cdSelectnoRows As DataRow()
                 Dim drSelectNoRow As DataRow
                 Dim sw As New System.IO.StringWriter()
 
-                cdSelectnoRows = m_dataSet_MenuPower.Tables(0).GetErrors()
+                cdSelectnoRows = m_dataSet_MenuPowerTemp.Tables(0).GetErrors()
 
                 sw.WriteLine("変更は保存されませんでした。詳細については、レコードを個別に検証してください。次のレコードにエラーがありました:" + vbCrLf)
 
@@ -171,7 +174,7 @@ Public Class Form_SystemEnginerSettings
                 fErrorCode.ShowDialog()
 
             Else
-                m_dataSet_MenuPower.AcceptChanges()
+                m_dataSet_MenuPowerTemp.AcceptChanges()
             End If
 
             ' Reached even after row errors were reported above. False comes only from an
@@ -184,6 +187,21 @@ Public Class Form_SystemEnginerSettings
             Exit Function
         End Try
     End Function
+    ''' <summary>
+    ''' メニュー番号を変えた行（上へ・下へで入れ替えた行）を削除と追加に分ける
+    ''' 入れ替えた番号を1行ずつ更新すると、まだ更新前の相手の番号と重なるため、
+    ''' 先に元の番号の行を削除してから新しい番号の行を追加する
+    ''' </summary>
+    Private Sub SplitRenumberedRows(ByVal tableMenu As DataTable)
+        For Each rowMenu As DataRow In tableMenu.Select("", "", DataViewRowState.ModifiedCurrent)
+            If Not rowMenu("メニュー番号", DataRowVersion.Original).Equals(rowMenu("メニュー番号")) Then
+                Dim objectValues() As Object = rowMenu.ItemArray
+                rowMenu.RejectChanges()
+                rowMenu.Delete()
+                tableMenu.Rows.Add(objectValues)
+            End If
+        Next
+    End Sub
     ''' <summary>
     ''' フォームの初期化時の処理
     ''' </summary>
@@ -801,7 +819,7 @@ Public Class Form_SystemEnginerSettings
 
             End If
 
-            m_dataSet_MenuPowerTemp.AcceptChanges()
+            ' 追加した行は保存で登録されるよう追加のまま残す
 
             CommandInitChildrenHavePowerData = True
 
@@ -1182,7 +1200,7 @@ Public Class Form_SystemEnginerSettings
 
             Dim drSelectOneNow As DataRow = drSelectNow(0)
 
-            Dim stringFilterChildren As String = "処理フラグ='1' AND メニュー番号<" & longMenuCodeNow
+            Dim stringFilterChildren As String = "処理フラグ='1' AND メニュー番号<" & longMenuCodeNow & " AND メニュー番号 LIKE '" & longMenuCodeNow.ToString("D8").Substring(0, 4) & "%'"
             Dim stringOrderByChildren As String = "メニュー番号 DESC"
             Dim drSelectUpper() As DataRow = m_dataSet_MenuChildren.Tables("AAmst業務メニュー").Select(stringFilterChildren, stringOrderByChildren)
 
@@ -1230,7 +1248,7 @@ Public Class Form_SystemEnginerSettings
 
             Dim drSelectOneNow As DataRow = drSelectNow(0)
 
-            Dim stringFilterChildren As String = "処理フラグ='1' AND メニュー番号>" & longMenuCodeNow
+            Dim stringFilterChildren As String = "処理フラグ='1' AND メニュー番号>" & longMenuCodeNow & " AND メニュー番号 LIKE '" & longMenuCodeNow.ToString("D8").Substring(0, 4) & "%'"
             Dim stringOrderByChildren As String = "メニュー番号 ASC"
             Dim drSelectLower() As DataRow = m_dataSet_MenuChildren.Tables("AAmst業務メニュー").Select(stringFilterChildren, stringOrderByChildren)
 

@@ -40,7 +40,7 @@ Public Class PluginDefaultSettings
     ''' <summary>
     ''' プラグイン側からのイベントを発生する
     ''' </summary>
-    Public Event OnPluginRaiseEvent As Plugin.PluginRaiseEventHandler Implements Plugin.IPlugin.RaisePluginEvent
+    Public Event OnPluginRaiseEvent As Plugin.PluginRaiseEventHandler Implements Plugin.IPlugin.OnPluginRaiseEvent
 
     ''' <summary>
     ''' リソースを解放する
@@ -104,7 +104,7 @@ Public Class PluginDefaultSettings
     ''' The licence check runs first. A failed check throws, so no child window is closed and no
     ''' form opens. Every exception ends here and never reaches the caller.
     ''' </summary>
-    Public Sub Run() Implements Plugin.IPlugin.Run
+    Public Overloads Sub Run() Implements Plugin.IPlugin.Run
         Try
             '===================================================
             ' ライセンスチェック
@@ -148,7 +148,7 @@ Public Class PluginDefaultSettings
     ''' Only the company code is replaced. User ID and password keep values from earlier calls,
     ''' which start empty.
     ''' </summary>
-    Public Overloads Sub Run(ByVal stringHojinCD As String)
+    Public Overloads Sub Run(ByVal stringHojinCD As String) Implements Plugin.IPlugin.Run
         Me._stringHojinCD = stringHojinCD
         Run()
     End Sub
@@ -157,7 +157,7 @@ Public Class PluginDefaultSettings
     ''' The order is user ID, then company code, then password. A shorter array leaves the rest
     ''' unchanged: {"u1","100"} keeps the old password. A Nothing array throws before Run.
     ''' </summary>
-    Public Overloads Sub Run(ByVal stringOptions() As String)
+    Public Overloads Sub Run(ByVal stringOptions() As String) Implements Plugin.IPlugin.Run
         If stringOptions.Length >= 1 Then
             Me._stringUserID = stringOptions(0)
         End If

@@ -37,7 +37,7 @@ Public Class PluginSystemEnginerSettings
     ''' <summary>
     ''' プラグイン側からのイベントを発生する
     ''' </summary>
-    Public Event OnPluginRaiseEvent As Plugin.PluginRaiseEventHandler Implements Plugin.IPlugin.RaisePluginEvent
+    Public Event OnPluginRaiseEvent As Plugin.PluginRaiseEventHandler Implements Plugin.IPlugin.OnPluginRaiseEvent
 
     ''' <summary>
     ''' リソースを解放する
@@ -101,7 +101,7 @@ Public Class PluginSystemEnginerSettings
     ''' The licence check runs first. A failed check throws, so no child window is closed and no
     ''' form opens. Exceptions end here and do not reach the caller.
     ''' </summary>
-    Public Sub Run() Implements Plugin.IPlugin.Run
+    Public Overloads Sub Run() Implements Plugin.IPlugin.Run
         Try
             '===================================================
             ' ライセンスチェック
@@ -140,22 +140,21 @@ Public Class PluginSystemEnginerSettings
     ''' <summary>
     ''' Only the company code changes. User ID and password keep values from earlier calls.
     ''' </summary>
-    Public Overloads Sub Run(ByVal stringHojinCD As String)
+    Public Overloads Sub Run(ByVal stringHojinCD As String) Implements Plugin.IPlugin.Run
         Me._stringHojinCD = stringHojinCD
         Run()
     End Sub
 
     ''' <summary>
-    ''' The order here is company code, then user ID, then password, unlike PluginDefaultSettings,
-    ''' where user ID comes first. {"100"} sets only the company code. A Nothing array throws before
-    ''' Run.
+    ''' The order is the host's Options (Form_Main): user ID, then company code, then password.
+    ''' A Nothing array throws before Run.
     ''' </summary>
-    Public Overloads Sub Run(ByVal stringOptions() As String)
+    Public Overloads Sub Run(ByVal stringOptions() As String) Implements Plugin.IPlugin.Run
         If stringOptions.Length >= 1 Then
-            Me._stringHojinCD = stringOptions(0)
+            Me._stringUserID = stringOptions(0)
         End If
         If stringOptions.Length >= 2 Then
-            Me._stringUserID = stringOptions(1)
+            Me._stringHojinCD = stringOptions(1)
         End If
         If stringOptions.Length >= 3 Then
             Me._stringPass = stringOptions(2)
