@@ -262,7 +262,7 @@ Public Class TextField
                 Case "Hankaku"
                     Me.CheckFormat = CustomTextBox.ListCheckMethod.none
                 Case "Zenkaku"
-                    Me.CheckFormat = CustomTextBox.ListCheckMethod.Moji
+                    Me.CheckFormat = CustomTextBox.ListCheckMethod.None
             End Select
 
         End If
@@ -280,7 +280,7 @@ Public Class TextField
                     Me.Name = XMLNodeList.Item(KeyValue).InnerText
                 Case "font"
                     Me.Font = Helpers.ResolveFont(XMLNodeList.Item(KeyValue))
-                Case "foregroundcolor"
+                Case "foregroundColor"
                     Try
                         Me.ForeColor = Color.FromName(XMLNodeList.Item(KeyValue).Attributes("color").Value)
                     Catch
