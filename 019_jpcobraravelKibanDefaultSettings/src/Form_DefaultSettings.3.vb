@@ -238,7 +238,7 @@ Partial Public Class Form_DefaultSettings
                     rowNewLogin.BeginEdit()
                     Select Case tableSettings.TableName
                         Case "ログイン画面"
-                            rowNewLogin.Item("タイプ") = LoginInfoType.LocalFile.ToString
+                            rowNewLogin.Item("タイプ") = LoginInfoType.LocalFile
                             rowNewLogin.Item("URL") = System.Configuration.ConfigurationSettings.AppSettings("LoginFormURL_Default")
                             rowNewLogin.Item("ローカルファイルパス") = System.Configuration.ConfigurationSettings.AppSettings("LoginFormLocalFilePath_Default")
                     End Select
@@ -468,7 +468,7 @@ Partial Public Class Form_DefaultSettings
                 File.Delete(stringLoginInfoFilePath)
             End If
 
-            Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).Item("タイプ") = Me.enumLoginInfoType.ToString
+            Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).Item("タイプ") = Me.enumLoginInfoType
             Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).Item("URL") = CustomTextBox_LoginURL.Text
             Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).Item("ローカルファイルパス") = CustomTextBox_LoginLocalFilePath.Text
             Me.Dataset_DefaultSettings.Tables.Item("ログイン画面").Rows.Item(0).EndEdit()
