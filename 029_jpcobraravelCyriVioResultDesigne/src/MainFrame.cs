@@ -7,7 +7,8 @@ using System.Drawing.Printing;
 using System.Resources;
 using System.Data.SqlClient;
 
-using jp.co.braravel.CyriVioResult;
+using jp.co.braravel.CyriVio;
+using jp.co.braravel.CyriVioDesigner;
 
 namespace jp.co.braravel.CyriVioResultDesigner
 {
@@ -105,6 +106,9 @@ namespace jp.co.braravel.CyriVioResultDesigner
         private MenuItem menuItem28;
         private MenuItem menuItemCurrentObjectDelete;
         private MenuItem menuItemCurrentObjectCopy;
+        private MenuItem menuItemAddLabel;
+        private MenuItem menuItemAddTextBox;
+        private System.Windows.Forms.ContextMenu browserRowInfoConTextMenu;
         private System.Windows.Forms.ToolBarButton toolBarButton_Sep5;
         private System.Windows.Forms.ToolBarButton toolBarButton_About;
         private System.Windows.Forms.ToolBarButton toolBarButton_Label;
@@ -129,6 +133,10 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // Required for Windows Form Designer support
             //
             InitializeComponent();
+            // The toolbar images are blank placeholders: Mono can't hold an ImageListStreamer in a
+            // .resx, and its buttons throw on an ImageIndex past the list (the highest used is 13).
+            while (this.toolBarCommandImageList.Images.Count < 14)
+                this.toolBarCommandImageList.Images.Add(new Bitmap(16, 16));
             // All tab pages are cleared, so the edit page appears only once a document is created
             // or opened.
             Arrange();
@@ -311,6 +319,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
         private void objectBrowser_AfterCustomSelect(TreeViewEventArgs e)
         {
             ArrayList selectedObjects = new ArrayList();
+            objectBrowser.ContextMenu = null;
 
             foreach (TreeNode t in objectBrowser.SelectedNodes)
             {
@@ -322,6 +331,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
                 {
                     if (objectBrowser.IsRowInfoNo(t))
                     {
+                        objectBrowser.ContextMenu = browserRowInfoConTextMenu;
                         propertyGrid.SelectedObject = null;
                         designPane.SelectObjects(selectedObjects);
                     }
@@ -502,7 +512,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
         }
 
         /// <summary>
-        /// Requires a non-empty SettingName. The file always goes to DATA\けんさくくん\検索フォーム定義 under the
+        /// Requires a non-empty SettingName. The file always goes to DATA\けんさくくん\単票表示定義 under the
         /// startup folder, named after the setting; for example, SettingName "A" is written there
         /// as "A.KRD". Returns false only when the name is empty.
         /// </summary>
@@ -514,7 +524,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
                 return false;
             }
             
-            theFilenameToSave = System.Windows.Forms.Application.StartupPath + @"\DATA\けんさくくん\検索フォーム定義\" + mPelveVanResultsDocument.SettingName +".KRD" ;
+            theFilenameToSave = System.Windows.Forms.Application.StartupPath + @"\DATA\けんさくくん\単票表示定義\" + mPelveVanResultsDocument.SettingName +".KRD" ;
 
             mPelveVanResultsDocument.SaveXMLDocument(theFilenameToSave);
             WriteMessage("保存完了");
@@ -797,7 +807,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 
             // Margin and page-layout changes re-run RepeatAlignments on every object.
             mPelveVanResultsDocument.OnMarginsChanged += new MarginsChangedHandler(RepeatAlignments);
-            mPelveVanResultsDocument.OnPageLayoutChanged += new PageLayoutChangedHandler(RepeatAlignments);
+            mPelveVanResultsDocument.OnPageLayoutChanged += new PageLayoutChangedHandler(ResizeDesignPane);
             objectBrowser.SetData(mPelveVanResultsDocument.Parameters,
                                   mPelveVanResultsDocument.StaticObjects,
                                   mPelveVanResultsDocument.DynamicObjects,
@@ -830,6 +840,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
         {
             mPelveVanResultsDocument = new PelveVan(true);
             mPelveVanResultsDocument.setXML(filename);
+            mPelveVanResultsDocument.OnPageLayoutChanged += new PageLayoutChangedHandler(ResizeDesignPane);
 
             objectBrowser.SetData(mPelveVanResultsDocument.Parameters,
                                   mPelveVanResultsDocument.StaticObjects,
@@ -1150,9 +1161,12 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.menuItem20 = new System.Windows.Forms.MenuItem();
             this.menuItem10 = new System.Windows.Forms.MenuItem();
             this.menuItem5 = new System.Windows.Forms.MenuItem();
+            this.menuItemAddLabel = new System.Windows.Forms.MenuItem();
+            this.menuItemAddTextBox = new System.Windows.Forms.MenuItem();
+            this.browserRowInfoConTextMenu = new System.Windows.Forms.ContextMenu();
             this.menuItem11 = new System.Windows.Forms.MenuItem();
             this.aboutMenuItem = new System.Windows.Forms.MenuItem();
-            this.designPane = new jp.co.braravel.CyriVioResultDesigner.DesignPane();
+            this.designPane = new jp.co.braravel.CyriVio.DesignPane();
             this.statusBar1 = new System.Windows.Forms.StatusBar();
             this.messagePanel = new System.Windows.Forms.StatusBarPanel();
             this.selectionPanel = new System.Windows.Forms.StatusBarPanel();
@@ -1160,7 +1174,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.rightPanel = new System.Windows.Forms.Panel();
             this.browserPanel = new System.Windows.Forms.Panel();
             this.panel3 = new System.Windows.Forms.Panel();
-            this.objectBrowser = new jp.co.braravel.CyriVioResultDesigner.ObjectBrowser();
+            this.objectBrowser = new jp.co.braravel.CyriVioDesigner.ObjectBrowser();
             this.browserImageList = new System.Windows.Forms.ImageList(this.components);
             this.browserLabel = new System.Windows.Forms.Label();
             this.splitter2 = new System.Windows.Forms.Splitter();
@@ -1358,7 +1372,16 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // menuItem5
             // 
             this.menuItem5.Index = 3;
+            this.menuItem5.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
+            this.menuItemAddLabel,
+            this.menuItemAddTextBox});
             this.menuItem5.Text = "オブジェクト追加";
+            this.menuItemAddLabel.Index = 0;
+            this.menuItemAddLabel.Text = "ラベル";
+            this.menuItemAddLabel.Click += new System.EventHandler(this.menuItemAddLabel_Click);
+            this.menuItemAddTextBox.Index = 1;
+            this.menuItemAddTextBox.Text = "テキストボックス";
+            this.menuItemAddTextBox.Click += new System.EventHandler(this.menuItemAddTextBox_Click);
             // 
             // menuItem11
             // 
@@ -1381,14 +1404,14 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.designPane.Location = new System.Drawing.Point(0, 0);
             this.designPane.Name = "designPane";
             this.designPane.Size = new System.Drawing.Size(384, 325);
-            this.designPane.SQLType = jp.co.braravel.CyriVioResult.PelveVan.enumSQLType.SELECT;
+            this.designPane.SQLType = jp.co.braravel.CyriVio.PelveVan.enumSQLType.Easy;
             this.designPane.TabIndex = 0;
             this.designPane.UseGrid = true;
             this.designPane.Click += new System.EventHandler(this.designPane_Click);
-            this.designPane.OnSelectionChanged += new jp.co.braravel.CyriVioResultDesigner.SelectionChangedHandler(this.designPane_OnSelectionChanged);
-            this.designPane.OnMoving += new jp.co.braravel.CyriVioResultDesigner.SelectionChangedHandler(this.designPane_OnMoving);
+            this.designPane.OnSelectionChanged += new jp.co.braravel.CyriVio.SelectionChangedHandler(this.designPane_OnSelectionChanged);
+            this.designPane.OnMoving += new jp.co.braravel.CyriVio.SelectionChangedHandler(this.designPane_OnMoving);
             this.designPane.KeyUp += new System.Windows.Forms.KeyEventHandler(this.designPane_KeyUp);
-            this.designPane.OnMoveFinished += new jp.co.braravel.CyriVioResultDesigner.SelectionChangedHandler(this.designPane_OnMoveFinished);
+            this.designPane.OnMoveFinished += new jp.co.braravel.CyriVio.SelectionChangedHandler(this.designPane_OnMoveFinished);
             this.designPane.DoubleClick += new System.EventHandler(this.designPane_DoubleClick);
             // 
             // statusBar1
@@ -1475,7 +1498,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             this.objectBrowser.SelectedImageIndex = 4;
             this.objectBrowser.Size = new System.Drawing.Size(229, 98);
             this.objectBrowser.TabIndex = 2;
-            this.objectBrowser.AfterCustomSelect += new jp.co.braravel.CyriVioResultDesigner.AfterCustomSelectHandler(this.objectBrowser_AfterCustomSelect);
+            this.objectBrowser.AfterCustomSelect += new jp.co.braravel.CyriVio.AfterCustomSelectHandler(this.objectBrowser_AfterCustomSelect);
             // 
             // browserImageList
             // 
@@ -1586,23 +1609,27 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             // RootbringForwardStaticMenuItem
             // 
-            this.RootbringForwardStaticMenuItem.Index = -1;
-            this.RootbringForwardStaticMenuItem.Text = "";
+            this.RootbringForwardStaticMenuItem.Index = 6;
+            this.RootbringForwardStaticMenuItem.Text = "最前面へ";
+            this.RootbringForwardStaticMenuItem.Click += new System.EventHandler(this.bringForwardStaticMenuItem_Click);
             // 
             // RootbackOneMenuItem
             // 
-            this.RootbackOneMenuItem.Index = -1;
-            this.RootbackOneMenuItem.Text = "";
+            this.RootbackOneMenuItem.Index = 3;
+            this.RootbackOneMenuItem.Text = "背面へ";
+            this.RootbackOneMenuItem.Click += new System.EventHandler(this.backOneStaticMenuItem_Click);
             // 
             // RootsendToBackStaticMenuItem
             // 
-            this.RootsendToBackStaticMenuItem.Index = -1;
-            this.RootsendToBackStaticMenuItem.Text = "";
+            this.RootsendToBackStaticMenuItem.Index = 4;
+            this.RootsendToBackStaticMenuItem.Text = "最背面へ";
+            this.RootsendToBackStaticMenuItem.Click += new System.EventHandler(this.sendToBackStaticMenuItem_Click);
             // 
             // RootforwardOneStaticMenuItem
             // 
-            this.RootforwardOneStaticMenuItem.Index = -1;
-            this.RootforwardOneStaticMenuItem.Text = "";
+            this.RootforwardOneStaticMenuItem.Index = 5;
+            this.RootforwardOneStaticMenuItem.Text = "前面へ";
+            this.RootforwardOneStaticMenuItem.Click += new System.EventHandler(this.forwardOneStaticMenuItem_Click);
             // 
             // splitter3
             // 
@@ -1634,18 +1661,21 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             // menuItem14
             // 
-            this.menuItem14.Index = -1;
-            this.menuItem14.Text = "";
+            this.menuItem14.Index = 2;
+            this.menuItem14.Text = "-";
             // 
             // menuItemSep8
             // 
-            this.menuItemSep8.Index = -1;
-            this.menuItemSep8.Text = "";
+            this.menuItemSep8.Index = 7;
+            this.menuItemSep8.Text = "-";
             // 
             // addRowInfoToTextFieldMenuItem
             // 
-            this.addRowInfoToTextFieldMenuItem.Index = -1;
-            this.addRowInfoToTextFieldMenuItem.Text = "";
+            this.addRowInfoToTextFieldMenuItem.Index = 0;
+            this.addRowInfoToTextFieldMenuItem.Text = "テキストボックスを追加";
+            this.addRowInfoToTextFieldMenuItem.Click += new System.EventHandler(this.addRowInfoToTextFieldMenuItem_Click);
+            this.browserRowInfoConTextMenu.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
+            this.addRowInfoToTextFieldMenuItem});
             // 
             // printPreviewDialog
             // 
@@ -1662,7 +1692,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // 
             // menuItemCurrentObjectProperty
             // 
-            this.menuItemCurrentObjectProperty.Index = 0;
+            this.menuItemCurrentObjectProperty.Index = 8;
             this.menuItemCurrentObjectProperty.Text = "プロパティ";
             this.menuItemCurrentObjectProperty.Click += new System.EventHandler(this.menuItemCurrentObjectProperty_Click);
             // 
@@ -1801,17 +1831,27 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // DesignPanelContextMenu
             // 
             this.DesignPanelContextMenu.MenuItems.AddRange(new System.Windows.Forms.MenuItem[] {
+            this.menuItemCurrentObjectCopy,
+            this.menuItemCurrentObjectDelete,
+            this.menuItem14,
+            this.RootbackOneMenuItem,
+            this.RootsendToBackStaticMenuItem,
+            this.RootforwardOneStaticMenuItem,
+            this.RootbringForwardStaticMenuItem,
+            this.menuItemSep8,
             this.menuItemCurrentObjectProperty});
             // 
             // menuItemCurrentObjectCopy
             // 
-            this.menuItemCurrentObjectCopy.Index = -1;
-            this.menuItemCurrentObjectCopy.Text = "";
+            this.menuItemCurrentObjectCopy.Index = 0;
+            this.menuItemCurrentObjectCopy.Text = "複製";
+            this.menuItemCurrentObjectCopy.Click += new System.EventHandler(this.menuItemCurrentObjectCopy_Click);
             // 
             // menuItemCurrentObjectDelete
             // 
-            this.menuItemCurrentObjectDelete.Index = -1;
-            this.menuItemCurrentObjectDelete.Text = "";
+            this.menuItemCurrentObjectDelete.Index = 1;
+            this.menuItemCurrentObjectDelete.Text = "削除";
+            this.menuItemCurrentObjectDelete.Click += new System.EventHandler(this.menuItemCurrentObjectDelete_Click);
             // 
             // panel_ToolBar
             // 
@@ -2053,6 +2093,10 @@ namespace jp.co.braravel.CyriVioResultDesigner
                 if (objectBrowser.IsStaticNode(node))
                 {
                     duplicateStaticMenuItem_Click(null, new System.EventArgs());
+                }
+                else if (objectBrowser.IsDynamicNode(node))
+                {
+                    duplicateDynamicObject();
                 }
             }
         }

@@ -1,5 +1,6 @@
 using System.Windows.Forms;
-using jp.co.braravel.CyriVioResult;
+using jp.co.braravel.CyriVio;
+using jp.co.braravel.CyriVioDesigner;
 
 namespace jp.co.braravel.CyriVioResultDesigner
 {

@@ -2,7 +2,7 @@ using System;
 using System.Drawing;
 using System.Collections;
 using System.Windows.Forms;
-using jp.co.braravel.CyriVioResult;
+using jp.co.braravel.CyriVio;
 using jp.co.braravel.CustomComponent;
 using jp.co.braravel.FormColorSettings;
 using jp.co.braravel.KibanSystemCommon;
@@ -257,7 +257,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel1.ForcusedRect = false;
 			this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel1.Location = new System.Drawing.Point(12, 26);
 			this.customLabel1.Name = "customLabel1";
 			this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -267,8 +267,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_LocationX
 			// 
 			this.customTextBox_LocationX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.数値チェック;
-			this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_LocationX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_LocationX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_LocationX.DataSource = null;
 			this.customTextBox_LocationX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_LocationX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -305,7 +305,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// 
 			// customFontComboBox_FontName
 			// 
-			this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.文字数;
+			this.customFontComboBox_FontName.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customFontComboBox_FontName.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed;
 			this.customFontComboBox_FontName.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList;
 			this.customFontComboBox_FontName.EnabledToVisibled = false;
@@ -354,8 +354,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_SizeX
 			// 
 			this.customTextBox_SizeX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.数値チェック;
-			this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_SizeX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_SizeX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_SizeX.DataSource = null;
 			this.customTextBox_SizeX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_SizeX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -396,7 +396,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel2.ForcusedRect = false;
 			this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel2.Location = new System.Drawing.Point(12, 48);
 			this.customLabel2.Name = "customLabel2";
 			this.customLabel2.Size = new System.Drawing.Size(42, 15);
@@ -409,7 +409,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel3.ForcusedRect = false;
 			this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel3.Location = new System.Drawing.Point(12, 68);
 			this.customLabel3.Name = "customLabel3";
 			this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -419,8 +419,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_Text
 			// 
 			this.customTextBox_Text.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.全てチェック無し;
-			this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_Text.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_Text.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_Text.DataSource = null;
 			this.customTextBox_Text.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_Text.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -459,7 +459,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel5.ForcusedRect = false;
 			this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel5.Location = new System.Drawing.Point(32, 536);
 			this.customLabel5.Name = "customLabel5";
 			this.customLabel5.Size = new System.Drawing.Size(42, 15);
@@ -473,7 +473,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel8.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel8.ForcusedRect = false;
 			this.customLabel8.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel8.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel8.Location = new System.Drawing.Point(276, 144);
 			this.customLabel8.Name = "customLabel8";
 			this.customLabel8.Size = new System.Drawing.Size(42, 15);
@@ -483,8 +483,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_LocationY
 			// 
 			this.customTextBox_LocationY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.数値チェック;
-			this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_LocationY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_LocationY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_LocationY.DataSource = null;
 			this.customTextBox_LocationY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_LocationY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -522,8 +522,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_SizeY
 			// 
 			this.customTextBox_SizeY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.数値チェック;
-			this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_SizeY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_SizeY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_SizeY.DataSource = null;
 			this.customTextBox_SizeY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_SizeY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -564,7 +564,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel12.ForcusedRect = false;
 			this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel12.Location = new System.Drawing.Point(128, 4);
 			this.customLabel12.Name = "customLabel12";
 			this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -577,7 +577,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel13.ForcusedRect = false;
 			this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel13.Location = new System.Drawing.Point(184, 4);
 			this.customLabel13.Name = "customLabel13";
 			this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -606,7 +606,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel14.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel14.ForcusedRect = false;
 			this.customLabel14.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel14.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel14.Location = new System.Drawing.Point(12, 116);
 			this.customLabel14.Name = "customLabel14";
 			this.customLabel14.Size = new System.Drawing.Size(91, 15);
@@ -616,8 +616,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_FontSize
 			// 
 			this.customTextBox_FontSize.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.数値チェック;
-			this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_FontSize.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+			this.customTextBox_FontSize.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_FontSize.DataSource = null;
 			this.customTextBox_FontSize.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_FontSize.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -654,7 +654,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// 
 			// customComboBox_FontStyle
 			// 
-			this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.文字数;
+			this.customComboBox_FontStyle.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_FontStyle.EnabledToVisibled = false;
 			this.customComboBox_FontStyle.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_FontStyle.ForcusedRect = true;
@@ -701,8 +701,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_RowName
 			// 
 			this.customTextBox_RowName.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_RowName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.全てチェック無し;
-			this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_RowName.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_RowName.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_RowName.DataSource = null;
 			this.customTextBox_RowName.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_RowName.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -741,7 +741,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel11.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel11.ForcusedRect = false;
 			this.customLabel11.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel11.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel11.Location = new System.Drawing.Point(32, 556);
 			this.customLabel11.Name = "customLabel11";
 			this.customLabel11.Size = new System.Drawing.Size(54, 15);
@@ -751,7 +751,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// 
 			// customComboBox_ANDOR
 			// 
-			this.customComboBox_ANDOR.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.文字数;
+			this.customComboBox_ANDOR.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_ANDOR.EnabledToVisibled = false;
 			this.customComboBox_ANDOR.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_ANDOR.ForcusedRect = true;
@@ -781,7 +781,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// 
 			// customComboBox_ValueType
 			// 
-			this.customComboBox_ValueType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.文字数;
+			this.customComboBox_ValueType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_ValueType.EnabledToVisibled = false;
 			this.customComboBox_ValueType.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_ValueType.ForcusedRect = true;
@@ -815,7 +815,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel4.ForcusedRect = false;
 			this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel4.Location = new System.Drawing.Point(104, 536);
 			this.customLabel4.Name = "customLabel4";
 			this.customLabel4.Size = new System.Drawing.Size(42, 15);
@@ -829,7 +829,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel6.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel6.ForcusedRect = false;
 			this.customLabel6.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel6.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel6.Location = new System.Drawing.Point(104, 556);
 			this.customLabel6.Name = "customLabel6";
 			this.customLabel6.Size = new System.Drawing.Size(54, 15);
@@ -843,7 +843,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel7.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel7.ForcusedRect = false;
 			this.customLabel7.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel7.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel7.Location = new System.Drawing.Point(64, 452);
 			this.customLabel7.Name = "customLabel7";
 			this.customLabel7.Size = new System.Drawing.Size(54, 15);
@@ -853,7 +853,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// 
 			// customComboBox_InputType
 			// 
-			this.customComboBox_InputType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.文字数;
+			this.customComboBox_InputType.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_InputType.EnabledToVisibled = false;
 			this.customComboBox_InputType.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_InputType.ForcusedRect = true;
@@ -889,8 +889,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_MaxLength
 			// 
 			this.customTextBox_MaxLength.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_MaxLength.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.全てチェック無し;
-			this.customTextBox_MaxLength.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_MaxLength.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_MaxLength.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_MaxLength.DataSource = null;
 			this.customTextBox_MaxLength.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_MaxLength.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -931,7 +931,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel9.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel9.ForcusedRect = false;
 			this.customLabel9.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel9.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel9.Location = new System.Drawing.Point(64, 476);
 			this.customLabel9.Name = "customLabel9";
 			this.customLabel9.Size = new System.Drawing.Size(54, 15);
@@ -963,7 +963,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel10.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel10.ForcusedRect = false;
 			this.customLabel10.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel10.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel10.Location = new System.Drawing.Point(64, 496);
 			this.customLabel10.Name = "customLabel10";
 			this.customLabel10.Size = new System.Drawing.Size(48, 15);
@@ -973,7 +973,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// 
 			// customComboBox_FEP
 			// 
-			this.customComboBox_FEP.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.文字数;
+			this.customComboBox_FEP.CountType = jp.co.braravel.CustomComponent.CustomComboBox.ListCountType.Shift_JIS;
 			this.customComboBox_FEP.EnabledToVisibled = false;
 			this.customComboBox_FEP.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customComboBox_FEP.ForcusedRect = true;
@@ -1007,8 +1007,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			// customTextBox_InputFormat
 			// 
 			this.customTextBox_InputFormat.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-			this.customTextBox_InputFormat.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.全てチェック無し;
-			this.customTextBox_InputFormat.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+			this.customTextBox_InputFormat.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.None;
+			this.customTextBox_InputFormat.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.Shift_JIS;
 			this.customTextBox_InputFormat.DataSource = null;
 			this.customTextBox_InputFormat.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
 			this.customTextBox_InputFormat.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
@@ -1047,7 +1047,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			this.customLabel15.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
 			this.customLabel15.ForcusedRect = false;
 			this.customLabel15.ForcusedRectColor = System.Drawing.Color.Red;
-			this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.ラベル;
+			this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.None;
 			this.customLabel15.Location = new System.Drawing.Point(352, 540);
 			this.customLabel15.Name = "customLabel15";
 			this.customLabel15.Size = new System.Drawing.Size(103, 15);
@@ -1133,17 +1133,17 @@ namespace jp.co.braravel.CyriVioResultDesigner
 				case ICustomPaint.enumANDOR.AND  :
 					this.customComboBox_ANDOR.Text = "AND";
 					break;
-				case ICustomPaint.enumANDOR.NO:
+				case ICustomPaint.enumANDOR.OR:
 					this.customComboBox_ANDOR.Text = "NO";
 					break;
 			}
 
 			switch (this.textField.ValueType)
 			{
-				case TextField.enumValueType.CHAR  :
+				case TextField.enumValueType.String  :
 					this.customComboBox_ValueType.Text = "文字列";
 					break;
-				case TextField.enumValueType.NUMERIC  :
+				case TextField.enumValueType.Num  :
 					this.customComboBox_ValueType.Text = "数字";
 					break;
 			}
@@ -1179,22 +1179,22 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			//入力チェック
 			switch (this.textField.InputType)
 			{
-				case TextField.enumInputType.NONE:
+				case TextField.enumInputType.None:
 					this.customComboBox_InputType.Text = "指定無し";
 					break;
-				case TextField.enumInputType.NUMERIC  :
+				case TextField.enumInputType.Number  :
 					this.customComboBox_InputType.Text = "数字";
 					break;
-				case TextField.enumInputType.ENGLISH  :
+				case TextField.enumInputType.Alpha  :
 					this.customComboBox_InputType.Text = "英字";
 					break;
-				case TextField.enumInputType.DATE:
+				case TextField.enumInputType.DateOnly:
 					this.customComboBox_InputType.Text = "日付";
 					break;
-				case TextField.enumInputType.HANKAKU:
+				case TextField.enumInputType.Hankaku:
 					this.customComboBox_InputType.Text = "半角文字";
 					break;
-				case TextField.enumInputType.ZENKAKU:
+				case TextField.enumInputType.Zenkaku:
 					this.customComboBox_InputType.Text = "全角文字";
 					break;
 			}
@@ -1208,19 +1208,19 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			//入力見種別
 			switch (this.textField.IMEMode)
 			{
-				case TextField.enumIMEMode.NONE  :
+				case TextField.enumIMEMode.NoControl  :
 					this.customComboBox_FEP.Text = "指定無し";
 					break;
-				case TextField.enumIMEMode.DISABLE  :
+				case TextField.enumIMEMode.Disable  :
 					this.customComboBox_FEP.Text = "無効";
 					break;
-				case TextField.enumIMEMode.HANKAKU  :
+				case TextField.enumIMEMode.Off  :
 					this.customComboBox_FEP.Text = "半角";
 					break;
-				case TextField.enumIMEMode.HANKAKUKANA  :
+				case TextField.enumIMEMode.KatakanaHalf  :
 					this.customComboBox_FEP.Text = "半角ｶﾅ";
 					break;
-				case TextField.enumIMEMode.HIRAGANA  :
+				case TextField.enumIMEMode.Hiragana  :
 					this.customComboBox_FEP.Text = "ひらがな";
 					break;
 			}
@@ -1261,17 +1261,17 @@ namespace jp.co.braravel.CyriVioResultDesigner
 						this.textField.ANDOR = ICustomPaint.enumANDOR.AND;
 						break;
 					case "NO"  :
-						this.textField.ANDOR = ICustomPaint.enumANDOR.NO;
+						this.textField.ANDOR = ICustomPaint.enumANDOR.OR;
 						break;
 				}
 
 				switch (this.customComboBox_ValueType.Text)
 				{
 					case "文字列" :
-						this.textField.ValueType = TextField.enumValueType.CHAR;
+						this.textField.ValueType = TextField.enumValueType.String;
 						break;
 					case "数字"  :
-						this.textField.ValueType = TextField.enumValueType.NUMERIC;
+						this.textField.ValueType = TextField.enumValueType.Num;
 						break;
 				}
 
@@ -1302,22 +1302,22 @@ namespace jp.co.braravel.CyriVioResultDesigner
 				switch (this.customComboBox_InputType.Text)
 				{
 					case "指定無し" :
-						this.textField.InputType = TextField.enumInputType.NONE;
+						this.textField.InputType = TextField.enumInputType.None;
 						break;
 					case "数字"  :
-						this.textField.InputType = TextField.enumInputType.NUMERIC;
+						this.textField.InputType = TextField.enumInputType.Number;
 						break;
 					case "英字"  :
-						this.textField.InputType = TextField.enumInputType.ENGLISH;
+						this.textField.InputType = TextField.enumInputType.Alpha;
 						break;
 					case "日付"  :
-						this.textField.InputType = TextField.enumInputType.DATE;
+						this.textField.InputType = TextField.enumInputType.DateOnly;
 						break;
 					case "半角文字"  :
-						this.textField.InputType = TextField.enumInputType.HANKAKU;
+						this.textField.InputType = TextField.enumInputType.Hankaku;
 						break;
 					case "全角文字"  :
-						this.textField.InputType = TextField.enumInputType.ZENKAKU;
+						this.textField.InputType = TextField.enumInputType.Zenkaku;
 						break;
 				}
 				//入力フォーマット
@@ -1330,19 +1330,19 @@ namespace jp.co.braravel.CyriVioResultDesigner
 				switch (this.customComboBox_FEP.Text)
 				{
 					case "指定無し" :
-						this.textField.IMEMode = TextField.enumIMEMode.NONE;
+						this.textField.IMEMode = TextField.enumIMEMode.NoControl;
 						break;
 					case "無効" :
-						this.textField.IMEMode = TextField.enumIMEMode.DISABLE;
+						this.textField.IMEMode = TextField.enumIMEMode.Disable;
 						break;
 					case "半角"  :
-						this.textField.IMEMode = TextField.enumIMEMode.HANKAKU;
+						this.textField.IMEMode = TextField.enumIMEMode.Off;
 						break;
 					case "半角ｶﾅ"  :
-						this.textField.IMEMode = TextField.enumIMEMode.HANKAKUKANA;
+						this.textField.IMEMode = TextField.enumIMEMode.KatakanaHalf;
 						break;
 					case "ひらがな"  :
-						this.textField.IMEMode = TextField.enumIMEMode.HIRAGANA;
+						this.textField.IMEMode = TextField.enumIMEMode.Hiragana;
 						break;
 				}
 

@@ -20,11 +20,18 @@ public class CyriVioTests : IDisposable
 
     public CyriVioTests()
     {
-        savedKey = File.Exists(keyPath) ? File.ReadAllBytes(keyPath) : null;
+        savedKey = WriteKey(keyPath);
+    }
+
+    /// <summary>Writes the key file, returning what stood there before (null if none).</summary>
+    internal static byte[] WriteKey(string keyPath)
+    {
+        byte[] saved = File.Exists(keyPath) ? File.ReadAllBytes(keyPath) : null;
         byte[] key = new byte[17];
         for (int i = 0; i < 16; i += 2) key[i] = (byte)(i == 0 ? 195 : 197);
         for (int i = 1; i < 16; i += 2) key[i] = (byte)('1' + i / 2);
         File.WriteAllBytes(keyPath, key);
+        return saved;
     }
 
     public void Dispose()

@@ -1,0 +1,83 @@
+using System;
+using System.IO;
+using System.Reflection;
+using System.Windows.Forms;
+using jp.co.braravel.CyriVio;
+using jp.co.braravel.CyriVioResultDesigner;
+using Xunit;
+
+[Collection("DataBase")]
+public class CyriVioResultDesignerTests : IDisposable
+{
+    // StartupPath is shared by every test run on the machine: the key is put back, and only what this test made is removed.
+    readonly string keyPath = Application.StartupPath + @"\SSKEY.DAT";
+    readonly string data = Application.StartupPath + @"\DATA";
+    readonly string file = Application.StartupPath + @"\DATA\けんさくくん\単票表示定義\得意先単票.KRD";
+    readonly string colors = Application.StartupPath + @"\COLORSETTING\Default.XML";
+    readonly byte[] savedKey;
+    readonly bool hadColors;
+
+    public CyriVioResultDesignerTests()
+    {
+        savedKey = CyriVioTests.WriteKey(keyPath);
+        // MainFrame colours itself from StartupPath\COLORSETTING\Default.XML: put the shipped one there.
+        hadColors = File.Exists(colors);
+        Directory.CreateDirectory(Application.StartupPath + @"\COLORSETTING");
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "COLORSETTING", "Default.XML"), colors, true);
+    }
+
+    public void Dispose()
+    {
+        if (savedKey != null) File.WriteAllBytes(keyPath, savedKey); else File.Delete(keyPath);
+        File.Delete(file);
+        if (!hadColors) File.Delete(colors);
+        foreach (string d in new[] { data + @"\けんさくくん\単票表示定義", data + @"\けんさくくん", data, Application.StartupPath + @"\COLORSETTING" })
+            if (Directory.Exists(d) && Directory.GetFileSystemEntries(d).Length == 0) Directory.Delete(d);
+    }
+
+    static T Field<T>(MainFrame f, string name) =>
+        (T)typeof(MainFrame).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(f);
+
+    static void Click(MainFrame f, string item) => Field<MenuItem>(f, item).PerformClick();
+
+    [Fact]
+    public void LayoutMadeInTheDesignerIsSavedWhereTheSingleViewReadsIt()
+    {
+        using (MainFrame frame = new MainFrame())
+        {
+            frame.NewDoc();
+            Click(frame, "menuItemAddLabel");
+            Click(frame, "menuItemAddTextBox");
+            PelveVan doc = Field<PelveVan>(frame, "mPelveVanResultsDocument");
+            doc.SettingName = "得意先単票";
+            ((LabelField)doc.StaticObjects[0]).Text = "得意先名";
+            TextField text = (TextField)doc.StaticObjects[1];
+            text.ColumnName = "NAME";
+            text.X = 120;
+
+            // 複製 of the selected text field, then 削除 of the copy; 最前面へ of the label
+            Click(frame, "menuItemCurrentObjectCopy");
+            Assert.Equal(3, doc.StaticObjects.Length);
+            Assert.Equal(130, doc.StaticObjects[2].X);
+            Click(frame, "menuItemCurrentObjectDelete");
+            Assert.Equal(2, doc.StaticObjects.Length);
+            Field<jp.co.braravel.CyriVioDesigner.ObjectBrowser>(frame, "objectBrowser").SelectStaticNode(0);
+            Click(frame, "RootbringForwardStaticMenuItem");
+            Assert.Same(text, doc.StaticObjects[0]);
+
+            // the tool panel's 保存 button (no file yet: saved under the setting name)
+            typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance)
+                .Invoke(Field<Control>(frame, "customButton_Save"), new object[] { EventArgs.Empty });
+        }
+        Assert.True(File.Exists(file));
+
+        using (MainFrame frame = new MainFrame())
+        {
+            frame.Open(file);
+            ICustomPaint[] objects = Field<PelveVan>(frame, "mPelveVanResultsDocument").StaticObjects;
+            Assert.Equal("NAME", ((TextField)objects[0]).ColumnName);
+            Assert.Equal(120, objects[0].X);
+            Assert.Equal("得意先名", ((LabelField)objects[1]).Text);
+        }
+    }
+}
