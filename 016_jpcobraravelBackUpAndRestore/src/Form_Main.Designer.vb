@@ -135,6 +135,8 @@ Partial Class Form_Main
         'CustomComboBox_AutoBackUpUnit
         '
         Me.CustomComboBox_AutoBackUpUnit.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.CustomComboBox_AutoBackUpUnit.NonReadOnlyBackColor = System.Drawing.SystemColors.Window
+        Me.CustomComboBox_AutoBackUpUnit.NonReadOnlyForeColor = System.Drawing.SystemColors.WindowText
         Me.CustomComboBox_AutoBackUpUnit.Items.AddRange(New Object() {"時", "日", "月"})
         Me.CustomComboBox_AutoBackUpUnit.Font = New System.Drawing.Font("ＦＡ ゴシック", 12.0!)
         Me.CustomComboBox_AutoBackUpUnit.Location = New System.Drawing.Point(288, 139)

@@ -221,11 +221,11 @@ Imports jp.co.braravel.SSLicenseProvider
     ''' </summary>
     Public Sub Run(ByVal stringOptions() As String) Implements IPlugin.Run
 
-        If stringOptions.Length >= 1 Then
+        If stringOptions.Length >= 2 Then
             _stringHojinCD = stringOptions(1)
         End If
 
-        If stringOptions.Length >= 2 Then
+        If stringOptions.Length >= 1 Then
             _stringUserID = stringOptions(0)
         End If
         If stringOptions.Length >= 3 Then
