@@ -30,6 +30,8 @@ namespace jp.co.braravel.WeltaVio
 		private LayoutType mLayout;
 		private string mDBConnectName = "";
 		private string mSQLName = "";
+		private string mPassWord = "";
+		private string mEditor = "";
 		private ArrayList mObjects = new ArrayList();
 		private DataTable mData;
 		private int intPageIndex;
@@ -89,6 +91,29 @@ namespace jp.co.braravel.WeltaVio
 			set { mSQLName = value; }
 		}
 		/// <summary>
+		/// 編集時のパスワード（空の場合は確認しない）
+		/// </summary>
+		public string PassWord
+		{
+			get { return mPassWord; }
+			set { mPassWord = value; }
+		}
+		/// <summary>
+		/// 編集者
+		/// </summary>
+		public string Editor
+		{
+			get { return mEditor; }
+			set { mEditor = value; }
+		}
+		/// <summary>
+		/// 帳票のオブジェクト（描画順）
+		/// </summary>
+		public ArrayList Objects
+		{
+			get { return mObjects; }
+		}
+		/// <summary>
 		/// 余白
 		/// </summary>
 		public Margins Margins
@@ -121,6 +146,10 @@ namespace jp.co.braravel.WeltaVio
 				this.mDBConnectName = root.Attributes["DBConnectName"].Value;
 			if (root.Attributes["SQLName"] != null)
 				this.mSQLName = root.Attributes["SQLName"].Value;
+			if (root.Attributes["PassWord"] != null)
+				this.mPassWord = root.Attributes["PassWord"].Value;
+			if (root.Attributes["Editor"] != null)
+				this.mEditor = root.Attributes["Editor"].Value;
 			this.mObjects.Clear();
 			foreach (XmlNode node in root.ChildNodes)
 			{
@@ -136,14 +165,54 @@ namespace jp.co.braravel.WeltaVio
 							ICustomPaint paintObject = CreateObject(objectNode);
 							if (paintObject != null)
 							{
-								paintObject.document = this;
+								this.InsertObject(this.mObjects.Count, paintObject);
 								paintObject.LoadFromXMLNode(objectNode);
-								this.mObjects.Add(paintObject);
 							}
 						}
 						break;
 				}
 			}
+		}
+		/// <summary>
+		/// オブジェクトを指定の位置に加えます。配置の計算にこの帳票を使います。
+		/// </summary>
+		public void InsertObject(int index, ICustomPaint paintObject)
+		{
+			paintObject.document = this;
+			this.mObjects.Insert(index, paintObject);
+		}
+		/// <summary>
+		/// 帳票定義ファイルを SSKEY.DAT で暗号化して保存します（setXML が読む形式）。
+		/// </summary>
+		public void SaveXML(string FileName)
+		{
+			StringWriter stringWriter = new StringWriter();
+			XmlTextWriter writer = new XmlTextWriter(stringWriter);
+			writer.WriteStartElement("jp.co.braravel.WeltaVio");
+			writer.WriteAttributeString("SettingName", this.mSettingName);
+			writer.WriteAttributeString("PaperWidth", this.mPaperWidth.ToString());
+			writer.WriteAttributeString("PaperHeight", this.mPaperHeight.ToString());
+			writer.WriteAttributeString("layout", this.mLayout.ToString());
+			writer.WriteAttributeString("DBConnectName", this.mDBConnectName);
+			writer.WriteAttributeString("SQLName", this.mSQLName);
+			writer.WriteAttributeString("PassWord", this.mPassWord);
+			writer.WriteAttributeString("Editor", this.mEditor);
+			writer.WriteStartElement("margins");
+			writer.WriteAttributeString("left", this.Margins.Left.ToString());
+			writer.WriteAttributeString("right", this.Margins.Right.ToString());
+			writer.WriteAttributeString("top", this.Margins.Top.ToString());
+			writer.WriteAttributeString("bottom", this.Margins.Bottom.ToString());
+			writer.WriteEndElement();
+			writer.WriteStartElement("content");
+			foreach (ICustomPaint paintObject in this.mObjects)
+			{
+				paintObject.AddXMLToWriter(ref writer);
+			}
+			writer.WriteEndElement();
+			writer.WriteEndElement();
+			writer.Close();
+			Directory.CreateDirectory(Path.GetDirectoryName(FileName));
+			File.WriteAllText(FileName, new CryptFLSSKey().Encode(stringWriter.ToString(), this.KeyFilePath(), CryptFLSSKey.CryptFLType.SkipChar));
 		}
 		/// <summary>
 		/// 要素名からオブジェクトを作ります。DB版は同じ要素名で DataSource 属性を持ちます。
@@ -166,12 +235,19 @@ namespace jp.co.braravel.WeltaVio
 		private string OpenFile(string stringEncodeData)
 		{
 			CryptFLSSKey crpytKey = new CryptFLSSKey();
+			return crpytKey.Decode(stringEncodeData, this.KeyFilePath(), CryptFLSSKey.CryptFLType.SkipChar);
+		}
+		/// <summary>
+		/// 起動フォルダの SSKEY.DAT のパス。無い場合は例外です。
+		/// </summary>
+		private string KeyFilePath()
+		{
 			string stringKeyPath = Path.Combine(Application.StartupPath, "SSKEY.DAT");
 			if (!File.Exists(stringKeyPath))
 			{
 				throw new FileNotFoundException("キーファイルが見つかりません。", stringKeyPath);
 			}
-			return crpytKey.Decode(stringEncodeData, stringKeyPath, CryptFLSSKey.CryptFLType.SkipChar);
+			return stringKeyPath;
 		}
 		#endregion
 

@@ -2,7 +2,7 @@ using System.Windows.Forms;
 
 using jp.co.braravel.WeltaVio;
 
-using FormColor = jp.co.braravel.FormColorSettings.FormColorSettings;
+using FormColor = jp.co.braravel.FormColorSettings.FormColorSetting;
 
 namespace jp.co.braravel.WeltaVioDesigner
 {

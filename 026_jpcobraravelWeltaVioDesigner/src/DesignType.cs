@@ -3,7 +3,7 @@ using System.Drawing.Imaging;
 using System.Collections;
 using System.Windows.Forms;
 
-using FormColor = jp.co.braravel.FormColorSettings.FormColorSettings;
+using FormColor = jp.co.braravel.FormColorSettings.FormColorSetting;
 
 namespace jp.co.braravel.WeltaVioDesigner
 {

@@ -595,13 +595,13 @@ namespace jp.co.braravel.WeltaVioDesigner {
 				// example, start (10, 50) and end (40, 20) give X=10, Y=20, Width=30, Height=30.
 				if (StartPointY > EndPointY) {
 					if (StartPointX != EndPointX) {
-						DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.nagiyaka;
+						DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.UP;
 						DBLine.X = StartPointX;
 						DBLine.Y = EndPointY;
 						DBLine.Width = EndPointX - StartPointX;
 						DBLine.Height = StartPointY - EndPointY;
 					} else {
-						DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.yoko;
+						DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.VerticalStraight;
 						DBLine.X = StartPointX;
 						DBLine.Y = EndPointY;
 						// For a vertical line the box width is the line thickness, not a span.
@@ -609,13 +609,13 @@ namespace jp.co.braravel.WeltaVioDesigner {
 						DBLine.Height = StartPointY - EndPointY;
 					}
 				} else if (StartPointY == EndPointY) {
-					DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.hidari;
+					DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.HorizontalStraight;
 					DBLine.X = StartPointX;
 					DBLine.Y = EndPointY;
 					DBLine.Width = EndPointX - StartPointX;
 					DBLine.Height = int.Parse(customTextBox_DBLineWidth.Text);
 				} else {
-					DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.migiue;
+					DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.DOWN;
 					DBLine.X = StartPointX;
 					DBLine.Y = StartPointY;
 					DBLine.Width = EndPointX - StartPointX;
@@ -657,19 +657,19 @@ namespace jp.co.braravel.WeltaVioDesigner {
 			// This is the inverse of SaveInputData. Modes not listed leave the four point boxes as
 			// they were.
 			switch (DBLine.LineMode) {
-				case jp.co.braravel.WeltaVio.DBLine.enumLineMode.nagiyaka:
+				case jp.co.braravel.WeltaVio.DBLine.enumLineMode.UP:
 					customTextBox_StartPointX.Text = X.ToString();
 					customTextBox_StartPointY.Text = (Y + Height).ToString();
 					customTextBox_EndPointX.Text = (X + Width).ToString();
 					customTextBox_EndPointY.Text = Y.ToString();
 					break;
-				case jp.co.braravel.WeltaVio.DBLine.enumLineMode.migiue:
+				case jp.co.braravel.WeltaVio.DBLine.enumLineMode.DOWN:
 					customTextBox_StartPointX.Text = X.ToString();
 					customTextBox_StartPointY.Text = Y.ToString();
 					customTextBox_EndPointX.Text = (X + Width).ToString();
 					customTextBox_EndPointY.Text = (Y + Height).ToString();
 					break;
-				case jp.co.braravel.WeltaVio.DBLine.enumLineMode.hidari:
+				case jp.co.braravel.WeltaVio.DBLine.enumLineMode.HorizontalStraight:
 					customTextBox_StartPointX.Text = X.ToString();
 					// The point is placed at the middle of the band using integer division. For
 					// example, Y=10 and Height=3 give 11.
@@ -677,7 +677,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 					customTextBox_EndPointX.Text = (X + Width).ToString();
 					customTextBox_EndPointY.Text = (Y + Height / 2).ToString();
 					break;
-				case jp.co.braravel.WeltaVio.DBLine.enumLineMode.yoko:
+				case jp.co.braravel.WeltaVio.DBLine.enumLineMode.VerticalStraight:
 					customTextBox_StartPointX.Text = (X + Width / 2).ToString();
 					customTextBox_StartPointY.Text = Y.ToString();
 					customTextBox_EndPointX.Text = (X + Width / 2).ToString();

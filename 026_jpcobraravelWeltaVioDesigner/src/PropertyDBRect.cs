@@ -161,7 +161,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel13.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel13.ForcusedRect = false;
             this.customLabel13.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel13.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel13.Location = new System.Drawing.Point(184, 4);
             this.customLabel13.Name = "customLabel13";
             this.customLabel13.Size = new System.Drawing.Size(35, 15);
@@ -174,7 +174,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel12.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel12.ForcusedRect = false;
             this.customLabel12.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel12.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel12.Location = new System.Drawing.Point(128, 4);
             this.customLabel12.Name = "customLabel12";
             this.customLabel12.Size = new System.Drawing.Size(35, 15);
@@ -184,11 +184,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_StartPointY
             // 
             this.customTextBox_StartPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.半角数値;
-            this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+            this.customTextBox_StartPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_StartPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_StartPointY.DataSource = null;
-            this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.日付_年月日_自動ハイフン;
-            this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.日付和暦;
+            this.customTextBox_StartPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_StartPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_StartPointY.DisplayMember = "";
             this.customTextBox_StartPointY.EnabledToVisibled = false;
             this.customTextBox_StartPointY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -223,11 +223,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_StartPointX
             // 
             this.customTextBox_StartPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.半角数値;
-            this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+            this.customTextBox_StartPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_StartPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_StartPointX.DataSource = null;
-            this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.日付_年月日_自動ハイフン;
-            this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.日付和暦;
+            this.customTextBox_StartPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_StartPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_StartPointX.DisplayMember = "";
             this.customTextBox_StartPointX.EnabledToVisibled = false;
             this.customTextBox_StartPointX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -265,7 +265,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel1.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel1.ForcusedRect = false;
             this.customLabel1.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel1.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel1.Location = new System.Drawing.Point(12, 26);
             this.customLabel1.Name = "customLabel1";
             this.customLabel1.Size = new System.Drawing.Size(54, 15);
@@ -275,11 +275,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_EndPointY
             // 
             this.customTextBox_EndPointY.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.半角数値;
-            this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+            this.customTextBox_EndPointY.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_EndPointY.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_EndPointY.DataSource = null;
-            this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.日付_年月日_自動ハイフン;
-            this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.日付和暦;
+            this.customTextBox_EndPointY.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_EndPointY.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_EndPointY.DisplayMember = "";
             this.customTextBox_EndPointY.EnabledToVisibled = false;
             this.customTextBox_EndPointY.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -314,11 +314,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_EndPointX
             // 
             this.customTextBox_EndPointX.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.半角数値;
-            this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+            this.customTextBox_EndPointX.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_EndPointX.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_EndPointX.DataSource = null;
-            this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.日付_年月日_自動ハイフン;
-            this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.日付和暦;
+            this.customTextBox_EndPointX.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_EndPointX.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_EndPointX.DisplayMember = "";
             this.customTextBox_EndPointX.EnabledToVisibled = false;
             this.customTextBox_EndPointX.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -356,7 +356,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel2.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel2.ForcusedRect = false;
             this.customLabel2.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel2.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel2.Location = new System.Drawing.Point(12, 48);
             this.customLabel2.Name = "customLabel2";
             this.customLabel2.Size = new System.Drawing.Size(54, 15);
@@ -366,11 +366,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_DBRectWidth
             // 
             this.customTextBox_DBRectWidth.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_DBRectWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.半角数値;
-            this.customTextBox_DBRectWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+            this.customTextBox_DBRectWidth.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_DBRectWidth.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_DBRectWidth.DataSource = null;
-            this.customTextBox_DBRectWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.日付_年月日_自動ハイフン;
-            this.customTextBox_DBRectWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.日付和暦;
+            this.customTextBox_DBRectWidth.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_DBRectWidth.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_DBRectWidth.DisplayMember = "";
             this.customTextBox_DBRectWidth.EnabledToVisibled = false;
             this.customTextBox_DBRectWidth.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -408,7 +408,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel3.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel3.ForcusedRect = false;
             this.customLabel3.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel3.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel3.Location = new System.Drawing.Point(12, 70);
             this.customLabel3.Name = "customLabel3";
             this.customLabel3.Size = new System.Drawing.Size(54, 15);
@@ -429,7 +429,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel4.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel4.ForcusedRect = false;
             this.customLabel4.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel4.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel4.Location = new System.Drawing.Point(12, 92);
             this.customLabel4.Name = "customLabel4";
             this.customLabel4.Size = new System.Drawing.Size(42, 15);
@@ -450,7 +450,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel5.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel5.ForcusedRect = false;
             this.customLabel5.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel5.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel5.Location = new System.Drawing.Point(328, 92);
             this.customLabel5.Name = "customLabel5";
             this.customLabel5.Size = new System.Drawing.Size(42, 15);
@@ -460,11 +460,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_RowDiv
             // 
             this.customTextBox_RowDiv.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_RowDiv.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.半角数値;
-            this.customTextBox_RowDiv.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+            this.customTextBox_RowDiv.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_RowDiv.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_RowDiv.DataSource = null;
-            this.customTextBox_RowDiv.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.日付_年月日_自動ハイフン;
-            this.customTextBox_RowDiv.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.日付和暦;
+            this.customTextBox_RowDiv.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_RowDiv.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_RowDiv.DisplayMember = "";
             this.customTextBox_RowDiv.EnabledToVisibled = false;
             this.customTextBox_RowDiv.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -502,7 +502,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel16.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel16.ForcusedRect = false;
             this.customLabel16.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel16.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel16.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel16.Location = new System.Drawing.Point(232, 48);
             this.customLabel16.Name = "customLabel16";
             this.customLabel16.Size = new System.Drawing.Size(29, 15);
@@ -512,11 +512,11 @@ namespace jp.co.braravel.WeltaVioDesigner
             // customTextBox_RowNumOfPage
             // 
             this.customTextBox_RowNumOfPage.BorderStyle = System.Windows.Forms.BorderStyle.FixedSingle;
-            this.customTextBox_RowNumOfPage.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.半角数値;
-            this.customTextBox_RowNumOfPage.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.文字数;
+            this.customTextBox_RowNumOfPage.CheckFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListCheckMethod.Number;
+            this.customTextBox_RowNumOfPage.CountType = jp.co.braravel.CustomComponent.CustomTextBox.ListCountType.UniCode;
             this.customTextBox_RowNumOfPage.DataSource = null;
-            this.customTextBox_RowNumOfPage.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.日付_年月日_自動ハイフン;
-            this.customTextBox_RowNumOfPage.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.日付和暦;
+            this.customTextBox_RowNumOfPage.DateFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateFormat.None;
+            this.customTextBox_RowNumOfPage.DecodeFormat = jp.co.braravel.CustomComponent.CustomTextBox.ListDateDecodeFormat.Code7;
             this.customTextBox_RowNumOfPage.DisplayMember = "";
             this.customTextBox_RowNumOfPage.EnabledToVisibled = false;
             this.customTextBox_RowNumOfPage.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
@@ -554,7 +554,7 @@ namespace jp.co.braravel.WeltaVioDesigner
             this.customLabel15.Font = new System.Drawing.Font("ＦＡ ゴシック", 9F);
             this.customLabel15.ForcusedRect = false;
             this.customLabel15.ForcusedRectColor = System.Drawing.Color.Red;
-            this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.通常;
+            this.customLabel15.LabelType = jp.co.braravel.CustomComponent.CustomLabel.enumLabelType.Label;
             this.customLabel15.Location = new System.Drawing.Point(232, 26);
             this.customLabel15.Name = "customLabel15";
             this.customLabel15.Size = new System.Drawing.Size(110, 15);

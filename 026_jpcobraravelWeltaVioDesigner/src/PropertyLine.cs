@@ -509,7 +509,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 				{
 					if(x1 != x2)
 					{
-						line.LineMode = Line.enumLineMode.ForwardSlash;
+						line.LineMode = Line.enumLineMode.UP;
 						((ICustomPaint)line).X = x1;
 						((ICustomPaint)line).Y = y2;
 						((ICustomPaint)line).Width = x2 - x1;
@@ -518,7 +518,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 					else
 					{
 						// Vertical lines store the thickness as the width.
-						line.LineMode = Line.enumLineMode.Vertical;
+						line.LineMode = Line.enumLineMode.VerticalStraight;
 						((ICustomPaint)line).X = x1;
 						((ICustomPaint)line).Y = y2;
 						((ICustomPaint)line).Width = int.Parse(customTextBox_LineWidth.Text);
@@ -528,7 +528,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 				else if(y1 == y2)
 				{
 					// Coinciding points also land here, giving a horizontal line of width 0.
-					line.LineMode = Line.enumLineMode.Horizontal;
+					line.LineMode = Line.enumLineMode.HorizontalStraight;
 					((ICustomPaint)line).X = x1;
 					((ICustomPaint)line).Y = y2;
 					((ICustomPaint)line).Width = x2 - x1;
@@ -536,7 +536,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 				}
 				else if(x1 == x2)
 				{
-					line.LineMode = Line.enumLineMode.Vertical;
+					line.LineMode = Line.enumLineMode.VerticalStraight;
 					((ICustomPaint)line).X = x1;
 					((ICustomPaint)line).Y = y1;
 					((ICustomPaint)line).Width = int.Parse(customTextBox_LineWidth.Text);
@@ -544,7 +544,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 				}
 				else
 				{
-					line.LineMode = Line.enumLineMode.BackSlash;
+					line.LineMode = Line.enumLineMode.DOWN;
 					((ICustomPaint)line).X = x1;
 					((ICustomPaint)line).Y = y1;
 					((ICustomPaint)line).Width = x2 - x1;
@@ -598,7 +598,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// This reverses SaveInputData. Any other mode leaves the point boxes empty.
 			switch(line.LineMode)
 			{
-				case Line.enumLineMode.ForwardSlash:
+				case Line.enumLineMode.UP:
 					customTextBox_StartPointX.Text = x.ToString();
 					// Forward slash: the start is the lower-left corner (y+height) and the end is
 					// the upper-right corner (y).
@@ -606,13 +606,13 @@ namespace jp.co.braravel.WeltaVioDesigner
 					customTextBox_EndPointX.Text = (x+width).ToString();
 					customTextBox_EndPointY.Text = y.ToString();
 					break;
-				case Line.enumLineMode.BackSlash:
+				case Line.enumLineMode.DOWN:
 					customTextBox_StartPointX.Text = x.ToString();
 					customTextBox_StartPointY.Text = y.ToString();
 					customTextBox_EndPointX.Text = (x+width).ToString();
 					customTextBox_EndPointY.Text = (y+height).ToString();
 					break;
-				case Line.enumLineMode.Horizontal:
+				case Line.enumLineMode.HorizontalStraight:
 					customTextBox_StartPointX.Text = x.ToString();
 					// The point is placed at the middle of the thickness, using integer division.
 					// For example, Y=100 and Height=3 show 101.
@@ -620,7 +620,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 					customTextBox_EndPointX.Text = (x+width).ToString();
 					customTextBox_EndPointY.Text = (y+height/2).ToString();
 					break;
-				case Line.enumLineMode.Vertical:
+				case Line.enumLineMode.VerticalStraight:
 					customTextBox_StartPointX.Text = (x+width/2).ToString();
 					customTextBox_StartPointY.Text = y.ToString();
 					customTextBox_EndPointX.Text = (x+width/2).ToString();

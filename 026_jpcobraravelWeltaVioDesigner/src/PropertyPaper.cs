@@ -184,22 +184,22 @@ namespace jp.co.braravel.WeltaVioDesigner
 			// Each printer margin goes through TranceUnitSize with the PIXEL unit and the report
 			// DPI, so all four boxes use the same DPI.
 			this.customTextBox_MerginTop.Text = PaperSettingData.TranceUnitSize(
-				PaperSettingData.SizeUnit.PIXEL, 
+				PaperSettingData.SizeUnit.pixcel, 
 				int.Parse(this.customTextBox_ReportSettingDPI.Text),
 				printerMargin.p_integerPrintMargin_Top).ToString();
 
 			this.customTextBox_MerginBottom.Text = PaperSettingData.TranceUnitSize(
-				PaperSettingData.SizeUnit.PIXEL, 
+				PaperSettingData.SizeUnit.pixcel, 
 				int.Parse(this.customTextBox_ReportSettingDPI.Text),
 				printerMargin.p_integerPrintMargin_Bottom).ToString();
 
 			this.customTextBox_MerginLeft.Text = PaperSettingData.TranceUnitSize(
-				PaperSettingData.SizeUnit.PIXEL, 
+				PaperSettingData.SizeUnit.pixcel, 
 				int.Parse(this.customTextBox_ReportSettingDPI.Text),
 				printerMargin.p_integerPrintMargin_Left).ToString();
 
 			this.customTextBox_MerginRight.Text = PaperSettingData.TranceUnitSize(
-				PaperSettingData.SizeUnit.PIXEL, 
+				PaperSettingData.SizeUnit.pixcel, 
 				int.Parse(this.customTextBox_ReportSettingDPI.Text),
 				printerMargin.p_integerPrintMargin_Right).ToString();
 

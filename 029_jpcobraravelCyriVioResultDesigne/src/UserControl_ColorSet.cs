@@ -7,8 +7,6 @@ using System.Drawing.Drawing2D;
 using jp.co.braravel.CustomComponent;
 using jp.co.braravel.SystemPaints;
 using jp.co.braravel;
-using jp.co.braravel.Generic;
-using jp.co.braravel.Generic.FileFormat.ClosedXML.Excel;
 
 namespace jp.co.braravel.CyriVioResultDesigner
 {
