@@ -400,12 +400,17 @@ Public Class CustomComboBox
             ' This runs on every message, not only paints, so BackColor and ForeColor set directly
             ' are replaced by the next message. Use ReadOnlyBackColor/ReadOnlyForeColor and
             ' NonReadOnlyBackColor/NonReadOnlyForeColor instead.
-            If Me.ReadOnly Then
-                Me.BackColor = Me.ReadOnlyBackColor
-                Me.ForeColor = Me.ReadOnlyForeColor
-            Else
-                Me.BackColor = m_colorWorkBackColor
-                Me.ForeColor = m_colorWorkForeColor
+            ' Mono's ComboBox repaints (and so comes back here) on every colour set: set once.
+            If Not m_isSettingColor Then
+                m_isSettingColor = True
+                If Me.ReadOnly Then
+                    Me.BackColor = Me.ReadOnlyBackColor
+                    Me.ForeColor = Me.ReadOnlyForeColor
+                Else
+                    Me.BackColor = m_colorWorkBackColor
+                    Me.ForeColor = m_colorWorkForeColor
+                End If
+                m_isSettingColor = False
             End If
             ' WM_PAINT is the standard Windows paint message.
             If m.Msg = WM_PAINT Then
@@ -972,6 +977,7 @@ Public Class CustomComboBox
     Protected m_contextMenuEmpty As ContextMenu
     Protected m_colorWorkBackColor As Color
     Protected m_colorWorkForeColor As Color
+    Private m_isSettingColor As Boolean
     Protected m_useTextLinkControl As Boolean
     Protected m_useEnabledToVisibled As Boolean
     Protected m_useSelectExact As Boolean

@@ -135,8 +135,8 @@ namespace jp.co.braravel.WeltaVioDesigner
 		public void NewDoc()
 		{
 			mDocument = new SSXMLPrintDocument();
-			mDocument.PaperWidth = SSXMLCommon.PaperSettingData.GetPaperSettingDataWidth(SSXMLCommon.PaperSettingData.PaperSettingDataCatalog.A4, SSXMLCommon.PaperSettingData.SizeUnit.inch, 0) * 100;
-			mDocument.PaperHeight = SSXMLCommon.PaperSettingData.GetPaperSettingDataHeight(SSXMLCommon.PaperSettingData.PaperSettingDataCatalog.A4, SSXMLCommon.PaperSettingData.SizeUnit.inch, 0) * 100;
+			mDocument.PaperWidth = SSXMLCommon.PaperSettingData.GetPaperSettingDataWidth(SSXMLCommon.PaperSettingData.PaperSettingDataCatalog.A4, SSXMLCommon.PaperSettingData.SizeUnit.pixcel, 100);
+			mDocument.PaperHeight = SSXMLCommon.PaperSettingData.GetPaperSettingDataHeight(SSXMLCommon.PaperSettingData.PaperSettingDataCatalog.A4, SSXMLCommon.PaperSettingData.SizeUnit.pixcel, 100);
 			theFilenameToSave = null;
 			m_isNewDocument = true;
 			m_stringLoadedSettingName = "";

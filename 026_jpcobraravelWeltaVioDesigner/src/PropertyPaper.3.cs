@@ -225,6 +225,21 @@ namespace jp.co.braravel.WeltaVioDesigner
 				OpenConnectDefine(this.listView_ConnectInfo.SelectedItems[0].Text);
 		}
 
+		/// <summary>
+		/// 接続定義の新規作成（名前なし）・編集を 012 の接続定義画面で行い、一覧を読み直す。
+		/// </summary>
+		private void OpenConnectDefine(string stringConnectName)
+		{
+			WeltaVioDBConnect.Form_New form = WeltaVioDBConnect.Form_New.GetInstance();
+			form.EditType = WeltaVioDBConnect.Form_New.enumEditType.TyouhyouKun;
+			if (stringConnectName.Length > 0)
+				form.OpenDefine(stringConnectName);
+			form.ShowDialog(this);
+			form.Dispose();
+			this.listView_SQL.Items.Clear();
+			LoadConnectList();
+		}
+
 		private void customButton_DBConnectDelete_Click(object sender, System.EventArgs e)
 		{
 			if (this.listView_ConnectInfo.SelectedItems.Count == 0)
