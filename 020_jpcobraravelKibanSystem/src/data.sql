@@ -63,10 +63,11 @@ INSERT INTO AAmst業務メニュー VALUES ('40020003', 'ZBFM003', '2', '検索�
 INSERT INTO AAmst処理 VALUES ('ZBFM003', '検索フォーム新規作成');
 INSERT INTO AAmst処理権限 VALUES ('ZBFM003', '11', '', '0', '1', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0');
 INSERT INTO AAmst業務メニュー VALUES ('40030000', '', '1', 'ちょうひょうくん', '0', '', '', '');
-INSERT INTO AAmst業務メニュー VALUES ('40030001', 'ZCFM001', '2', '帳票表示', '1', '', '', '');
+-- The groups of the reports the designer (026) saves: ZCFM001 rows from 40090001, ZCFM002 rows from 40100001.
+INSERT INTO AAmst業務メニュー VALUES ('40090000', '', '1', '帳票表示', '0', '', '', '');
 INSERT INTO AAmst処理 VALUES ('ZCFM001', '帳票表示');
 INSERT INTO AAmst処理権限 VALUES ('ZCFM001', '11', '', '0', '1', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0');
-INSERT INTO AAmst業務メニュー VALUES ('40030002', 'ZCFM002', '2', '帳票編集', '1', '', '', '');
+INSERT INTO AAmst業務メニュー VALUES ('40100000', '', '1', '帳票編集', '0', '', '', '');
 INSERT INTO AAmst処理 VALUES ('ZCFM002', '帳票編集');
 INSERT INTO AAmst処理権限 VALUES ('ZCFM002', '11', '', '0', '1', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0', '0');
 INSERT INTO AAmst業務メニュー VALUES ('40030003', 'ZCFM003', '2', '帳票新規作成', '1', '', '', '');

@@ -434,10 +434,8 @@ namespace jp.co.braravel.WeltaVioDesigner
 			{
 				DBFields selectFields = new DBFields(1);
 				selectFields.AddField(new DBField("メニュー番号", null, true));
-				// 帳票の行（処理フラグ 2）だけで番号を振る（固定のメニューの行は別の番号）
-				DBFields whereFields = new DBFields(2);//検索条件レコード　1:処理ID　2:処理フラグ
+				DBFields whereFields = new DBFields(1);//検索条件レコード　1:処理ID
 				whereFields.AddField(new DBField("処理ID", menus[i, 0]));
-				whereFields.AddField(new DBField("処理フラグ", "2"));
 				DataSet wDataset = wDBControl.SelectTable("AAmst業務メニュー", selectFields, whereFields, "メニュー番号 DESC");
 				string wStringMenuID = menus[i, 1];
 				if (wDataset.Tables[0].Rows.Count > 0)

@@ -21,7 +21,8 @@ public class WeltaVioDesignerTests : IDisposable
     readonly string keyPath = Path.Combine(Application.StartupPath, "SSKEY.DAT");
     readonly string dataDir = Path.Combine(Application.StartupPath, "DATA");
     readonly string colorDir = Path.Combine(Application.StartupPath, "COLORSETTING");
-    readonly bool ownKey, ownColor;
+    readonly string trdDir = Path.Combine(Application.StartupPath, "DATA", "ちょうひょうくん", "帳票定義");
+    readonly bool ownKey, ownColor, ownData;
 
     public WeltaVioDesignerTests()
     {
@@ -34,6 +35,7 @@ public class WeltaVioDesignerTests : IDisposable
             key[16] = 1574 - 8 * 175;
             File.WriteAllBytes(keyPath, key);
         }
+        ownData = !Directory.Exists(dataDir);
         ownColor = !Directory.Exists(colorDir);
         if (ownColor)
         {
@@ -46,7 +48,8 @@ public class WeltaVioDesignerTests : IDisposable
     {
         if (ownKey) File.Delete(keyPath);
         if (ownColor) Directory.Delete(colorDir, true);
-        if (Directory.Exists(dataDir)) Directory.Delete(dataDir, true);
+        if (ownData) Directory.Delete(dataDir, true);
+        else foreach (string name in new[] { "DesignerTest.TRD", "Protected.TRD" }) File.Delete(Path.Combine(trdDir, name));
     }
 
     static T Field<T>(object o, string name)
@@ -125,7 +128,7 @@ public class WeltaVioDesignerTests : IDisposable
         doc.DBConnectName = "SalesCSV";
         ClickMenu(frame, "上書き保存(&S)");
 
-        string file = Path.Combine(dataDir, "ちょうひょうくん", "帳票定義", "DesignerTest.TRD");
+        string file = Path.Combine(trdDir, "DesignerTest.TRD");
         Assert.True(File.Exists(file));
         Assert.True(remade);
         DBFields select = new DBFields(2);
@@ -156,7 +159,7 @@ public class WeltaVioDesignerTests : IDisposable
     {
         SSXMLPrintDocument doc = new SSXMLPrintDocument();
         doc.PassWord = "secret";
-        string file = Path.Combine(dataDir, "Protected.TRD");
+        string file = Path.Combine(trdDir, "Protected.TRD");
         doc.SaveXML(file);
 
         Assert.False(OpenWithPassword(file, "wrong"));
