@@ -92,6 +92,8 @@ namespace DockPanel
 		public DockPanel()
 		{
 			InitializeComponent();
+			// ピンのアイコン（0: 固定、1: 自動で隠す）が無い時は空白の画像
+			while (imageList_icon.Images.Count < 2) imageList_icon.Images.Add(new Bitmap(16, 16));
 			m_isOpenState = true;
 		}
 
