@@ -28,13 +28,14 @@ Public Class Main
            Dim ReLogin As Boolean = True
            Dim run As Boolean = False
            Dim NeedLoginCheck As Boolean = True
+           Dim AutoLoginFailed As Boolean = False
            Dim HojinCode As String = ""
            Dim WorkerCode As String = ""
            Dim WorkerName As String = ""
            Dim UserPower As String = ""
            Dim UserID As String = ""
            Dim UserPassWord As String = ""
-           Dim stringLoginInfoFilePath As String = System.Windows.Forms.Application.StartupPath & "\\" & "LoginInfo.DAT"
+           Dim stringLoginInfoFilePath As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "LoginInfo.DAT")
 
            ' UBound is the count minus one, so this copy alone gives 0; with one other copy
            ' running, two processes match and it gives 1.
@@ -84,7 +85,7 @@ Public Class Main
                            NeedLoginCheck = True
                        Else
                            Dim ds As System.Data.DataSet = New System.Data.DataSet
-                           ds.ReadXml(System.Windows.Forms.Application.StartupPath & "\\" & "Settings.XML")
+                           ds.ReadXml(New Uri(New Uri(System.Windows.Forms.Application.StartupPath & "\"), System.Configuration.ConfigurationSettings.AppSettings("SettingsFilePath")).LocalPath)
 
                            'ログインチェックの設定
                            Try
@@ -113,6 +114,10 @@ Public Class Main
                    '生成前なので問答無用でログイン画面起動
                    NeedLoginCheck = True
                End If
+               ' After a failed automatic login the login screen comes, not the same failure again.
+               If AutoLoginFailed Then
+                   NeedLoginCheck = True
+               End If
                If NeedLoginCheck = True Then
                    '設定に「起動時にログインチェック」
                    Dim LoginForm As Form_Login = New Form_Login
@@ -134,7 +139,7 @@ Public Class Main
                Else
                    'ログイン情報から法人コードを取得
                    Dim CK As CryptFLSSKey = New CryptFLSSKey
-                   Dim Pass As String = System.Windows.Forms.Application.StartupPath & "\\" & "SSKEY.DAT"
+                   Dim Pass As String = IO.Path.Combine(System.Windows.Forms.Application.StartupPath, "SSKEY.DAT")
                    ' Without the key file the saved login cannot be decoded, so the application
                    ' stops instead of showing the login screen.
                    If Not System.IO.File.Exists(Pass) Then
@@ -164,6 +169,7 @@ Public Class Main
                            SSMessageBox.Show("ログイン情報に不備があるため、ログイン画面を開きます。", "データ異常", Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning)
                            ReLogin = True
                            NeedLoginCheck = True
+                           AutoLoginFailed = True
                            Exit Try
                        End If
                        ' The saved password must match the master record exactly, case included.
@@ -171,6 +177,7 @@ Public Class Main
                            SSMessageBox.Show("ログイン情報に不備があるため、ログイン画面を開きます。", "データ異常", Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning)
                            ReLogin = True
                            NeedLoginCheck = True
+                           AutoLoginFailed = True
                            Exit Try
                        Else
                            WorkerCode = singletonLoginUser.ABmstSyainData.SyainCD
@@ -184,6 +191,7 @@ Public Class Main
                        SSMessageBox.Show("ログイン情報に不備があるため、ログイン画面を開きます。", "データ異常", Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Warning)
                        ReLogin = True
                        NeedLoginCheck = True
+                       AutoLoginFailed = True
                    Finally
                    End Try
                End If
