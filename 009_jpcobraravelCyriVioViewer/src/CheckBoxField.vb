@@ -197,14 +197,14 @@ Public Class CheckBoxField
         Dim nodeName As String
         Dim s As String
 
-        formLoc = New Point(Integer.Parse(CurrentNode.Attributes.Item("x").Value.ToString), Integer.Parse(CurrentNode.Attributes.Item("y").Value.ToString))
+        formLoc = New Point(Integer.Parse(CurrentNode.Attributes("x").Value.ToString), Integer.Parse(CurrentNode.Attributes("y").Value.ToString))
 
         Me.Location = formLoc 'デフォルトの位置を設定
-        Me.Width = Integer.Parse(CurrentNode.Attributes.Item("width").Value.ToString)
-        Me.Height = Integer.Parse(CurrentNode.Attributes.Item("height").Value.ToString)
+        Me.Width = Integer.Parse(CurrentNode.Attributes("width").Value.ToString)
+        Me.Height = Integer.Parse(CurrentNode.Attributes("height").Value.ToString)
 
-        If Not CurrentNode.Attributes.Item("SelectType") Is Nothing Then
-            s = CurrentNode.Attributes.Item("SelectType").Value.ToString
+        If Not CurrentNode.Attributes("SelectType") Is Nothing Then
+            s = CurrentNode.Attributes("SelectType").Value.ToString
             Select Case s
                 Case "Equal"
                     mSelectType = enumSelectType.Equal
@@ -227,17 +227,17 @@ Public Class CheckBoxField
             End Select
         End If
 
-        If Not CurrentNode.Attributes.Item("ColumnName") Is Nothing Then
-            mColumnName = CurrentNode.Attributes.Item("ColumnName").Value.ToString
+        If Not CurrentNode.Attributes("ColumnName") Is Nothing Then
+            mColumnName = CurrentNode.Attributes("ColumnName").Value.ToString
         End If
 
-        If Not CurrentNode.Attributes.Item("ANDOR") Is Nothing Then
-            mANDOR = CurrentNode.Attributes.Item("ANDOR").Value.ToString
+        If Not CurrentNode.Attributes("ANDOR") Is Nothing Then
+            mANDOR = CurrentNode.Attributes("ANDOR").Value.ToString
         End If
 
         ' Read separately from Value, so the attribute order in the layout does not matter.
-        If Not CurrentNode.Attributes.Item("CheckedValue") Is Nothing Then
-            s = CurrentNode.Attributes.Item("CheckedValue").Value.ToString
+        If Not CurrentNode.Attributes("CheckedValue") Is Nothing Then
+            s = CurrentNode.Attributes("CheckedValue").Value.ToString
             Select Case s
                 Case "NumValue"
                     mCheckedValue = enumCheckedValue.Num
@@ -248,16 +248,16 @@ Public Class CheckBoxField
             End Select
         End If
 
-        If Not CurrentNode.Attributes.Item("Value") Is Nothing Then
-            mValue = CurrentNode.Attributes.Item("Value").Value.ToString
+        If Not CurrentNode.Attributes("Value") Is Nothing Then
+            mValue = CurrentNode.Attributes("Value").Value.ToString
         End If
 
-        If Not CurrentNode.Attributes.Item("GroupIndex") Is Nothing Then
-            mGroupIndex = Integer.Parse(CurrentNode.Attributes.Item("GroupIndex").Value.ToString)
+        If Not CurrentNode.Attributes("GroupIndex") Is Nothing Then
+            mGroupIndex = Integer.Parse(CurrentNode.Attributes("GroupIndex").Value.ToString)
         End If
 
-        If Not CurrentNode.Attributes.Item("TabIndex") Is Nothing Then
-            Me.TabIndex = Integer.Parse(CurrentNode.Attributes.Item("TabIndex").Value.ToString)
+        If Not CurrentNode.Attributes("TabIndex") Is Nothing Then
+            Me.TabIndex = Integer.Parse(CurrentNode.Attributes("TabIndex").Value.ToString)
         End If
 
         attributes = CurrentNode.ChildNodes

@@ -239,14 +239,14 @@ Public Class ComboBoxField
         Dim newRow As DataRow
         Dim s As String
 
-        formLoc = New Point(Integer.Parse(CurrentNode.Attributes.Item("x").Value.ToString), Integer.Parse(CurrentNode.Attributes.Item("y").Value.ToString))
+        formLoc = New Point(Integer.Parse(CurrentNode.Attributes("x").Value.ToString), Integer.Parse(CurrentNode.Attributes("y").Value.ToString))
 
         Me.Location = formLoc 'デフォルトの位置を設定
-        Me.Width = Integer.Parse(CurrentNode.Attributes.Item("width").Value.ToString)
-        Me.Height = Integer.Parse(CurrentNode.Attributes.Item("height").Value.ToString)
+        Me.Width = Integer.Parse(CurrentNode.Attributes("width").Value.ToString)
+        Me.Height = Integer.Parse(CurrentNode.Attributes("height").Value.ToString)
 
-        If Not CurrentNode.Attributes.Item("SelectType") Is Nothing Then
-            s = CurrentNode.Attributes.Item("SelectType").Value.ToString
+        If Not CurrentNode.Attributes("SelectType") Is Nothing Then
+            s = CurrentNode.Attributes("SelectType").Value.ToString
             Select Case s
                 Case "Equal"
                     mSelectType = enumSelectType.Equal
@@ -269,16 +269,16 @@ Public Class ComboBoxField
             End Select
         End If
 
-        If Not CurrentNode.Attributes.Item("ColumnName") Is Nothing Then
-            mColumnName = CurrentNode.Attributes.Item("ColumnName").Value.ToString
+        If Not CurrentNode.Attributes("ColumnName") Is Nothing Then
+            mColumnName = CurrentNode.Attributes("ColumnName").Value.ToString
         End If
 
-        If Not CurrentNode.Attributes.Item("ANDOR") Is Nothing Then
-            mANDOR = CurrentNode.Attributes.Item("ANDOR").Value.ToString
+        If Not CurrentNode.Attributes("ANDOR") Is Nothing Then
+            mANDOR = CurrentNode.Attributes("ANDOR").Value.ToString
         End If
 
-        If Not CurrentNode.Attributes.Item("ValueType") Is Nothing Then
-            s = CurrentNode.Attributes.Item("ValueType").Value.ToString
+        If Not CurrentNode.Attributes("ValueType") Is Nothing Then
+            s = CurrentNode.Attributes("ValueType").Value.ToString
             Select Case s
                 Case "Num"
                     mValueType = enumValueType.Num
@@ -287,27 +287,30 @@ Public Class ComboBoxField
             End Select
         End If
 
-        If Not CurrentNode.Attributes.Item("DataSourceSQL") Is Nothing Then
-            mDataSourceSQL = CurrentNode.Attributes.Item("DataSourceSQL").Value.ToString
+        If Not CurrentNode.Attributes("DataSourceSQL") Is Nothing Then
+            mDataSourceSQL = CurrentNode.Attributes("DataSourceSQL").Value.ToString
         End If
 
         ' ValueMember and DisplayMember must be read before ItemCount, because the item
         ' table's columns are named from them.
-        If Not CurrentNode.Attributes.Item("ValueMember") Is Nothing Then
-            Me.ValueMember = CurrentNode.Attributes.Item("ValueMember").Value.ToString
+        If Not CurrentNode.Attributes("ValueMember") Is Nothing Then
+            Me.ValueMember = CurrentNode.Attributes("ValueMember").Value.ToString
         End If
 
-        If Not CurrentNode.Attributes.Item("DisplayMember") Is Nothing Then
-            Me.DisplayMember = CurrentNode.Attributes.Item("DisplayMember").Value.ToString
+        If Not CurrentNode.Attributes("DisplayMember") Is Nothing Then
+            Me.DisplayMember = CurrentNode.Attributes("DisplayMember").Value.ToString
         End If
 
         ' ItemCount 0 builds no table, so the box stays free text. For each index i the node
         ' supplies DisplayItemList{i} and ValueItemList{i}. For example, ItemCount="2" reads
         ' DisplayItemList0, ValueItemList0, DisplayItemList1 and ValueItemList1.
-        If Not CurrentNode.Attributes.Item("ItemCount") Is Nothing Then
-            itemCount = Integer.Parse(CurrentNode.Attributes.Item("ItemCount").Value.ToString)
+        If Not CurrentNode.Attributes("ItemCount") Is Nothing Then
+            itemCount = Integer.Parse(CurrentNode.Attributes("ItemCount").Value.ToString)
             If itemCount = 0 Then
             Else
+                ' A list typed in the designer names no columns: its own are DisplayMember / ValueMember.
+                If Me.DisplayMember = "" Then Me.DisplayMember = "DisplayMember"
+                If Me.ValueMember = "" Then Me.ValueMember = "ValueMember"
                 mDataTableComboSource = New DataTable("ComboSource")
                 mDataTableComboSource.Columns.Add(Me.DisplayMember)
                 mDataTableComboSource.Columns.Add(Me.ValueMember)
@@ -318,9 +321,9 @@ Public Class ComboBoxField
                     ' A row is still added when DisplayItemList{i} is absent, leaving that
                     ' item blank. ValueItemList{i} must exist whenever DisplayItemList{i}
                     ' does.
-                    If Not CurrentNode.Attributes.Item("DisplayItemList" + loopNo1.ToString) Is Nothing Then
-                        newRow.Item(Me.DisplayMember) = CurrentNode.Attributes.Item("DisplayItemList" + loopNo1.ToString).Value.ToString
-                        newRow.Item(Me.ValueMember) = CurrentNode.Attributes.Item("ValueItemList" + loopNo1.ToString).Value.ToString
+                    If Not CurrentNode.Attributes("DisplayItemList" + loopNo1.ToString) Is Nothing Then
+                        newRow.Item(Me.DisplayMember) = CurrentNode.Attributes("DisplayItemList" + loopNo1.ToString).Value.ToString
+                        newRow.Item(Me.ValueMember) = CurrentNode.Attributes("ValueItemList" + loopNo1.ToString).Value.ToString
                     End If
                     newRow.EndEdit()
                     mDataTableComboSource.Rows.Add(newRow)
@@ -332,20 +335,20 @@ Public Class ComboBoxField
             End If
         End If
 
-        If Not CurrentNode.Attributes.Item("GroupIndex") Is Nothing Then
-            mGroupIndex = Integer.Parse(CurrentNode.Attributes.Item("GroupIndex").Value.ToString)
+        If Not CurrentNode.Attributes("GroupIndex") Is Nothing Then
+            mGroupIndex = Integer.Parse(CurrentNode.Attributes("GroupIndex").Value.ToString)
         End If
 
-        If Not CurrentNode.Attributes.Item("TabIndex") Is Nothing Then
-            Me.TabIndex = Integer.Parse(CurrentNode.Attributes.Item("TabIndex").Value.ToString)
+        If Not CurrentNode.Attributes("TabIndex") Is Nothing Then
+            Me.TabIndex = Integer.Parse(CurrentNode.Attributes("TabIndex").Value.ToString)
         End If
 
-        If Not CurrentNode.Attributes.Item("CheckListExact") Is Nothing Then
-            Me.m_useCheckListExact = Boolean.Parse(CurrentNode.Attributes.Item("CheckListExact").Value.ToString)
+        If Not CurrentNode.Attributes("CheckListExact") Is Nothing Then
+            Me.m_useCheckListExact = Boolean.Parse(CurrentNode.Attributes("CheckListExact").Value.ToString)
         End If
 
-        If Not CurrentNode.Attributes.Item("SelectExact") Is Nothing Then
-            Me.m_useSelectExact = Boolean.Parse(CurrentNode.Attributes.Item("SelectExact").Value.ToString)
+        If Not CurrentNode.Attributes("SelectExact") Is Nothing Then
+            Me.m_useSelectExact = Boolean.Parse(CurrentNode.Attributes("SelectExact").Value.ToString)
         End If
 
 
@@ -359,7 +362,7 @@ Public Class ComboBoxField
                 Me.Name = attributes(loopNo0).InnerText()
             ElseIf nodeName = "font" Then
                 Me.Font = Helpers.ResolveFont(attributes(loopNo0))
-            ElseIf nodeName = "foregroundcolor" Then
+            ElseIf nodeName = "foregroundColor" Then
                 ' Any error while reading the foreground colour is ignored and the previous
                 ' ForeColor is kept. The background colour has no such guard.
                 Try

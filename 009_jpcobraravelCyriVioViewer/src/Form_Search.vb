@@ -224,6 +224,9 @@ Public Class Form_Search
                     progress.Value = 2
                     progress.Message = "データベースに接続しています"
                     If searchRunner.Connect() = False Then
+                        progress.Close()
+                        SSMessageBox.Show("データベースに接続できません。", "接続失敗", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        Return
                     End If
 
                     progress.Value = 3

@@ -121,7 +121,10 @@ namespace jp.co.braravel.SSXMLCommon
                 switch (ConnectType)
                 {
                     case "CSV":
-                        return System.IO.File.Exists(DataSource);
+                        if (!System.IO.File.Exists(DataSource))
+                            return false;
+                        m_connection = OpenCSV();
+                        return true;
                     case "ODBC":
                         m_connection = new System.Data.Odbc.OdbcConnection("DSN=" + DataSource + ";UID=" + UserID + ";PWD=" + Password);
                         break;
@@ -185,6 +188,43 @@ namespace jp.co.braravel.SSXMLCommon
             DataSet dataset = new DataSet();
             dataset.Tables.Add(new jp.co.braravel.CSVUtil.SplitCSV().SplitCSVFile2DataTable(DataSource, 0));
             return dataset;
+        }
+
+        /// <summary>
+        /// CSV: SQL runs over the file as the table named after it (first row: the column names),
+        /// copied into an in-memory SQLite database; a value that reads back the same as a number is one.
+        /// </summary>
+        private DbConnection OpenCSV()
+        {
+            DataTable csv = new jp.co.braravel.CSVUtil.SplitCSV().SplitCSVFile2DataTable(DataSource, 0);
+            Mono.Data.Sqlite.SqliteConnection connection = new Mono.Data.Sqlite.SqliteConnection("Data Source=:memory:");
+            connection.Open();
+            if (csv.Rows.Count == 0)
+                return connection;
+            string[] columns = new string[csv.Columns.Count];
+            string[] values = new string[columns.Length];
+            for (int i = 0; i < columns.Length; i++)
+            {
+                columns[i] = "[" + csv.Rows[0][i] + "]";
+                values[i] = "?";
+            }
+            Mono.Data.Sqlite.SqliteCommand command = connection.CreateCommand();
+            command.CommandText = "CREATE TABLE [" + System.IO.Path.GetFileNameWithoutExtension(DataSource) + "] (" + string.Join(", ", columns) + ")";
+            command.ExecuteNonQuery();
+            command.CommandText = "INSERT INTO [" + System.IO.Path.GetFileNameWithoutExtension(DataSource) + "] VALUES (" + string.Join(", ", values) + ")";
+            for (int i = 0; i < columns.Length; i++)
+                command.Parameters.Add(new Mono.Data.Sqlite.SqliteParameter());
+            for (int row = 1; row < csv.Rows.Count; row++)
+            {
+                for (int i = 0; i < columns.Length; i++)
+                {
+                    string text = csv.Rows[row][i].ToString();
+                    long number;
+                    command.Parameters[i].Value = long.TryParse(text, out number) && number.ToString() == text ? (object)number : text;
+                }
+                command.ExecuteNonQuery();
+            }
+            return connection;
         }
 
         private void Close()

@@ -1521,7 +1521,7 @@ namespace jp.co.braravel.CyriVio
             set
             {
                 this.m_floatPaperHeight = value;
-                base.DefaultPageSettings.PaperSize.Height = (int)this.m_floatPaperHeight;
+                base.DefaultPageSettings.PaperSize = new System.Drawing.Printing.PaperSize("Custom", base.DefaultPageSettings.PaperSize.Width, (int)this.m_floatPaperHeight);
             }
         }
 
@@ -1539,7 +1539,7 @@ namespace jp.co.braravel.CyriVio
             set
             {
                 this.m_floatPaperWidth = value;
-                base.DefaultPageSettings.PaperSize.Width = (int)this.m_floatPaperWidth;
+                base.DefaultPageSettings.PaperSize = new System.Drawing.Printing.PaperSize("Custom", (int)this.m_floatPaperWidth, base.DefaultPageSettings.PaperSize.Height);
             }
         }
 

@@ -1,0 +1,168 @@
+Imports System.IO
+Imports System.Text
+Imports jp.co.braravel.SSXMLCommon
+Imports Kfd = jp.co.braravel.CyriVio
+Imports jp.co.braravel.CyriVioViewer
+
+<Collection("DataBase")>
+Public Class CyriVioViewerTests
+    Implements IDisposable
+
+    Private Shared ReadOnly KeyPath As String = Application.StartupPath & "\SSKEY.DAT"
+    Private Shared ReadOnly Kensaku As String = Application.StartupPath & "\DATA\けんさくくん\"
+    Private Shared ReadOnly Work As String = Path.Combine(Path.GetTempPath(), "CyriVioViewerTests")
+
+    ''' <summary>SSKEY.DAT, COLORSETTING\Default.XML, 売上 (商品名, 数量) as a CSV file and as an SQLite file, and a .KCD for each.</summary>
+    Public Sub New()
+        Dim key(16) As Byte
+        For index As Integer = 0 To 15
+            key(index) = CByte(If(index Mod 2 = 1, 49 + index \ 2, If(index = 0, 195, 197)))
+        Next
+        File.WriteAllBytes(KeyPath, key)
+        Directory.CreateDirectory(Work)
+        Directory.CreateDirectory(Application.StartupPath & "\COLORSETTING")
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "COLORSETTING", "Default.XML"), Application.StartupPath & "\COLORSETTING\Default.XML", True)
+        Directory.CreateDirectory(Kensaku & "接続定義")
+        Directory.CreateDirectory(Kensaku & "検索フォーム定義")
+        File.WriteAllText(Path.Combine(Work, "売上.csv"), "商品名,数量" & vbCrLf & "りんご,3" & vbCrLf & "みかん,1" & vbCrLf & "ぶどう,5" & vbCrLf, Encoding.GetEncoding(932))
+        File.WriteAllBytes(Path.Combine(Work, "売上.mdb"), New Byte() {})
+        For Each type As String In {"CSV", "MDB"}
+            Dim define As New DBConnectDefine
+            define.ConnectName = type & "売上"
+            define.ConnectType = type
+            define.DataSource = Path.Combine(Work, "売上." & type.ToLower())
+            define.Save(Kensaku & "接続定義\" & type & "売上.KCD")
+            define.Open()
+            If type = "MDB" Then define.RunSQL("CREATE TABLE 売上 (商品名 TEXT, 数量 INTEGER); INSERT INTO 売上 VALUES ('りんご', 3), ('みかん', 1), ('ぶどう', 5)")
+            define.Dispose()
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+            f.Close()
+        Next
+        File.Delete(KeyPath)
+        For Each folder As String In {Work, Kensaku, Application.StartupPath & "\COLORSETTING"}
+            If Directory.Exists(folder) Then Directory.Delete(folder, True)
+        Next
+    End Sub
+
+    ''' <summary>A search form written by 027's PelveVan: 商品名 (=) and 数量 (>=, a number) in group 0, 商品名 like in group 1.</summary>
+    Private Shared Function SaveForm(ByVal connect As String, Optional ByVal detailsSQL As String = "") As Form_Search
+        Dim doc As New Kfd.PelveVan(True)
+        doc.SettingName = "売上検索"
+        doc.DBConnectName = connect
+        doc.DataTable = "売上"
+        doc.FormWidth = 640
+        doc.FormHeight = 400
+        doc.ButtonStyle = Kfd.PelveVan.enumButtonDockStyle.Bottom
+        If detailsSQL <> "" Then doc.SQLType = Kfd.PelveVan.enumSQLType.Details
+        doc.DetailsSQL = detailsSQL
+        Dim name As New Kfd.TextField(100, 10, 120, 24, doc) With {.Text = "名前", .ColumnName = "商品名"}
+        Dim count As New Kfd.TextField(100, 40, 120, 24, doc) With {.Text = "数量", .ColumnName = "数量", .SelectType = Kfd.TextField.enumSelectType.GreaterThanEqualSign, .ValueType = Kfd.TextField.enumValueType.Num}
+        Dim part As New Kfd.TextField(100, 70, 120, 24, doc) With {.Text = "部分", .ColumnName = "商品名", .SelectType = Kfd.TextField.enumSelectType.LikeBoth, .GroupIndex = 1}
+        Dim combo As New Kfd.ComboBoxField(100, 100, 120, 24, doc) With {.ColumnName = "区分", .GroupIndex = 2}
+        combo.ComboSource.Rows.Add("果物", "1")
+        Dim check As New Kfd.CheckBoxField(100, 130, 120, 24, doc) With {.ColumnName = "在庫", .GroupIndex = 3}
+        Dim label As New Kfd.LabelField(10, 10, 80, 24, doc) With {.Text = "商品名"}
+        doc.StaticObjects = New Kfd.ICustomPaint() {name, count, part, combo, check, label, New Kfd.Line(5, 160, 200, 4, doc), New Kfd.Rect(4, 4, 300, 180, doc)}
+        Dim file As String = Kensaku & "検索フォーム定義\売上検索.KFD"
+        Assert.True(doc.SaveXMLDocument(file))
+        Dim form As New Form_Search
+        Assert.True(form.CommandOpenDoc(file))
+        Return form
+    End Function
+
+    ''' <summary>Sets the text fields (index in the form's order), clicks 検索 and returns what the SSMessageBox said.</summary>
+    Private Shared Function Search(ByVal form As Form_Search, ByVal ParamArray values As String()) As String
+        form.Show()
+        For Each combo As ComboBoxField In form.Controls.OfType(Of ComboBoxField)
+            combo.SelectedIndex = -1
+        Next
+        Dim fields As TextField() = form.Controls.OfType(Of TextField).ToArray()
+        For index As Integer = 0 To fields.Length - 1
+            fields(index).Text = If(index < values.Length, values(index), "")
+        Next
+        Return Click(form, "CustomButton_Search")
+    End Function
+
+    Private Shared Function Click(ByVal form As Form, ByVal button As String) As String
+        Dim message As String = Nothing
+        Dim timer As New Timer With {.Interval = 100}
+        AddHandler timer.Tick, Sub()
+                                   For Each f As Form In Application.OpenForms
+                                       If TypeOf f Is jp.co.braravel.SSMessageBox Then
+                                           message = f.Controls("label1").Text
+                                           f.Close()
+                                           Exit For
+                                       End If
+                                   Next
+                               End Sub
+        timer.Start()
+        CType(form.Controls.Find(button, True)(0), Button).PerformClick()
+        timer.Stop()
+        Return message
+    End Function
+
+    ''' <summary>The rows listed by the one open Form_SearchResults, which is closed.</summary>
+    Private Shared Function Results() As DataTable
+        Dim form As Form_SearchResults = Application.OpenForms.OfType(Of Form_SearchResults).Single()
+        Dim table As DataTable = CType(CType(form.Controls.Find("DataGrid_Results", True)(0), DataGrid).DataSource, DataTable)
+        form.Close()
+        Return table
+    End Function
+
+    <Fact>
+    Public Sub KfdWrittenByPelveVanOpensWithTheSameFields()
+        Dim form As Form_Search = SaveForm("MDB売上")
+        Assert.Equal("売上検索", form.SettingName)
+        Assert.Equal("売上", form.DataTableName)
+        Assert.Equal(DockStyle.Bottom, form.Controls.Find("panel_Button", True)(0).Dock)
+        Assert.Equal({"TextField", "TextField", "TextField", "ComboBoxField", "CheckBoxField", "LabelField", "Line", "Rect"},
+                     form.Controls.Cast(Of Control).Where(Function(c) c.GetType().Assembly Is GetType(Form_Search).Assembly).Select(Function(c) c.GetType().Name))
+        Dim count As TextField = form.Controls.OfType(Of TextField)()(1)
+        Assert.Equal(New Rectangle(100, 40, 120, count.Height), count.Bounds)
+        Assert.Equal("数量", count.Name)
+        Assert.Equal(TextField.enumSelectType.GreaterThanEqualSign, count.SelectType)
+        count.Text = "3"
+        Assert.Equal("数量 >= 3", count.GetSQLText())
+        Assert.Equal("商品名", form.Controls.OfType(Of LabelField)().Single().Text)
+        form.Show()
+        Dim combo As ComboBoxField = form.Controls.OfType(Of ComboBoxField)().Single()
+        Assert.Equal("果物", combo.GetItemText(combo.Items(0)))
+    End Sub
+
+    <Fact>
+    Public Sub SearchOverCsvAndMdbReturnsTheRightRowsAndExports()
+        For Each connect As String In {"CSV売上", "MDB売上"}
+            Dim form As Form_Search = SaveForm(connect)
+            Assert.Equal("検索内容が入力されていません。", Search(form))
+            Assert.Contains("複数の検索グループ", Search(form, "りんご", "", "ん"))
+            Assert.Equal("検索されるデータがありません。", Search(form, "", "10"))
+            Assert.Null(Search(form, "", "3"))
+            Assert.Equal({"りんご", "ぶどう"}, Results().Rows.Cast(Of DataRow).Select(Function(r) r("商品名").ToString()))
+            Assert.Null(Search(form, "", "", "か"))
+            If connect = "MDB売上" Then Exit For
+            Assert.Equal("みかん", Results().Rows(0)("商品名"))
+            form.Close()
+        Next
+
+        ' エクスポート: the list through Form_CSVExport to a CSV file
+        Click(Application.OpenForms.OfType(Of Form_SearchResults).Single(), "CustomButton_Export")
+        Dim export As Form_CSVExport = Form_CSVExport.GetInstance()
+        Assert.Equal(1, CType(export.Controls.Find("DataGrid_Preview", True)(0), DataGrid).BindingContext(CType(export.Controls.Find("DataGrid_Preview", True)(0), DataGrid).DataSource).Count)
+        export.Controls.Find("CustomTextBox_FilePath", True)(0).Text = Path.Combine(Work, "出力.csv")
+        Assert.Equal("エクスポートが完了しました。", Click(export, "CustomButton_Export"))
+        Assert.Equal({"""商品名"",""数量""", """みかん"",""1"""}, File.ReadAllLines(Path.Combine(Work, "出力.csv"), Encoding.GetEncoding(932)))
+    End Sub
+
+    <Fact>
+    Public Sub DetailsSqlReplacesEachParameter()
+        Dim form As Form_Search = SaveForm("MDB売上", "SELECT 商品名 FROM 売上 WHERE $P{数量} ORDER BY 数量 DESC")
+        Assert.Null(Search(form, "", "3"))
+        Dim table As DataTable = Results()
+        Assert.Equal(1, table.Columns.Count)
+        Assert.Equal({"ぶどう", "りんご"}, table.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+    End Sub
+End Class
