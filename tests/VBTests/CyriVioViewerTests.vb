@@ -49,11 +49,12 @@ Public Class CyriVioViewerTests
     End Sub
 
     ''' <summary>A search form written by 027's PelveVan: 商品名 (=) and 数量 (>=, a number) in group 0, 商品名 like in group 1.</summary>
-    Private Shared Function SaveForm(ByVal connect As String, Optional ByVal detailsSQL As String = "") As Form_Search
+    Private Shared Function SaveForm(ByVal connect As String, Optional ByVal detailsSQL As String = "", Optional ByVal host As jp.co.braravel.Plugin.IPluginHost = Nothing) As Form_Search
         Dim doc As New Kfd.PelveVan(True)
         doc.SettingName = "売上検索"
         doc.DBConnectName = connect
         doc.DataTable = "売上"
+        doc.UseReportName = "売上帳票"
         doc.FormWidth = 640
         doc.FormHeight = 400
         doc.ButtonStyle = Kfd.PelveVan.enumButtonDockStyle.Bottom
@@ -69,6 +70,12 @@ Public Class CyriVioViewerTests
         doc.StaticObjects = New Kfd.ICustomPaint() {name, count, part, combo, check, label, New Kfd.Line(5, 160, 200, 4, doc), New Kfd.Rect(4, 4, 300, 180, doc)}
         Dim file As String = Kensaku & "検索フォーム定義\売上検索.KFD"
         Assert.True(doc.SaveXMLDocument(file))
+        If host IsNot Nothing Then
+            ' As the host's menu runs it: the menu name is the search form's name.
+            Dim plugin As New PluginCyriVioViewer With {.Host = host}
+            plugin.Run("売上検索")
+            Return host.HostForm.MdiChildren.OfType(Of Form_Search).Single()
+        End If
         Dim form As New Form_Search
         Assert.True(form.CommandOpenDoc(file))
         Return form
@@ -115,7 +122,8 @@ Public Class CyriVioViewerTests
 
     <Fact>
     Public Sub KfdWrittenByPelveVanOpensWithTheSameFields()
-        Dim form As Form_Search = SaveForm("MDB売上")
+        Dim host As New jp.co.braravel.KibanSystem.Form_Main
+        Dim form As Form_Search = SaveForm("MDB売上", "", host)
         Assert.Equal("売上検索", form.SettingName)
         Assert.Equal("売上", form.DataTableName)
         Assert.Equal(DockStyle.Bottom, form.Controls.Find("panel_Button", True)(0).Dock)
@@ -128,9 +136,8 @@ Public Class CyriVioViewerTests
         count.Text = "3"
         Assert.Equal("数量 >= 3", count.GetSQLText())
         Assert.Equal("商品名", form.Controls.OfType(Of LabelField)().Single().Text)
-        form.Show()
-        Dim combo As ComboBoxField = form.Controls.OfType(Of ComboBoxField)().Single()
-        Assert.Equal("果物", combo.GetItemText(combo.Items(0)))
+        Assert.Equal("果物", CType(form.Controls.OfType(Of ComboBoxField)().Single().DataSource, DataTable).Rows(0)("DisplayMember"))
+        host.Dispose()
     End Sub
 
     <Fact>
@@ -164,5 +171,64 @@ Public Class CyriVioViewerTests
         Dim table As DataTable = Results()
         Assert.Equal(1, table.Columns.Count)
         Assert.Equal({"ぶどう", "りんご"}, table.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+    End Sub
+
+    <Fact>
+    Public Sub OneRecordShowsAndTheListPrints()
+        Dim form As Form_Search = SaveForm("MDB売上")
+        Assert.Null(Search(form, "", "3"))
+        Dim list As Form_SearchResults = Application.OpenForms.OfType(Of Form_SearchResults).Single()
+
+        ' 単票表示: a default .KRD is written for the columns; 先頭/次/最後 and the row number move through the rows
+        Click(list, "CustomButton_SearchResult")
+        Dim view As Form_SearchResult = Application.OpenForms.OfType(Of Form_SearchResult).Single()
+        Assert.True(File.Exists(Kensaku & "単票表示定義\売上検索.KRD"))
+        Dim name As TextField = view.Controls.Find("商品名", True).OfType(Of TextField).Single()
+        Assert.Equal("りんご", name.Text)
+        Click(view, "CustomButton_Last")
+        Assert.Equal("ぶどう", name.Text)
+        Click(view, "CustomButton_Next")
+        Assert.Equal("2", view.Controls.Find("CustomTextBox_RowNumber", True)(0).Text)
+        Click(view, "CustomButton_First")
+        Assert.Equal("りんご", name.Text)
+        view.Close()
+
+        ' 印刷 without the .TRD says so; with it, the rows print through the PDF printer
+        Assert.Contains("帳票定義ファイルが存在しません", Click(list, "CustomButton_Print"))
+        Dim reports As String = Application.StartupPath & "\DATA\ちょうひょうくん\帳票定義\"
+        Directory.CreateDirectory(reports)
+        Dim trd As String = "<jp.co.braravel.WeltaVio SettingName=""売上帳票"" PaperWidth=""827"" PaperHeight=""1169"" layout=""Portrait""><content>" &
+            "<TextField x=""100"" y=""100"" width=""400"" height=""30"" DataSource=""売上"" ColumnName=""数量"" RowNumberOfPage=""5"" RowSpace=""40""><text>No.$D{数量}</text></TextField></content></jp.co.braravel.WeltaVio>"
+        File.WriteAllText(reports & "売上帳票.TRD", New jp.co.braravel.CryptFLSSKey().Encode(trd, KeyPath, jp.co.braravel.CryptFLSSKey.CryptFLType.SkipChar))
+        Try
+            Dim pdfs As String = Path.Combine(Environment.GetEnvironmentVariable("HOME"), "PDF")
+            Dim started As DateTime = DateTime.Now.AddSeconds(-1)
+            Dim timer As New Timer With {.Interval = 200}
+            AddHandler timer.Tick, Sub()
+                                       For Each f As Form In Application.OpenForms.Cast(Of Form).ToArray()
+                                           If f.AcceptButton IsNot Nothing AndAlso f.Modal Then CType(f.AcceptButton, Button).PerformClick()
+                                       Next
+                                   End Sub
+            timer.Start()
+            CType(list.Controls.Find("CustomButton_Print", True)(0), Button).PerformClick()
+            timer.Stop()
+            Dim pdf As String = Nothing
+            For wait As Integer = 0 To 100
+                Threading.Thread.Sleep(200)
+                pdf = Directory.GetFiles(pdfs, "*.pdf").Where(Function(f) File.GetLastWriteTime(f) > started).OrderBy(Function(f) File.GetLastWriteTime(f)).LastOrDefault()
+                If pdf IsNot Nothing Then Exit For
+            Next
+            Threading.Thread.Sleep(500)
+            Dim text As Process = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.RedirectStandardOutput = True, .UseShellExecute = False})
+            Dim printed As String = text.StandardOutput.ReadToEnd()
+            Assert.Contains("No.3", printed)
+            Assert.Contains("No.5", printed)
+
+            ' プレビュー opens the preview window on the same document
+            Click(list, "CustomButton_Preview")
+            Assert.Single(Application.OpenForms.OfType(Of PrintPreviewDialog))
+        Finally
+            Directory.Delete(Application.StartupPath & "\DATA\ちょうひょうくん", True)
+        End Try
     End Sub
 End Class
