@@ -191,7 +191,15 @@ Public Class CyriVioViewerTests
         Assert.Equal("2", view.Controls.Find("CustomTextBox_RowNumber", True)(0).Text)
         Click(view, "CustomButton_First")
         Assert.Equal("りんご", name.Text)
-        view.Close()
+        ' 単票設計 (toolbar button 1): 029's designer opens that .KRD, a label and a text field a column
+        Dim flags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim toolbar As ToolBar = CType(view.Controls.Find("ToolBar_Search", True)(0), ToolBar)
+        GetType(Form_SearchResult).GetMethod("ToolBar_Search_ButtonClick", flags).Invoke(view, {toolbar, New ToolBarButtonClickEventArgs(toolbar.Buttons(1))})
+        Dim designer As Form = Application.OpenForms.OfType(Of jp.co.braravel.CyriVioResultDesigner.MainFrame).Single()
+        Dim layout As Kfd.PelveVan = CType(designer.GetType().GetField("mPelveVanResultsDocument", flags).GetValue(designer), Kfd.PelveVan)
+        Assert.Equal({"商品名", "数量"}, layout.StaticObjects.OfType(Of Kfd.TextField).Select(Function(t) t.Text))
+        Assert.Equal(2, layout.StaticObjects.OfType(Of Kfd.LabelField).Count())
+        designer.Close()
 
         ' 印刷 without the .TRD says so; with it, the rows print through the PDF printer
         Assert.Contains("帳票定義ファイルが存在しません", Click(list, "CustomButton_Print"))
