@@ -1,9 +1,12 @@
 using System;
+using System.Data;
 using System.IO;
+using System.Linq;
 using System.Reflection;
 using System.Windows.Forms;
 using jp.co.braravel.CyriVio;
 using jp.co.braravel.CyriVioResultDesigner;
+using Form_SearchResult = jp.co.braravel.CyriVioViewer.Form_SearchResult;
 using Xunit;
 
 [Collection("DataBase")]
@@ -40,6 +43,25 @@ public class CyriVioResultDesignerTests : IDisposable
 
     static void Click(MainFrame f, string item) => Field<MenuItem>(f, item).PerformClick();
 
+    // The tool panel's 保存 button; a message box that comes up (検索結果に戻りますか？) is closed.
+    static void Save(MainFrame f)
+    {
+        Timer timer = new Timer { Interval = 100 };
+        timer.Tick += (s, e) => { foreach (Form box in Application.OpenForms.OfType<jp.co.braravel.SSMessageBox>().ToArray()) box.Close(); };
+        timer.Start();
+        typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance)
+            .Invoke(Field<Control>(f, "customButton_Save"), new object[] { EventArgs.Empty });
+        timer.Dispose();
+    }
+
+    // 009's single view of the table's rows, as 単票表示 makes it
+    static Form_SearchResult View(DataTable table)
+    {
+        Form_SearchResult view = new Form_SearchResult { Result = table, SettingName = "得意先単票" };
+        view.CreateForm(table.Columns);
+        return view;
+    }
+
     [Fact]
     public void LayoutMadeInTheDesignerIsSavedWhereTheSingleViewReadsIt()
     {
@@ -65,9 +87,7 @@ public class CyriVioResultDesignerTests : IDisposable
             Click(frame, "RootbringForwardStaticMenuItem");
             Assert.Same(text, doc.StaticObjects[0]);
 
-            // the tool panel's 保存 button (no file yet: saved under the setting name)
-            typeof(Control).GetMethod("OnClick", BindingFlags.NonPublic | BindingFlags.Instance)
-                .Invoke(Field<Control>(frame, "customButton_Save"), new object[] { EventArgs.Empty });
+            Save(frame); // no file yet: saved under the setting name
         }
         Assert.True(File.Exists(file));
 
@@ -78,6 +98,33 @@ public class CyriVioResultDesignerTests : IDisposable
             Assert.Equal("NAME", ((TextField)objects[0]).ColumnName);
             Assert.Equal(120, objects[0].X);
             Assert.Equal("得意先名", ((LabelField)objects[1]).Text);
+        }
+    }
+
+    [Fact]
+    public void SingleViewShowsTheLayoutChangedInTheDesigner()
+    {
+        DataTable table = new DataTable();
+        table.Columns.Add("NAME");
+        table.Rows.Add("山田商店");
+        // 単票表示 writes the default layout for the columns; 単票設計 opens it in the designer
+        View(table).Dispose();
+        using (MainFrame frame = new MainFrame())
+        {
+            frame.Open(file);
+            PelveVan doc = Field<PelveVan>(frame, "mPelveVanResultsDocument");
+            doc.StaticObjects.OfType<TextField>().Single().X = 200;
+            Click(frame, "menuItemAddLabel");
+            ((LabelField)doc.StaticObjects.Last()).Text = "得意先名";
+            Save(frame);
+        }
+        using (Form_SearchResult view = View(table))
+        {
+            Control shown = view.Controls.Find("NAME", true).OfType<jp.co.braravel.CyriVioViewer.TextField>().Single();
+            Assert.Equal(200, shown.Left); // (before Show scales the form to its font)
+            view.Show();
+            Assert.Equal("山田商店", shown.Text);
+            Assert.Single(view.Controls.Find("得意先名", true));
         }
     }
 }
