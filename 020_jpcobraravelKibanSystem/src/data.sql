@@ -33,10 +33,10 @@ INSERT INTO AAmstコード VALUES ('AA0001', '平成', 'H', '4', 2, 19890108, 20
 INSERT INTO AAmstコード VALUES ('AA0001', '昭和', 'S', '3', 3, 19261225, 19890107);
 INSERT INTO AAmstコード VALUES ('AA0001', '大正', 'T', '2', 4, 19120730, 19261224);
 INSERT INTO AAmstコード VALUES ('AA0001', '明治', 'M', '1', 5, 18680908, 19120729);
-INSERT INTO AAmstコード VALUES ('AA0004', 'IPAGothic', '1', '1', 1, 0, 0);
-INSERT INTO AAmstコード VALUES ('AA0004', 'IPAPGothic', '1', '2', 2, 0, 0);
-INSERT INTO AAmstコード VALUES ('AA0004', 'IPAMincho', '2', '3', 3, 0, 0);
-INSERT INTO AAmstコード VALUES ('AA0004', 'IPAPMincho', '2', '4', 4, 0, 0);
+INSERT INTO AAmstコード VALUES ('AA0004', 'IPAゴシック', '1', '1', 1, 0, 0);
+INSERT INTO AAmstコード VALUES ('AA0004', 'IPA Pゴシック', '1', '2', 2, 0, 0);
+INSERT INTO AAmstコード VALUES ('AA0004', 'IPA明朝', '2', '3', 3, 0, 0);
+INSERT INTO AAmstコード VALUES ('AA0004', 'IPA P明朝', '2', '4', 4, 0, 0);
 INSERT INTO SAmstコード種別 VALUES ('SA0001', '学校権限');
 INSERT INTO SAmstコード種別 VALUES ('SA0002', 'ユーザ権限');
 INSERT INTO SAmstコード VALUES ('SA0001', '本部', '', '1', 1, 0, 0);

@@ -67,7 +67,7 @@ public class KibanSystemCommonTests
         KibanFont font = KibanFont.GetInstance();
         Assert.Equal(2, font.GothicFontCount);
         Assert.Equal(2, font.MintyoFontCount);
-        Assert.Equal("IPAGothic", font.GetGothicFont());
+        Assert.Equal("IPAゴシック", font.GetGothicFont());
         Assert.Equal("", font.GetGothicFont(3));
     }
 

@@ -87,14 +87,14 @@ Public Class KibanDefaultSettingsTests
         Dim formSettings As Form_DefaultSettings = Form_DefaultSettings.GetInstance()
         formSettings.Show()
         Try
-            Find(Of ComboBox)(formSettings, "CustomFontComboBox_GothicDefaultFont").Text = "IPAPGothic"
+            Find(Of ComboBox)(formSettings, "CustomFontComboBox_GothicDefaultFont").Text = "IPA Pゴシック"
             Find(Of Button)(formSettings, "CustomButton_Save").PerformClick()
         Finally
             formSettings.Close()
         End Try
         ' KibanFont loads once: drop the instance so that it reads the database again.
         GetType(KibanFont).GetField("m_instance", BindingFlags.NonPublic Or BindingFlags.Static).SetValue(Nothing, Nothing)
-        Assert.Equal("IPAPGothic", KibanFont.GetInstance().GetGothicFont())
+        Assert.Equal("IPA Pゴシック", KibanFont.GetInstance().GetGothicFont())
     End Sub
 
     <Fact>

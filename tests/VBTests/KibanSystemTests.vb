@@ -195,6 +195,8 @@ Public Class KibanSystemTests
         kind.AddField(New DBField("コード種別", "AA0001"))
         Dim rows As DataRowCollection = db.SelectTable("AAmstコード", Nothing, kind, "表示順 ASC").Tables(0).Rows
         Assert.Equal("令和", rows(0)("コード名称"))
+        ' The era letter is read in the Japanese culture the program runs under.
+        Assert.Equal("R", rows(0)("コード用途"))
         Assert.Equal("20190501", rows(0)("開始年月日").ToString)
         Assert.Equal("平成", rows(1)("コード名称"))
         Assert.Equal("2", rows(1)("表示順").ToString)
