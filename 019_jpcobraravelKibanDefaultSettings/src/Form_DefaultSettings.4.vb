@@ -213,6 +213,8 @@ Partial Public Class Form_DefaultSettings
         File.Delete(stringColorDirectory & "\" & stringSettingName & ".XML")
         ' The name is removed from the list only after the file deletion has not thrown.
         CustomComboBox_SettingNames.Items.Remove(stringSettingName)
+        ' The list then shows Default, so that what is shown and saved is a real scheme.
+        CustomComboBox_SettingNames.SelectedItem = "Default"
 
         CommandColorSettingDelete = True
     End Function

@@ -43,6 +43,13 @@ Public Class Main
            Dim Fm_Main As Form_Main
            'プロセスの多重起動防止
            ProcCnt = UBound(System.Diagnostics.Process.GetProcessesByName(System.Diagnostics.Process.GetCurrentProcess.ProcessName))
+           ' Under Mono every other copy goes by the runtime's name (mono-sgen): one that has this
+           ' program's file loaded counts too.
+           For Each proc As System.Diagnostics.Process In System.Diagnostics.Process.GetProcessesByName("mono-sgen")
+               For Each procModule As System.Diagnostics.ProcessModule In proc.Modules
+                   If procModule.ModuleName.Equals(IO.Path.GetFileName(GetType(Main).Assembly.Location)) Then ProcCnt += 1
+               Next
+           Next
            If ProcCnt > 0 Then
                '既に起動している
                MsgBox("多重起動はできません。")

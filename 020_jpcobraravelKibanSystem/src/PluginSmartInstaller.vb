@@ -48,6 +48,11 @@ Public Class PluginSmartInstaller
             Return False
         End If
 
+        ' Each file the list names goes into the plug-in folder, replacing one of the same name.
+        For Each datarowPluginFile As DataRow In m_datasetPluginSmartInstaller.Tables("PluginFileList").Rows
+            File.Copy(Path.Combine(m_stringPluginSmartInstallerFolder, datarowPluginFile("FileName")), Path.Combine(System.Windows.Forms.Application.StartupPath, "Plugins", datarowPluginFile("FileName")), True)
+        Next
+
         ' This recursive delete removes every expanded file, so the next package starts from an
         ' empty folder only when this one fully succeeded.
         System.IO.Directory.Delete(m_stringPluginSmartInstallerFolder, True)

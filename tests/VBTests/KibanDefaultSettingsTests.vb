@@ -138,6 +138,12 @@ Public Class KibanDefaultSettingsTests
             Assert.True(File.Exists(Path.Combine(m_colorDirectory, "Default.XML")))
             Assert.False(File.Exists(Path.Combine(m_colorDirectory, "UnitTest.XML")))
             Assert.Equal(New Object() {"Default"}, comboNames.Items.Cast(Of Object).ToArray())
+            ' After a delete Default is shown, and 保存 then writes a whole scheme for 014.
+            Assert.Equal("Default", comboNames.Text)
+            Find(Of Button)(formSettings, "CustomButton_Save").PerformClick()
+            Dim dataSetAfterDelete As New DataSet
+            dataSetAfterDelete.ReadXml(Path.Combine(m_colorDirectory, "Default.XML"))
+            Assert.Equal(1, dataSetAfterDelete.Tables("ラベル配色").Rows.Count)
         Finally
             formSettings.Close()
         End Try

@@ -126,6 +126,21 @@ Public Class KibanSystemTests
     End Sub
 
     <Fact>
+    Public Sub ASecondCopyIsRefusedAndTheFirstGoesOn()
+        Dim first As Process = Process.Start(New ProcessStartInfo("mono", "jpcobraravelKibanSystem.exe") With {.WorkingDirectory = AppDomain.CurrentDomain.BaseDirectory, .UseShellExecute = False})
+        Try
+            Threading.Thread.Sleep(3000)
+            Dim shown As New List(Of String)
+            Assert.Contains("MessageBoxForm", WithDialogs(Sub() Main.Main(New String() {}), Sub(f) shown.Add(f.Name)))
+            Assert.Empty(shown)
+            Assert.False(first.HasExited)
+        Finally
+            first.Kill()
+            first.WaitForExit()
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PluginInfoFindsThePluginClassesOfTheFolderAndSkipsOtherFiles()
         Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(dir)
@@ -142,6 +157,37 @@ Public Class KibanSystemTests
             End Using
         Finally
             Directory.Delete(dir, True)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub TheSmartInstallerPutsAPackagesListedFilesIntoPluginsAndAMismatchedOneNothing()
+        Dim keyPath As String = Path.Combine(Application.StartupPath, "SSKEY.DAT")
+        Dim plugins As String = Path.Combine(Application.StartupPath, "Plugins")
+        Dim work As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Environment.SetEnvironmentVariable("PATH", Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../out")) & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Directory.CreateDirectory(work)
+        Directory.CreateDirectory(plugins)
+        File.WriteAllBytes(keyPath, New Byte() {197, 1, 197, 2, 197, 3, 197, 4, 197, 5, 197, 6, 197, 7, 195, 8, 10})
+        File.Copy(GetType(IPlugin).Assembly.Location, Path.Combine(work, "SmartTest.dll"))
+        ' A .PLG: the file and its list (name, version, size), made by the cabinet tool as the packager does.
+        Dim makePackage = Function(name As String, size As Long) As String
+                              File.WriteAllText(Path.Combine(work, "PluginSmartInstaller.DAT"), New CryptFLSSKey().Encode( _
+                                  "<Dataset_PluginSmartInstaller><PluginFileList><FileName>SmartTest.dll</FileName><Version>0.0.0.0</Version><FileSize>" & _
+                                  size & "</FileSize></PluginFileList></Dataset_PluginSmartInstaller>", keyPath, CryptFLSSKey.CryptFLType.Normal))
+                              Process.Start(New ProcessStartInfo("gcab", "-c -n " & name & " SmartTest.dll PluginSmartInstaller.DAT") With {.WorkingDirectory = work, .UseShellExecute = False}).WaitForExit()
+                              Return Path.Combine(work, name)
+                          End Function
+        Try
+            Assert.False(New PluginSmartInstaller().PluginSmartInstall(makePackage("bad.PLG", 1)))
+            Assert.False(File.Exists(Path.Combine(plugins, "SmartTest.dll")))
+            Assert.True(New PluginSmartInstaller().PluginSmartInstall(makePackage("good.PLG", New FileInfo(Path.Combine(work, "SmartTest.dll")).Length)))
+            Assert.Equal(File.ReadAllBytes(GetType(IPlugin).Assembly.Location), File.ReadAllBytes(Path.Combine(plugins, "SmartTest.dll")))
+            Assert.False(Directory.Exists(Path.Combine(Application.StartupPath, "PluginSmartInstaller")))
+        Finally
+            File.Delete(keyPath)
+            Directory.Delete(work, True)
+            Directory.Delete(plugins, True)
         End Try
     End Sub
 
