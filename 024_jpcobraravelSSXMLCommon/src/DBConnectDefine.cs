@@ -181,12 +181,17 @@ namespace jp.co.braravel.SSXMLCommon
         }
 
         /// <summary>
-        /// CSVファイルの全行を返す (columns "0", "1", ...).
+        /// CSVファイルのデータ行を返す (first row: the column names, as OpenCSV takes it).
         /// </summary>
         public DataSet GetCSVData()
         {
             DataSet dataset = new DataSet();
-            dataset.Tables.Add(new jp.co.braravel.CSVUtil.SplitCSV().SplitCSVFile2DataTable(DataSource, 0));
+            DataTable csv = new jp.co.braravel.CSVUtil.SplitCSV().SplitCSVFile2DataTable(DataSource, 0);
+            DataTable table = dataset.Tables.Add(csv.TableName);
+            foreach (DataColumn column in csv.Columns)
+                table.Columns.Add(csv.Rows[0][column].ToString());
+            for (int row = 1; row < csv.Rows.Count; row++)
+                table.Rows.Add(csv.Rows[row].ItemArray);
             return dataset;
         }
 

@@ -78,7 +78,7 @@ Public Class WeltaVioDBConnectTests
             Assert.Null(Click(Nothing, "CustomButton_OK", "CustomTextBox_ConnectName", "CSV定義", "RadioButton_CSV", "", "CustomTextBox_CSVFilePath", Path.Combine(Work, "sales.csv")))
             Dim csv As New DBConnectDefine(Defines & "CSV定義.TCD")
             Assert.True(csv.Open())
-            Assert.Equal("りんご", csv.GetCSVData().Tables(0).Rows(1)(0))
+            Assert.Equal("りんご", csv.GetCSVData().Tables(0).Rows(0)("商品名"))
 
             Click(Nothing, "CustomButton_OK", "CustomTextBox_ConnectName", "ODBC定義", "RadioButton_ODBC", "", "CustomComboBox_ODBCDSNName", "SalesDSN", "CheckBox_ODBCListAdd", "")
             Dim odbc As New DBConnectDefine(Defines & "ODBC定義.TCD")

@@ -7,13 +7,13 @@ Imports jp.co.braravel.WeltaVioViewer
 ' In the DataBase collection: its lock keeps the other tests that use StartupPath (SSKEY.DAT, DATA) from running meanwhile.
 <Collection("DataBase")>
 Public Class WeltaVioViewerTests
-    ' A title, a line and a frame, and a DB text over the CSV's columns with its DB rect: 3 rows a page.
+    ' A title, a line and a frame, and a DB text over the CSV's columns (by the header's names) with its DB rect: 3 rows a page.
     Const Trd As String = "<jp.co.braravel.WeltaVio SettingName=""Sales"" PaperWidth=""827"" PaperHeight=""1169"" layout=""Portrait"" DBConnectName=""SalesCSV"" SQLName="""">" & _
         "<margins left=""50"" top=""50"" right=""50"" bottom=""50"" /><content>" & _
         "<TextField x=""100"" y=""100"" width=""600"" height=""40""><text horAlignment=""Center"">Monthly Sales</text></TextField>" & _
         "<Line x=""100"" y=""160"" width=""600"" height=""2"" LineMode=""HorizontalStraight""><border width=""2"" color=""Black"" /></Line>" & _
         "<Rect x=""90"" y=""90"" width=""620"" height=""400""><border width=""1"" color=""Black"" /></Rect>" & _
-        "<TextField x=""100"" y=""200"" width=""400"" height=""30"" DataSource=""SalesCSV"" ColumnName=""0"" RowNumberOfPage=""3"" RowSpace=""40""><text>$D{0} : $D{1} yen</text></TextField>" & _
+        "<TextField x=""100"" y=""200"" width=""400"" height=""30"" DataSource=""SalesCSV"" ColumnName=""氏名"" RowNumberOfPage=""3"" RowSpace=""40""><text>$D{氏名} : $D{給与} yen</text></TextField>" & _
         "<Rect x=""100"" y=""200"" width=""400"" height=""30"" DataSource=""SalesCSV"" RowNumberOfPage=""3"" RowSpace=""40""><border width=""1"" color=""Gray"" /></Rect>" & _
         "</content></jp.co.braravel.WeltaVio>"
 
@@ -43,7 +43,8 @@ Public Class WeltaVioViewerTests
             Directory.CreateDirectory(work)
             File.WriteAllText(trdPath, New CryptFLSSKey().Encode(Trd, keyPath, CryptFLSSKey.CryptFLType.SkipChar))
             Dim csv As String = Path.Combine(work, "sales.csv")
-            File.WriteAllLines(csv, {"Item1,100", "Item2,200", "Item3,300", "Item4,400", "Item5,500"})
+            ' Shift_JIS, the first row the column names the designer lists.
+            File.WriteAllLines(csv, {"氏名,給与", "Item1,100", "Item2,200", "Item3,300", "Item4,400", "Item5,500"}, System.Text.Encoding.GetEncoding(932))
             Dim define As New DBConnectDefine()
             define.ConnectName = "SalesCSV"
             define.ConnectType = "CSV"
