@@ -255,7 +255,7 @@ namespace jp.co.braravel.WeltaVio {
 						try
 						{
 							// parse the text for the background colour
-							mBackgroundColor = Color.FromName(stampNodeList[i].Attributes["color"].Value);
+							mBackgroundColor = ReadColor(stampNodeList[i], mBackgroundColor);
 						}
 						catch (Exception) { }
 						break;
@@ -264,7 +264,7 @@ namespace jp.co.braravel.WeltaVio {
 						try
 						{
 							// parse the text for the border colour
-							mBorderColor = Color.FromName(stampNodeList[i].Attributes["color"].Value);
+							mBorderColor = ReadColor(stampNodeList[i], mBorderColor);
 
 							// load the border width
 							mBorderWidth = stampNodeList[i].Attributes["width"] == null ? 0 : System.Convert.ToInt32(stampNodeList[i].Attributes["width"].Value);

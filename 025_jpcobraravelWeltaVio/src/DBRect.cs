@@ -320,7 +320,7 @@ namespace jp.co.braravel.WeltaVio {
 		CurrentWriter.WriteAttributeString("RowSpace", RowSpace.ToString());
 
     CurrentWriter.WriteStartElement("backgroundColor");
-    // Colours are saved by Name and read back with Color.FromName in LoadFromXMLNode.
+    // Colours are saved by Name and read back with ReadColor in LoadFromXMLNode.
     CurrentWriter.WriteAttributeString("color", this.mBackgroundColor.Name);
     CurrentWriter.WriteEndElement();
     CurrentWriter.WriteStartElement("border");
@@ -361,14 +361,14 @@ namespace jp.co.braravel.WeltaVio {
         case "backgroundColor":
           // If reading the colour fails, the colour already held is kept.
           try {
-						mBackgroundColor = Color.FromName(CurrentNode.ChildNodes[a].Attributes["color"].Value);
+						mBackgroundColor = ReadColor(CurrentNode.ChildNodes[a], mBackgroundColor);
           } catch (Exception) {
             // ここに色の読み取りに失敗した時にも追加の処理を書くことが可能
           }
           break;
         case "border":
           try {
-						mBorderColor = Color.FromName(CurrentNode.ChildNodes[a].Attributes["color"].Value);
+						mBorderColor = ReadColor(CurrentNode.ChildNodes[a], mBorderColor);
 						// A missing width attribute means 0, which draws no border.
 						mBorderWidth = (CurrentNode.ChildNodes[a].Attributes["width"] == null) ? 0 : Convert.ToInt32(CurrentNode.ChildNodes[a].Attributes["width"].Value);
 					}

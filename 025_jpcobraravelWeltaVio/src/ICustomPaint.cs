@@ -276,12 +276,15 @@ namespace jp.co.braravel.WeltaVio
 		}
 		/// <summary>
 		/// 子要素の色を読み込みます。読めない場合は既定の色を返します。
+		/// Color.Name is a known name, or the ARGB in hex for a colour without one.
 		/// </summary>
 		protected static Color ReadColor(XmlNode ColorNode, Color DefaultColor)
 		{
 			try
 			{
-				return Color.FromName(ColorNode.Attributes["color"].Value);
+				int argb;
+				string name = ColorNode.Attributes["color"].Value;
+				return Int32.TryParse(name, System.Globalization.NumberStyles.HexNumber, null, out argb) ? Color.FromArgb(argb) : Color.FromName(name);
 			}
 			catch (Exception)
 			{

@@ -144,7 +144,7 @@ namespace jp.co.braravel.WeltaVio
 		/// <param name="CurrentWriter">追加するWriter</param>
 		public override void AddXMLToWriter(ref XmlTextWriter CurrentWriter)
 		{
-			// Colours are written as Color.Name and read back with Color.FromName in
+			// Colours are written as Color.Name and read back with ReadColor in
 			// LoadFromXMLNode, so both sides must stay in step. The element and attribute names
 			// here are the ones the loader looks for.
 			CurrentWriter.WriteStartElement("Line");
@@ -222,7 +222,7 @@ namespace jp.co.braravel.WeltaVio
 						try
 						{
 							//色をよみこみ
-							this.mBackgroundColor = Color.FromName(xmlnodes[i].Attributes["color"].Value);
+							this.mBackgroundColor = ReadColor(xmlnodes[i], this.mBackgroundColor);
 						}
 						catch (Exception)
 						{
@@ -232,9 +232,9 @@ namespace jp.co.braravel.WeltaVio
 						try
 						{
 							//ボーダー
-							this.mBorderColor = Color.FromName(xmlnodes[i].Attributes["color"].Value);
-							// A missing width becomes 0, which Paint treats as no line. A missing
-							// color throws before this line, so the old width stays.
+							this.mBorderColor = ReadColor(xmlnodes[i], this.mBorderColor);
+							// A missing width becomes 0, which Paint treats as no line.
+							// A missing color keeps the old one.
 							this.mBorderWidth = (xmlnodes[i].Attributes["width"] == null ? 0 : Convert.ToInt32(xmlnodes[i].Attributes["width"].Value));
 						}
 						catch (Exception)

@@ -27,19 +27,24 @@ public class WeltaVioTests
   </content>
 </jp.co.braravel.WeltaVio>";
 
+    static readonly string keyPath = Path.Combine(Application.StartupPath, "SSKEY.DAT");
+
+    // Makes StartupPath's SSKEY.DAT unless there is one; true when it made it.
+    static bool MakeKey()
+    {
+        if (File.Exists(keyPath)) return false;
+        // SSKEY.DAT: even-position bytes sum to 1574, odd-position bytes are the key.
+        byte[] key = new byte[18];
+        for (int i = 0; i < 17; i++) key[i] = (byte)(i % 2 == 0 ? 175 : 0x31 + i);
+        key[16] = 1574 - 8 * 175;
+        File.WriteAllBytes(keyPath, key);
+        return true;
+    }
+
     [Fact]
     public void TrdFilledWithDataPrintsRowsAcrossPagesToPdf()
     {
-        string keyPath = Path.Combine(Application.StartupPath, "SSKEY.DAT");
-        bool ownKey = !File.Exists(keyPath);
-        if (ownKey)
-        {
-            // SSKEY.DAT: even-position bytes sum to 1574, odd-position bytes are the key.
-            byte[] key = new byte[18];
-            for (int i = 0; i < 17; i++) key[i] = (byte)(i % 2 == 0 ? 175 : 0x31 + i);
-            key[16] = 1574 - 8 * 175;
-            File.WriteAllBytes(keyPath, key);
-        }
+        bool ownKey = MakeKey();
         string trdPath = Path.GetTempFileName();
         try
         {
@@ -87,6 +92,38 @@ public class WeltaVioTests
             using (Bitmap page = new Bitmap(827, 1169))
             using (Graphics g = Graphics.FromImage(page))
                 Assert.False(doc.SSXMLPrintDocument_PrintPage(g));
+        }
+        finally
+        {
+            File.Delete(trdPath);
+            if (ownKey) File.Delete(keyPath);
+        }
+    }
+
+    [Fact]
+    public void PickedColoursReadBackAfterSaveAndOpen()
+    {
+        bool ownKey = MakeKey();
+        string trdPath = Path.GetTempFileName();
+        try
+        {
+            // A colour without a known name is saved as its ARGB in hex; a known one by its name.
+            SSXMLPrintDocument doc = new SSXMLPrintDocument();
+            Line line = new Line();
+            line.BorderColor = Color.FromArgb(255, 0, 0, 0);
+            line.BackgroundColor = Color.Red;
+            DBRect rect = new DBRect();
+            rect.DataSource = "SalesCSV";
+            rect.BorderColor = Color.FromArgb(255, 10, 20, 30);
+            doc.InsertObject(0, line);
+            doc.InsertObject(1, rect);
+            doc.SaveXML(trdPath);
+
+            doc = new SSXMLPrintDocument();
+            doc.setXML(trdPath);
+            Assert.Equal(Color.FromArgb(255, 0, 0, 0), ((Line)doc.Objects[0]).BorderColor);
+            Assert.Equal(Color.Red, ((Line)doc.Objects[0]).BackgroundColor);
+            Assert.Equal(Color.FromArgb(255, 10, 20, 30), ((DBRect)doc.Objects[1]).BorderColor);
         }
         finally
         {
