@@ -810,7 +810,7 @@ Public Class CustomComboBox
             '文字長さをカストタイプの設定を行い計算する
             Select Case m_listcounttypeCode
                 Case ListCountType.Shift_JIS
-                    If MyBase.Focused Then
+                    If MyBase.Focused AndAlso 0 < MyBase.MaxLength Then
                         '文字数のチェック
                         While MyBase.MaxLength < System.Text.Encoding.GetEncoding("shift-jis").GetByteCount(Me.Text)
                             ' The caret sits after the character just entered, so the one before
@@ -821,14 +821,13 @@ Public Class CustomComboBox
                             End If
                             ' Assigning Text raises OnTextChanged again, which runs this loop on
                             ' the shorter text. Every pass removes a character, so the recursion
-                            ' always ends, at worst with empty text. With MaxLength 0 every
-                            ' character is removed.
+                            ' always ends, at worst with empty text. MaxLength 0 means no limit.
                             Me.Text = Me.Text.Remove(lngSelectStart, 1)
                             MyBase.SelectionStart = lngSelectStart
                         End While
                     End If
                 Case ListCountType.UniCode
-                    If MyBase.Focused Then
+                    If MyBase.Focused AndAlso 0 < MyBase.MaxLength Then
                         '文字数のチェック
                         While MyBase.MaxLength < System.Text.Encoding.GetEncoding("unicode").GetByteCount(Me.Text)
                             lngSelectStart = MyBase.SelectionStart() - 1
@@ -950,16 +949,15 @@ Public Class CustomComboBox
                 ' once the limit is already reached. With Shift-JIS, MaxLength 10 and 9 bytes
                 ' present, a full-width key is still accepted and makes 11 bytes, which
                 ' OnTextChanged then trims. A non-empty selection lets the key through because the
-                ' character replaces it. With MaxLength 0, the ComboBox default, every key but
-                ' Backspace and Enter is refused.
-                If MyBase.MaxLength <= lngByteCount _
+                ' character replaces it. MaxLength 0, the ComboBox default, means no limit.
+                If 0 < MyBase.MaxLength AndAlso MyBase.MaxLength <= lngByteCount _
                     AndAlso MyBase.SelectionLength = 0 Then
                     e.Handled = True
                     Exit Sub
                 End If
             ElseIf m_listcounttypeCode = ListCountType.UniCode Then
                 lngByteCount = System.Text.Encoding.GetEncoding("unicode").GetByteCount(Me.Text)
-                If MyBase.MaxLength <= lngByteCount _
+                If 0 < MyBase.MaxLength AndAlso MyBase.MaxLength <= lngByteCount _
                     AndAlso MyBase.SelectionLength = 0 Then
                     e.Handled = True
                     Exit Sub

@@ -817,7 +817,7 @@ Public Property UseFloatNumber() As Boolean
                 Case ListCountType.Shift_JIS
                     ' Trimming runs only while focused, so text set in code while the box is
                     ' unfocused is never shortened here.
-                    If Me.Focused Then
+                    If Me.Focused AndAlso 0 < Me.MaxLength Then
                         If Me.CheckFormat = ListCheckMethod.Currency Then
                             ' Removes the character just before the caret until the Shift-JIS byte
                             ' count fits MaxLength. This catches pastes and double-byte characters
@@ -845,7 +845,7 @@ Public Property UseFloatNumber() As Boolean
                         End If
                     End If
                 Case ListCountType.UniCode
-                    If Me.Focused Then
+                    If Me.Focused AndAlso 0 < Me.MaxLength Then
                         If Me.CheckFormat = ListCheckMethod.Currency Then
                             ' The "unicode" encoding is UTF-16 at two bytes per character, so
                             ' MaxLength 10 allows 5 characters here.
@@ -1036,13 +1036,13 @@ Public Property UseFloatNumber() As Boolean
                 ' under the limit. For example, with MaxLength 4, "abc" accepts a full-width
                 ' character, giving 5 bytes, and OnTextChanged then trims it. When text is
                 ' selected, the key replaces the selection and is let through.
-                If Me.MaxLength <= l AndAlso Me.SelectionLength = 0 Then
+                If 0 < Me.MaxLength AndAlso Me.MaxLength <= l AndAlso Me.SelectionLength = 0 Then
                     e.Handled = True
                     Exit Sub
                 End If
             ElseIf m_listcounttypeCode = ListCountType.UniCode Then
                 Dim l As Long = System.Text.Encoding.GetEncoding("unicode").GetByteCount(Me.Text)
-                If Me.MaxLength <= l AndAlso Me.SelectionLength = 0 Then
+                If 0 < Me.MaxLength AndAlso Me.MaxLength <= l AndAlso Me.SelectionLength = 0 Then
                     e.Handled = True
                     Exit Sub
                 End If

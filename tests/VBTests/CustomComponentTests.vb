@@ -55,6 +55,20 @@ Public Class CustomComponentTests
     End Sub
 
     <Fact>
+    Public Sub MaxLengthZeroIsNoLimit()
+        Assert.False(New Box With {.MaxLength = 0}.Key("a"c))
+        Using f As New Form()
+            Dim c As New CustomComboBox()
+            c.Items.AddRange(New Object() {"大阪", "東京"})
+            f.Controls.Add(c)
+            f.Show()
+            c.Focus()
+            c.SelectedIndex = 1
+            Assert.Equal("東京", c.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub CalenderMiniLaysOutTheMonthFromSunday()
         Dim c As New CustomCalenderMini With {.SelectDate = New Date(2024, 3, 15)}
         c.DispCalender()
