@@ -110,10 +110,9 @@ Public Class SplitCSV
                 If isStartQuatation = False AndAlso charOfData = "," Then
                     Dim strResult As String = str.Substring(startOfString, indexOfString - startOfString)
 
-                    ' Only the outer quotes are stripped. Doubled quotes inside the value are kept
-                    ' as they are.
+                    ' The outer quotes are stripped and a doubled quote inside reads as one.
                     If strResult.StartsWith("""") AndAlso strResult.EndsWith("""") Then
-                        strResult = strResult.Substring(1, strResult.Length - 2)
+                        strResult = strResult.Substring(1, strResult.Length - 2).Replace("""""", """")
                     End If
 
                     result.Add(strResult)
@@ -130,7 +129,7 @@ Public Class SplitCSV
                 Dim strLast As String = str.Substring(startOfString)
 
                 If strLast.Length >= 2 AndAlso strLast.StartsWith("""") AndAlso strLast.EndsWith("""") Then
-                    strLast = strLast.Substring(1, strLast.Length - 2)
+                    strLast = strLast.Substring(1, strLast.Length - 2).Replace("""""", """")
                 End If
 
                 result.Add(strLast)

@@ -21,4 +21,19 @@ Public Class CSVUtilTests
             File.Delete(path)
         End Try
     End Sub
+
+    <Fact>
+    Public Sub DoubledQuoteReadsBackAsOne()
+        Dim table As New DataTable("t")
+        table.Columns.Add("品名")
+        table.Columns.Add("備考")
+        table.Rows.Add("みかん ""特選""", "a""b")
+        Dim path As String = IO.Path.GetTempFileName()
+        Try
+            Assert.True(New ExportCSV().ExportFile(path, table, False))
+            Assert.Equal(New String() {"みかん ""特選""", "a""b"}, New SplitCSV().SplitCSVFile2Strings(path, 0)(0))
+        Finally
+            File.Delete(path)
+        End Try
+    End Sub
 End Class
