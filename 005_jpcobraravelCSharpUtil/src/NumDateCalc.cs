@@ -344,10 +344,10 @@ namespace jp.co.braravel.CSharpUtil
 			decimal decimalWork = new decimal(0);
 
 			// 年数を１年につき12ヶ月にしてトータルをだす
-			decimalWork = decimal.Multiply(DiffYear(decimalYear), new decimal(12));
+			decimalWork = decimal.Multiply(decimal.Subtract(m_decimalYear, decimalYear), new decimal(12));
 
 			// 月の差をトータルプラスする
-			return decimal.Add(decimalWork, Math.Abs(decimal.Subtract(m_decimalMonth , decimalMonth)));
+			return Math.Abs(decimal.Add(decimalWork, decimal.Subtract(m_decimalMonth , decimalMonth)));
 		}
 
 		public int DiffMonth(int intYear, int intMonth)

@@ -14,6 +14,13 @@ public class CSharpUtilTests
     }
 
     [Fact]
+    public void DiffMonthCountsAcrossYears()
+    {
+        Assert.Equal(9, new NumDateCalc(2019, 4, 1).DiffMonth(2020, 1));
+        Assert.Equal(9, new NumDateCalc(2020, 1, 1).DiffMonth(2019, 4));
+    }
+
+    [Fact]
     public void TaxIsCutTowardZero()
     {
         CurrencyCalc calc = new CurrencyCalc();
