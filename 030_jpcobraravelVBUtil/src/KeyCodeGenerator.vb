@@ -306,7 +306,7 @@ Public Class KeyCodeGenerator
                 DataRow_CodeTuubanKanri("法人CD") = stringHojinCD
                 DataRow_CodeTuubanKanri("サブシステムID") = stringSystemID
                 DataRow_CodeTuubanKanri("グループコード") = stringGroupCode
-                DataRow_CodeTuubanKanri("通番") = "2"
+                DataRow_CodeTuubanKanri("通番") = "1"
                 DataRow_CodeTuubanKanri.EndEdit()
 
                 DataSet_CodeTuubanKanri.Tables(0).Rows.Add(DataRow_CodeTuubanKanri)

@@ -24,6 +24,7 @@ Public Class KeyCodeGeneratorTests
 
         Dim generator As New KeyCodeGenerator()
         Assert.Equal("E0001", generator.NewKeyCode("社員", "0001", "AB", Nothing))
+        Assert.True(generator.CountUpKeyCode("社員", "0001", "AB", Nothing))
         Assert.Equal("E0002", generator.NewKeyCode("社員", "0001", "AB", Nothing))
         Assert.True(generator.CountUpKeyCode("社員", "0001", "AB", Nothing))
         Assert.Equal("E0003", generator.NewKeyCode("社員", "0001", "AB", Nothing))
