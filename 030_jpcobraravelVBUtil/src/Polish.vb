@@ -28,8 +28,10 @@ Public Class Polish
   Public Sub New(ByVal StringExpression As String)
     Dim NodeRoot As Node
     NodeRoot = New Node(StringExpression, Nothing, Nothing)
-    ' Only half-width spaces are removed. The ByRef argument writes the result back to Expression.
+    ' Only half-width spaces are removed, then brackets around the whole expression. The ByRef
+    ' argument writes the result back to Expression.
     RemoveExpressionSpace(NodeRoot.Expression)
+    RemoveExpressionBracket(NodeRoot.Expression)
     DivideExpression(NodeRoot)
     Dim StringPerthExpresion As String = NodeRoot.TraversePostorder
     ' Only one leading and one trailing comma are stripped from the postorder text.
@@ -94,8 +96,7 @@ Public Class Polish
     If stringExpression.Length <= 0 Then Return -1            '文字列を確認
     '変数宣言
     Dim intOperatorReturn As Integer = -1
-    ' Operands get &H10000, the same as the starting lowest value, so with the strict comparison
-    ' an operand is never returned.
+    ' Operands get &H10000 or more, so they are never returned.
     Dim intPriority As Integer = &H10000
     Dim intPriorityLowest As Integer = &H10000
     Dim intBracketsNest As Integer = 0
@@ -130,10 +131,10 @@ Public Class Polish
       If boolBrackets = False Then
         ' Bracket tokens themselves are skipped. Each nesting level adds 10, so an operator inside
         ' brackets is chosen only when none lies outside them. Among equal priorities, the
-        ' leftmost wins.
+        ' rightmost wins, so 10-4-3 splits as (10-4)-3.
         intPriority = intPriority + intBracketsNest * 10
         '優先度をチェック
-        If intPriority < intPriorityLowest Then
+        If intPriority <= intPriorityLowest AndAlso intPriority < &H10000 Then
           intOperatorReturn = intCount
           intPriorityLowest = intPriority
         End If
