@@ -170,7 +170,7 @@ Public Class Math
 
         RoundUp = Int(RoundUp)
 
-        If decimalKarisu >= 0.1 Then
+        If decimalKarisu > 0 Then
             RoundUp = RoundUp + 1
         End If
 

@@ -10,4 +10,10 @@ Public Class CalcRPNTests
         Assert.Equal("3", New CalcRPN("(1+2)").Calc())
         Assert.Equal("2", New CalcRPN("((2))").Calc())
     End Sub
+
+    <Fact>
+    Public Sub RoundUpTakesAnyFraction()
+        Assert.Equal(2D, New jp.co.braravel.VBUtil.Math().RoundUp(1.05D, 0))
+        Assert.Equal(1D, New jp.co.braravel.VBUtil.Math().RoundUp(1D, 0))
+    End Sub
 End Class
