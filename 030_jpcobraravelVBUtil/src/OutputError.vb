@@ -50,6 +50,8 @@ Public Class OutputError
 
                 intFileCount = intFileCount + 1
             Next
+            ' With no log yet the name has no folder: the log goes in Log\Trace all the same.
+            StringCreateOldTraceFilePath = Path.Combine(StringTraceFiledDirectryPath, StringCreateOldTraceFilePath)
             StringTraceFilePathBase = StringCreateOldTraceFilePath
             If File.Exists(StringTraceFilePathBase) Then
                 Dim FileInfoTraceFile As New FileInfo(StringTraceFilePathBase)   'トレースログの存在確認

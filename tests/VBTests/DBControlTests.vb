@@ -121,4 +121,31 @@ Public Class DBControlTests
         Assert.Null(GroupName("81"))
         m_db.DeleteQuery("AAmst権限グループ", Fields(New DBField("権限グループID", "80")))
     End Sub
+
+    ' OutputError as DBControl and the screens call it, with the program's FileOutput switch on
+    ' (in an AppDomain of its own, which reads its own configuration).
+    <Fact>
+    Public Sub FirstTraceLogGoesToLogTrace()
+        Dim name As String = "Trace" & Guid.NewGuid().ToString("N")
+        Dim config As String = Path.GetTempFileName()
+        File.WriteAllText(config, "<configuration><appSettings><add key=""NowEditTraceFileName"" value=""" & name & """ /></appSettings>" &
+                          "<system.diagnostics><switches><add name=""FileOutput"" value=""1"" /></switches></system.diagnostics></configuration>")
+        Dim logFolder As String = Path.Combine(Application.StartupPath, "Log")
+        Dim madeFolder As Boolean = Not Directory.Exists(logFolder)
+        Dim domain As AppDomain = AppDomain.CreateDomain(name, Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = config})
+        Try
+            domain.DoCallBack(AddressOf OutputFirstError)
+            Assert.Contains("一件目", File.ReadAllText(Path.Combine(logFolder, "Trace", name & "01.log")))
+        Finally
+            AppDomain.Unload(domain)
+            File.Delete(config)
+            File.Delete(name & "01.log")
+            File.Delete(Path.Combine(logFolder, "Trace", name & "01.log"))
+            If madeFolder AndAlso Directory.Exists(logFolder) Then Directory.Delete(logFolder, True)
+        End Try
+    End Sub
+
+    Private Shared Sub OutputFirstError()
+        Dim outputError As New OutputError(New Exception("一件目"), "")
+    End Sub
 End Class
