@@ -101,7 +101,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.Name = "MainFrame";
 			this.Text = "帳票デザイナ";
 			this.Load += new System.EventHandler(this.MainFrame_Load);
-			EnableDocumentMenus(false);
+			// メニューは有効のまま表示する（Mono の MDI 子では、親のメニューは表示した時のメニューの写しで、後から有効にしても届かない）
 		}
 
 		private void MainFrame_Load(object sender, System.EventArgs e)

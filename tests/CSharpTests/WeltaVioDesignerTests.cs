@@ -155,6 +155,22 @@ public class WeltaVioDesignerTests : IDisposable
     }
 
     [Fact]
+    public void DesignerShownInsideTheMainWindowHasItsDocumentMenusEnabledThere()
+    {
+        // As the plug-in shows it: MdiParent, Show, then NewDoc. The main window shows the merged copies.
+        using (Form host = new Form { IsMdiContainer = true, Menu = new MainMenu(new[] { new MenuItem("ファイル(&F)") }) })
+        {
+            host.Show();
+            MainFrame frame = new MainFrame { MdiParent = host };
+            frame.Show();
+            frame.NewDoc();
+            MenuItem[] merged = frame.MergedMenu.MenuItems.Cast<MenuItem>().SelectMany(m => new[] { m }.Concat(m.MenuItems.Cast<MenuItem>())).ToArray();
+            string[] names = { "上書き保存(&S)", "名前を付けて保存(&A)", "用紙設定(&U)...", "挿入(&I)", "編集(&E)" };
+            Assert.Equal(names, merged.Where(m => names.Contains(m.Text) && m.Enabled).Select(m => m.Text));
+        }
+    }
+
+    [Fact]
     public void ProtectedLayoutIsRefusedWithAWrongPasswordAndOpensWithTheRightOne()
     {
         SSXMLPrintDocument doc = new SSXMLPrintDocument();
