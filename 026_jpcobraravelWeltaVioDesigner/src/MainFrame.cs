@@ -266,10 +266,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			{
 				case DesignPane.DesignToolType.TextField: obj = new TextField(); break;
 				case DesignPane.DesignToolType.DBTextField: obj = new DBTextField(); break;
-				case DesignPane.DesignToolType.Line: obj = new Line(); break;
-				case DesignPane.DesignToolType.DBLine: obj = new DBLine(); break;
+				// 罫線・DB矩形は矩形と同じ既定値（幅1、黒の線、透明の背景、選択できる。DBは1ページ1行）で始める
+				case DesignPane.DesignToolType.Line: obj = new Line { BorderWidth = 1, BorderColor = Color.Black, BackgroundColor = Color.Transparent, Selectable = true }; break;
+				case DesignPane.DesignToolType.DBLine: obj = new DBLine { RowNumberOfPage = 1, BorderWidth = 1, BorderColor = Color.Black, BackgroundColor = Color.Transparent, Selectable = true }; break;
 				case DesignPane.DesignToolType.Rect: obj = new Rect(); break;
-				case DesignPane.DesignToolType.DBRect: obj = new DBRect(); break;
+				case DesignPane.DesignToolType.DBRect: obj = new DBRect { RowNumberOfPage = 1, BorderWidth = 1, BorderColor = Color.Black, BackgroundColor = Color.Transparent }; break;
 				case DesignPane.DesignToolType.PictureBox: obj = new WeltaVio.PictureBox(); break;
 				default: return;
 			}

@@ -171,6 +171,36 @@ public class WeltaVioDesignerTests : IDisposable
     }
 
     [Fact]
+    public void NewLineAndDBRectAreVisibleSelectableAndTransparent()
+    {
+        using (MainFrame frame = new MainFrame())
+        {
+            frame.NewDoc();
+            DesignPane pane = (DesignPane)frame.Controls.Find("designPane", true)[0];
+            SSXMLPrintDocument doc = Field<SSXMLPrintDocument>(frame, "mDocument");
+            foreach (DesignPane.DesignToolType tool in new[] { DesignPane.DesignToolType.Line, DesignPane.DesignToolType.DBLine, DesignPane.DesignToolType.DBRect })
+            {
+                pane.ActiveTool = tool;
+                Drag(pane, 100, 50 + 40 * doc.Objects.Count, 300, 80 + 40 * doc.Objects.Count);
+            }
+            // Each selected again after a click on the empty page, and drawn as the added Rect is.
+            for (int i = 0; i < 3; i++)
+            {
+                Drag(pane, 500, 500, 500, 500);
+                Assert.Empty(pane.SelectedObjects);
+                Drag(pane, 150, 60 + 40 * i, 150, 60 + 40 * i);
+                Assert.Same(doc.Objects[i], pane.SelectedObjects.Cast<object>().Single());
+            }
+            Line line = (Line)doc.Objects[0];
+            DBLine dbLine = (DBLine)doc.Objects[1];
+            DBRect rect = (DBRect)doc.Objects[2];
+            Assert.Equal(new object[] { 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { line.BorderWidth, line.BorderColor, line.BackgroundColor });
+            Assert.Equal(new object[] { 1, 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { dbLine.RowNumberOfPage, dbLine.BorderWidth, dbLine.BorderColor, dbLine.BackgroundColor });
+            Assert.Equal(new object[] { 1, 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { rect.RowNumberOfPage, rect.BorderWidth, rect.BorderColor, rect.BackgroundColor });
+        }
+    }
+
+    [Fact]
     public void ProtectedLayoutIsRefusedWithAWrongPasswordAndOpensWithTheRightOne()
     {
         SSXMLPrintDocument doc = new SSXMLPrintDocument();
