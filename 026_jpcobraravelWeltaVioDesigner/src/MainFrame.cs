@@ -212,6 +212,8 @@ namespace jp.co.braravel.WeltaVioDesigner
 
 		private void saveAsMenuItem_Click(object sender, System.EventArgs e)
 		{
+			// 別名の保存は新しい帳票: 元の帳票とメニューの行は残し、行を追加する
+			m_isNewDocument = true;
 			saveAsMenu();
 		}
 
@@ -341,8 +343,8 @@ namespace jp.co.braravel.WeltaVioDesigner
 
 		private bool saveMenu()
 		{
-			// 未保存の新規は、設定名からファイル名を決める
-			if (theFilenameToSave == null)
+			// 未保存の新規と設定名を変えた帳票は、設定名からファイル名を決める
+			if (theFilenameToSave == null || mDocument.SettingName != m_stringLoadedSettingName)
 				return saveAsMenu();
 			return SaveDocument(theFilenameToSave);
 		}
@@ -363,6 +365,9 @@ namespace jp.co.braravel.WeltaVioDesigner
 				else
 				{
 					this.UpdateDBMenu(mDocument.SettingName, m_stringLoadedSettingName);
+					// 名前を変えた帳票は、元の名前のファイルを消す（メニューの行と同じ名前のファイルだけが残る）
+					if (mDocument.SettingName != m_stringLoadedSettingName)
+						System.IO.File.Delete(Application.StartupPath + DefinitionFolder + m_stringLoadedSettingName + ".TRD");
 				}
 				m_stringLoadedSettingName = mDocument.SettingName;
 				//リメイク処理

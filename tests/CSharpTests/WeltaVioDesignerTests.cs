@@ -49,7 +49,7 @@ public class WeltaVioDesignerTests : IDisposable
         if (ownKey) File.Delete(keyPath);
         if (ownColor) Directory.Delete(colorDir, true);
         if (ownData) Directory.Delete(dataDir, true);
-        else foreach (string name in new[] { "DesignerTest.TRD", "Protected.TRD" }) File.Delete(Path.Combine(trdDir, name));
+        else foreach (string name in new[] { "DesignerTest.TRD", "Protected.TRD", "RenameA.TRD", "RenameB.TRD", "RenameC.TRD" }) File.Delete(Path.Combine(trdDir, name));
     }
 
     static T Field<T>(object o, string name)
@@ -198,6 +198,45 @@ public class WeltaVioDesignerTests : IDisposable
             Assert.Equal(new object[] { 1, 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { dbLine.RowNumberOfPage, dbLine.BorderWidth, dbLine.BorderColor, dbLine.BackgroundColor });
             Assert.Equal(new object[] { 1, 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { rect.RowNumberOfPage, rect.BorderWidth, rect.BorderColor, rect.BackgroundColor });
         }
+    }
+
+    static string[] MenuRows(string name)
+    {
+        DBFields select = new DBFields(1);
+        select.AddField(new DBField("処理ID", null, true));
+        DBFields where = new DBFields(1);
+        where.AddField(new DBField("メニュー名称", name));
+        return DBControl.GetInstance().SelectTable("AAmst業務メニュー", select, where, "処理ID").Tables[0].Rows.Cast<DataRow>().Select(r => r[0].ToString()).ToArray();
+    }
+
+    [Fact]
+    public void RenamedAndSavedAsReportsEachKeepAFileNamedAsTheirMenuRows()
+    {
+        MainFrame frame = new MainFrame();
+        frame.NewDoc();
+        SSXMLPrintDocument doc = Field<SSXMLPrintDocument>(frame, "mDocument");
+        doc.SettingName = "RenameA";
+        ClickMenu(frame, "上書き保存(&S)");
+        // Renamed and saved: the file and its rows take the new name.
+        doc.SettingName = "RenameB";
+        ClickMenu(frame, "上書き保存(&S)");
+        // Saved as a copy: the copy gets its own file and rows, the original keeps its.
+        doc.SettingName = "RenameC";
+        ClickMenu(frame, "名前を付けて保存(&A)");
+        frame.Dispose();
+
+        string[] names = { "RenameA", "RenameB", "RenameC" };
+        bool[] files = names.Select(n => File.Exists(Path.Combine(trdDir, n + ".TRD"))).ToArray();
+        string[][] rows = names.Select(MenuRows).ToArray();
+        foreach (string name in names)
+        {
+            DBFields where = new DBFields(1);
+            where.AddField(new DBField("メニュー名称", name));
+            DBControl.GetInstance().DeleteQuery("AAmst業務メニュー", where);
+        }
+        string[] both = { "ZCFM001", "ZCFM002" };
+        Assert.Equal(new[] { false, true, true }, files);
+        Assert.Equal(new[] { new string[0], both, both }, rows);
     }
 
     [Fact]
