@@ -101,7 +101,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 			this.Name = "MainFrame";
 			this.Text = "帳票デザイナ";
 			this.Load += new System.EventHandler(this.MainFrame_Load);
-			EnableDocumentMenus(false);
+			// メニューは有効のまま表示する（Mono の MDI 子では、親のメニューは表示した時のメニューの写しで、後から有効にしても届かない）
 		}
 
 		private void MainFrame_Load(object sender, System.EventArgs e)
@@ -212,6 +212,8 @@ namespace jp.co.braravel.WeltaVioDesigner
 
 		private void saveAsMenuItem_Click(object sender, System.EventArgs e)
 		{
+			// 別名の保存は新しい帳票: 元の帳票とメニューの行は残し、行を追加する
+			m_isNewDocument = true;
 			saveAsMenu();
 		}
 
@@ -266,10 +268,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			{
 				case DesignPane.DesignToolType.TextField: obj = new TextField(); break;
 				case DesignPane.DesignToolType.DBTextField: obj = new DBTextField(); break;
-				case DesignPane.DesignToolType.Line: obj = new Line(); break;
-				case DesignPane.DesignToolType.DBLine: obj = new DBLine(); break;
+				// 罫線・DB矩形は矩形と同じ既定値（幅1、黒の線、透明の背景、選択できる。DBは1ページ1行）で始める
+				case DesignPane.DesignToolType.Line: obj = new Line { BorderWidth = 1, BorderColor = Color.Black, BackgroundColor = Color.Transparent, Selectable = true }; break;
+				case DesignPane.DesignToolType.DBLine: obj = new DBLine { RowNumberOfPage = 1, BorderWidth = 1, BorderColor = Color.Black, BackgroundColor = Color.Transparent, Selectable = true }; break;
 				case DesignPane.DesignToolType.Rect: obj = new Rect(); break;
-				case DesignPane.DesignToolType.DBRect: obj = new DBRect(); break;
+				case DesignPane.DesignToolType.DBRect: obj = new DBRect { RowNumberOfPage = 1, BorderWidth = 1, BorderColor = Color.Black, BackgroundColor = Color.Transparent }; break;
 				case DesignPane.DesignToolType.PictureBox: obj = new WeltaVio.PictureBox(); break;
 				default: return;
 			}
@@ -340,8 +343,8 @@ namespace jp.co.braravel.WeltaVioDesigner
 
 		private bool saveMenu()
 		{
-			// 未保存の新規は、設定名からファイル名を決める
-			if (theFilenameToSave == null)
+			// 未保存の新規と設定名を変えた帳票は、設定名からファイル名を決める
+			if (theFilenameToSave == null || mDocument.SettingName != m_stringLoadedSettingName)
 				return saveAsMenu();
 			return SaveDocument(theFilenameToSave);
 		}
@@ -362,6 +365,9 @@ namespace jp.co.braravel.WeltaVioDesigner
 				else
 				{
 					this.UpdateDBMenu(mDocument.SettingName, m_stringLoadedSettingName);
+					// 名前を変えた帳票は、元の名前のファイルを消す（メニューの行と同じ名前のファイルだけが残る）
+					if (mDocument.SettingName != m_stringLoadedSettingName)
+						System.IO.File.Delete(Application.StartupPath + DefinitionFolder + m_stringLoadedSettingName + ".TRD");
 				}
 				m_stringLoadedSettingName = mDocument.SettingName;
 				//リメイク処理

@@ -49,7 +49,7 @@ public class WeltaVioDesignerTests : IDisposable
         if (ownKey) File.Delete(keyPath);
         if (ownColor) Directory.Delete(colorDir, true);
         if (ownData) Directory.Delete(dataDir, true);
-        else foreach (string name in new[] { "DesignerTest.TRD", "Protected.TRD" }) File.Delete(Path.Combine(trdDir, name));
+        else foreach (string name in new[] { "DesignerTest.TRD", "Protected.TRD", "RenameA.TRD", "RenameB.TRD", "RenameC.TRD" }) File.Delete(Path.Combine(trdDir, name));
     }
 
     static T Field<T>(object o, string name)
@@ -152,6 +152,91 @@ public class WeltaVioDesignerTests : IDisposable
         Assert.Equal(2, DBControl.GetInstance().SelectTable("AAmst業務メニュー", select, where, "メニュー番号").Tables[0].Rows.Count);
         frame.Dispose();
         reopened.Dispose();
+    }
+
+    [Fact]
+    public void DesignerShownInsideTheMainWindowHasItsDocumentMenusEnabledThere()
+    {
+        // As the plug-in shows it: MdiParent, Show, then NewDoc. The main window shows the merged copies.
+        using (Form host = new Form { IsMdiContainer = true, Menu = new MainMenu(new[] { new MenuItem("ファイル(&F)") }) })
+        {
+            host.Show();
+            MainFrame frame = new MainFrame { MdiParent = host };
+            frame.Show();
+            frame.NewDoc();
+            MenuItem[] merged = frame.MergedMenu.MenuItems.Cast<MenuItem>().SelectMany(m => new[] { m }.Concat(m.MenuItems.Cast<MenuItem>())).ToArray();
+            string[] names = { "上書き保存(&S)", "名前を付けて保存(&A)", "用紙設定(&U)...", "挿入(&I)", "編集(&E)" };
+            Assert.Equal(names, merged.Where(m => names.Contains(m.Text) && m.Enabled).Select(m => m.Text));
+        }
+    }
+
+    [Fact]
+    public void NewLineAndDBRectAreVisibleSelectableAndTransparent()
+    {
+        using (MainFrame frame = new MainFrame())
+        {
+            frame.NewDoc();
+            DesignPane pane = (DesignPane)frame.Controls.Find("designPane", true)[0];
+            SSXMLPrintDocument doc = Field<SSXMLPrintDocument>(frame, "mDocument");
+            foreach (DesignPane.DesignToolType tool in new[] { DesignPane.DesignToolType.Line, DesignPane.DesignToolType.DBLine, DesignPane.DesignToolType.DBRect })
+            {
+                pane.ActiveTool = tool;
+                Drag(pane, 100, 50 + 40 * doc.Objects.Count, 300, 80 + 40 * doc.Objects.Count);
+            }
+            // Each selected again after a click on the empty page, and drawn as the added Rect is.
+            for (int i = 0; i < 3; i++)
+            {
+                Drag(pane, 500, 500, 500, 500);
+                Assert.Empty(pane.SelectedObjects);
+                Drag(pane, 150, 60 + 40 * i, 150, 60 + 40 * i);
+                Assert.Same(doc.Objects[i], pane.SelectedObjects.Cast<object>().Single());
+            }
+            Line line = (Line)doc.Objects[0];
+            DBLine dbLine = (DBLine)doc.Objects[1];
+            DBRect rect = (DBRect)doc.Objects[2];
+            Assert.Equal(new object[] { 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { line.BorderWidth, line.BorderColor, line.BackgroundColor });
+            Assert.Equal(new object[] { 1, 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { dbLine.RowNumberOfPage, dbLine.BorderWidth, dbLine.BorderColor, dbLine.BackgroundColor });
+            Assert.Equal(new object[] { 1, 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { rect.RowNumberOfPage, rect.BorderWidth, rect.BorderColor, rect.BackgroundColor });
+        }
+    }
+
+    static string[] MenuRows(string name)
+    {
+        DBFields select = new DBFields(1);
+        select.AddField(new DBField("処理ID", null, true));
+        DBFields where = new DBFields(1);
+        where.AddField(new DBField("メニュー名称", name));
+        return DBControl.GetInstance().SelectTable("AAmst業務メニュー", select, where, "処理ID").Tables[0].Rows.Cast<DataRow>().Select(r => r[0].ToString()).ToArray();
+    }
+
+    [Fact]
+    public void RenamedAndSavedAsReportsEachKeepAFileNamedAsTheirMenuRows()
+    {
+        MainFrame frame = new MainFrame();
+        frame.NewDoc();
+        SSXMLPrintDocument doc = Field<SSXMLPrintDocument>(frame, "mDocument");
+        doc.SettingName = "RenameA";
+        ClickMenu(frame, "上書き保存(&S)");
+        // Renamed and saved: the file and its rows take the new name.
+        doc.SettingName = "RenameB";
+        ClickMenu(frame, "上書き保存(&S)");
+        // Saved as a copy: the copy gets its own file and rows, the original keeps its.
+        doc.SettingName = "RenameC";
+        ClickMenu(frame, "名前を付けて保存(&A)");
+        frame.Dispose();
+
+        string[] names = { "RenameA", "RenameB", "RenameC" };
+        bool[] files = names.Select(n => File.Exists(Path.Combine(trdDir, n + ".TRD"))).ToArray();
+        string[][] rows = names.Select(MenuRows).ToArray();
+        foreach (string name in names)
+        {
+            DBFields where = new DBFields(1);
+            where.AddField(new DBField("メニュー名称", name));
+            DBControl.GetInstance().DeleteQuery("AAmst業務メニュー", where);
+        }
+        string[] both = { "ZCFM001", "ZCFM002" };
+        Assert.Equal(new[] { false, true, true }, files);
+        Assert.Equal(new[] { new string[0], both, both }, rows);
     }
 
     [Fact]
