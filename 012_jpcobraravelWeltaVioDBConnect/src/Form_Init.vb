@@ -102,8 +102,13 @@ Partial Public Class Form_New
         If IO.File.Exists(Dataset_ConnectSaveList.FilePath) Then
             Me.Dataset_ConnectSaveList1.ReadXml(Dataset_ConnectSaveList.FilePath)
         End If
+        ' 検索定義 (ちょうひょうくん, below the panels): OK writes the rows back.
+        For Each row As DataRow In DBConnectDefine.ConnectInfo.Tables("検索定義").Rows
+            Me.DataGridView_SQL.Rows.Add(row.ItemArray)
+        Next
+        Me.DataGridView_SQL.Visible = EditType = enumEditType.TyouhyouKun
         ' The chosen type's panel takes the place of Panel_Property.
-        Me.ClientSize = New Drawing.Size(Me.Panel_Def.Right + 16, Me.Panel_Property.Bottom + 8 + Me.Panel_Button.Height)
+        Me.ClientSize = New Drawing.Size(Me.Panel_Def.Right + 16, If(EditType = enumEditType.TyouhyouKun, Me.DataGridView_SQL.Bottom, Me.Panel_Property.Bottom) + 8 + Me.Panel_Button.Height)
         Select Case DBConnectDefine.ConnectType
             Case "ODBC"
                 Me.RadioButton_ODBC.Checked = True
@@ -219,6 +224,11 @@ Partial Public Class Form_New
         End If
         Try
             SetDefine(DBConnectDefine)
+            ' Not bound to the table: Mono's DataGridView adds an empty row to a bound table for each row entered.
+            DBConnectDefine.ConnectInfo.Tables("検索定義").Clear()
+            For Each row As DataGridViewRow In Me.DataGridView_SQL.Rows
+                If Not row.IsNewRow Then DBConnectDefine.ConnectInfo.Tables("検索定義").Rows.Add(row.Cells(0).Value, row.Cells(1).Value)
+            Next
             Dim stringFilePath As String = GetDefineFilePath(EditType, DBConnectDefine.ConnectName)
             IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(stringFilePath))
             DBConnectDefine.Save(stringFilePath)

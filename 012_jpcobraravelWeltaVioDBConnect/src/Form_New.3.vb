@@ -109,6 +109,9 @@ Partial Public Class Form_New
         Me.OpenFileDialog_CSV = New System.Windows.Forms.OpenFileDialog
         Me.OpenFileDialog_MDB = New System.Windows.Forms.OpenFileDialog
         Me.OpenFileDialog_MDBWorkGroup = New System.Windows.Forms.OpenFileDialog
+        Me.DataGridView_SQL = New System.Windows.Forms.DataGridView
+        Me.DataGridViewTextBoxColumn_SQLName = New System.Windows.Forms.DataGridViewTextBoxColumn
+        Me.DataGridViewTextBoxColumn_SQL = New System.Windows.Forms.DataGridViewTextBoxColumn
         Me.Panel_Edit.SuspendLayout()
         Me.Panel_Def.SuspendLayout()
         Me.Panel_MDB.SuspendLayout()
@@ -120,6 +123,7 @@ Partial Public Class Form_New
         Me.Panel_CSV.SuspendLayout()
         Me.Panel_ODBC.SuspendLayout()
         CType(Me.DataGrid_ODBCList, System.ComponentModel.ISupportInitialize).BeginInit()
+        CType(Me.DataGridView_SQL, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.Panel_Button.SuspendLayout()
         Me.Panel1.SuspendLayout()
         Me.SuspendLayout()
@@ -133,11 +137,32 @@ Partial Public Class Form_New
         Me.Panel_Edit.Controls.Add(Me.Panel_DATASET)
         Me.Panel_Edit.Controls.Add(Me.Panel_CSV)
         Me.Panel_Edit.Controls.Add(Me.Panel_ODBC)
+        Me.Panel_Edit.Controls.Add(Me.DataGridView_SQL)
         Me.Panel_Edit.Dock = System.Windows.Forms.DockStyle.Fill
         Me.Panel_Edit.Location = New System.Drawing.Point(0, 0)
         Me.Panel_Edit.Name = "Panel_Edit"
         Me.Panel_Edit.Size = New System.Drawing.Size(1100, 717)
         Me.Panel_Edit.TabIndex = 0
+        '
+        'DataGridView_SQL
+        '
+        Me.DataGridView_SQL.AutoSizeColumnsMode = System.Windows.Forms.DataGridViewAutoSizeColumnsMode.Fill
+        Me.DataGridView_SQL.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.DataGridViewTextBoxColumn_SQLName, Me.DataGridViewTextBoxColumn_SQL})
+        Me.DataGridView_SQL.Location = New System.Drawing.Point(16, 428)
+        Me.DataGridView_SQL.Name = "DataGridView_SQL"
+        Me.DataGridView_SQL.Size = New System.Drawing.Size(388, 160)
+        Me.DataGridView_SQL.TabIndex = 7
+        '
+        'DataGridViewTextBoxColumn_SQLName
+        '
+        Me.DataGridViewTextBoxColumn_SQLName.FillWeight = 40.0!
+        Me.DataGridViewTextBoxColumn_SQLName.HeaderText = "検索定義名"
+        Me.DataGridViewTextBoxColumn_SQLName.Name = "DataGridViewTextBoxColumn_SQLName"
+        '
+        'DataGridViewTextBoxColumn_SQL
+        '
+        Me.DataGridViewTextBoxColumn_SQL.HeaderText = "SQL"
+        Me.DataGridViewTextBoxColumn_SQL.Name = "DataGridViewTextBoxColumn_SQL"
         '
         'Panel_Def
         '
@@ -1243,6 +1268,7 @@ Partial Public Class Form_New
         Me.Panel_CSV.ResumeLayout(False)
         Me.Panel_ODBC.ResumeLayout(False)
         CType(Me.DataGrid_ODBCList, System.ComponentModel.ISupportInitialize).EndInit()
+        CType(Me.DataGridView_SQL, System.ComponentModel.ISupportInitialize).EndInit()
         Me.Panel_Button.ResumeLayout(False)
         Me.Panel1.ResumeLayout(False)
         Me.ResumeLayout(False)

@@ -57,6 +57,9 @@ Partial Public Class Form_New
     Friend WithEvents OpenFileDialog_CSV As System.Windows.Forms.OpenFileDialog
     Friend WithEvents CustomButton_CSVFileSearch As jp.co.braravel.CustomComponent.CustomButton
     Friend WithEvents CustomTextBox_CSVFilePath As jp.co.braravel.CustomComponent.CustomTextBox
+    Friend WithEvents DataGridView_SQL As System.Windows.Forms.DataGridView
+    Friend WithEvents DataGridViewTextBoxColumn_SQLName As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn_SQL As System.Windows.Forms.DataGridViewTextBoxColumn
 
     'Windows フォーム デザイナで必要です。
     Private components As System.ComponentModel.IContainer

@@ -11,8 +11,8 @@ Public Class WeltaVioDBConnectTests
     Private Shared ReadOnly Defines As String = Application.StartupPath & "\DATA\ちょうひょうくん\接続定義\"
 
     ''' <summary>Opens Form_New (edit: the definition named), sets the named controls (a radio or
-    ''' check box is checked, other controls get the text), clicks the button and returns what the
-    ''' SSMessageBox it showed said.</summary>
+    ''' check box is checked, a grid gets a row of the "|"-separated cells, other controls get the
+    ''' text), clicks the button and returns what the SSMessageBox it showed said.</summary>
     Private Shared Function Click(ByVal edit As String, ByVal button As String, ByVal ParamArray nameValues As String()) As String
         Dim message As String = Nothing
         Dim timer As New Timer With {.Interval = 100}
@@ -34,6 +34,8 @@ Public Class WeltaVioDBConnectTests
                 CType(c, RadioButton).Checked = True
             ElseIf TypeOf c Is CheckBox Then
                 CType(c, CheckBox).Checked = True
+            ElseIf TypeOf c Is DataGridView Then
+                CType(c, DataGridView).Rows.Add(nameValues(index + 1).Split("|"c))
             ElseIf TypeOf c Is ComboBox Then
                 CType(c, ComboBox).SelectedIndex = CType(c, ComboBox).Items.IndexOf(nameValues(index + 1))
             Else
@@ -90,13 +92,14 @@ Public Class WeltaVioDBConnectTests
             Assert.Equal("SalesDSN", CType(CType(form.Controls.Find("DataGrid_ODBCList", True)(0), DataGrid).DataSource, DataTable).Rows(0)("DSNName"))
             form.Close()
 
-            ' An edited definition keeps its named SQL.
-            Click(Nothing, "CustomButton_OK", "CustomTextBox_ConnectName", "MDB定義", "RadioButton_MDB", "", "CustomTextBox_MDBDataFilePath", Path.Combine(Work, "sales.mdb"))
+            ' A 検索定義 entered in the grid is saved, shown when the definition is edited again, and kept.
+            Click(Nothing, "CustomButton_OK", "CustomTextBox_ConnectName", "MDB定義", "RadioButton_MDB", "", "CustomTextBox_MDBDataFilePath", Path.Combine(Work, "sales.mdb"), "DataGridView_SQL", "売上一覧|SELECT * FROM [売上] ORDER BY [数量] DESC")
+            form = Form_New.GetInstance
+            form.OpenDefine("MDB定義")
+            form.Show()
+            Assert.Equal("売上一覧", CType(form.Controls.Find("DataGridView_SQL", True)(0), DataGridView).Rows(0).Cells(0).Value)
+            CType(form.Controls.Find("CustomButton_OK", True)(0), Button).PerformClick()
             Dim mdb As New DBConnectDefine(Defines & "MDB定義.TCD")
-            mdb.ConnectInfo.Tables("検索定義").Rows.Add("売上一覧", "SELECT * FROM [売上] ORDER BY [数量] DESC")
-            mdb.Save(Defines & "MDB定義.TCD")
-            Click("MDB定義", "CustomButton_OK")
-            mdb = New DBConnectDefine(Defines & "MDB定義.TCD")
             Assert.True(mdb.Open())
             Assert.Equal("りんご", mdb.RunSQLName("売上一覧").Tables(0).Rows(0)("商品名"))
             mdb.Dispose()
