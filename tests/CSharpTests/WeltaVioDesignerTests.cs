@@ -48,7 +48,7 @@ public class WeltaVioDesignerTests : IDisposable
     {
         if (ownKey) File.Delete(keyPath);
         if (ownColor) Directory.Delete(colorDir, true);
-        if (ownData) Directory.Delete(dataDir, true);
+        if (ownData) { if (Directory.Exists(dataDir)) Directory.Delete(dataDir, true); }
         else foreach (string name in new[] { "DesignerTest.TRD", "Protected.TRD", "RenameA.TRD", "RenameB.TRD", "RenameC.TRD" }) File.Delete(Path.Combine(trdDir, name));
     }
 
