@@ -184,10 +184,6 @@ namespace jp.co.braravel.CyriVioDesigner
 			CopyObject = new ArrayList();
 
 			InitializeComponent();
-			// The toolbar images are blank placeholders: Mono can't hold an ImageListStreamer in a
-			// .resx, and its buttons throw on an ImageIndex past the list (the highest used is 13).
-			while (this.toolBarCommandImageList.Images.Count < 14)
-				this.toolBarCommandImageList.Images.Add(new Bitmap(16, 16));
 			Arrange();
 			SetFontInfo();
 

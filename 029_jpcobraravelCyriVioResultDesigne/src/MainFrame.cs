@@ -133,10 +133,6 @@ namespace jp.co.braravel.CyriVioResultDesigner
             // Required for Windows Form Designer support
             //
             InitializeComponent();
-            // The toolbar images are blank placeholders: Mono can't hold an ImageListStreamer in a
-            // .resx, and its buttons throw on an ImageIndex past the list (the highest used is 13).
-            while (this.toolBarCommandImageList.Images.Count < 14)
-                this.toolBarCommandImageList.Images.Add(new Bitmap(16, 16));
             // All tab pages are cleared, so the edit page appears only once a document is created
             // or opened.
             Arrange();

@@ -182,6 +182,7 @@ Public Class CyriVioViewerTests
         ' 単票表示: a default .KRD is written for the columns; 先頭/次/最後 and the row number move through the rows
         Click(list, "CustomButton_SearchResult")
         Dim view As Form_SearchResult = Application.OpenForms.OfType(Of Form_SearchResult).Single()
+        Application.DoEvents() ' paints the arrow buttons: their image list holds four blank images
         Assert.True(File.Exists(Kensaku & "単票表示定義\売上検索.KRD"))
         Dim name As TextField = view.Controls.Find("商品名", True).OfType(Of TextField).Single()
         Assert.Equal("りんご", name.Text)
