@@ -2995,8 +2995,8 @@ namespace jp.co.braravel.CyriVioDesigner
 			{
 				prop.CurrentObject = mPelveVanDocument.StaticObjects[node.Index];
 				// Static objects are edited with the connection definition named by DBConnectName.
-				// For example, "Main" resolves to StartupPath\data\けんさくくん\接続定義\Main.KCD.
-				prop.ConnectXMLFilePath = Application.StartupPath + "\\data\\けんさくくん\\接続定義\\" + mPelveVanDocument.DBConnectName + ".KCD";
+				// For example, "Main" resolves to StartupPath\DATA\けんさくくん\接続定義\Main.KCD.
+				prop.ConnectXMLFilePath = Application.StartupPath + "\\DATA\\けんさくくん\\接続定義\\" + mPelveVanDocument.DBConnectName + ".KCD";
 			}
 			else
 			{

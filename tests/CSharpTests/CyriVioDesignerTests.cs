@@ -7,6 +7,7 @@ using System.Windows.Forms;
 using jp.co.braravel;
 using jp.co.braravel.CyriVio;
 using jp.co.braravel.CyriVioDesigner;
+using jp.co.braravel.SSXMLCommon;
 using Mono.Data.Sqlite;
 using Xunit;
 
@@ -141,5 +142,61 @@ public class CyriVioDesignerTests : IDisposable
         AnsweringOK(() => Call(reopened, "menuItem9_Click_1", null, EventArgs.Empty));
         Assert.False(File.Exists(file));
         Assert.Empty(MenuRows("顧客検索"));
+    }
+
+    [Fact]
+    public void ComboValuesComeFromTheConnectionDefinition()
+    {
+        // An MDB definition saved where the program keeps them, over a table 区分 (名称, CODE).
+        string connectDir = Application.StartupPath + @"\DATA\けんさくくん\接続定義";
+        string mdb = Path.Combine(Path.GetTempPath(), "区分.mdb");
+        File.WriteAllBytes(mdb, new byte[0]);
+        Directory.CreateDirectory(connectDir);
+        DBConnectDefine define = new DBConnectDefine { ConnectName = "区分接続", ConnectType = "MDB", DataSource = mdb };
+        define.Open();
+        define.RunSQL("CREATE TABLE 区分 (名称 TEXT, CODE TEXT); INSERT INTO 区分 VALUES ('果物', '1'), ('野菜', '2')");
+        define.Save(connectDir + @"\区分接続.KCD");
+        define.Dispose();
+        try
+        {
+            MainFrame frame = new MainFrame();
+            frame.Show();
+            frame.NewDoc();
+            DesignPane pane = Field<DesignPane>(frame, "designPane");
+            pane.ActiveTool = DesignPane.DesignToolType.ComboBoxField;
+            Mouse(pane, "OnMouseDown", 8, 8);
+            Mouse(pane, "OnMouseUp", 128, 32);
+            PelveVan doc = Field<PelveVan>(frame, "mPelveVanDocument");
+            doc.DBConnectName = "区分接続";
+
+            // The combo box's properties: display 名称, value CODE, table 区分, 「データベースより値を取得」, OK.
+            using (Timer timer = new Timer { Interval = 200 })
+            {
+                timer.Tick += delegate
+                {
+                    foreach (Form f in Application.OpenForms)
+                        if (f is PropertyComboBox)
+                        {
+                            timer.Stop();
+                            ((TabControl)f.Controls.Find("tabControl_Setting", true)[0]).SelectedIndex = 1;
+                            f.Controls.Find("customTextBox_DisplayMember", true)[0].Text = "名称";
+                            f.Controls.Find("customTextBox_ValueMember", true)[0].Text = "CODE";
+                            f.Controls.Find("customTextBox_TableName", true)[0].Text = "区分";
+                            ((Button)f.Controls.Find("customButton_DBGet", true)[0]).PerformClick();
+                            ((Button)f.Controls.Find("customButton_OK", true)[0]).PerformClick();
+                            break;
+                        }
+                };
+                timer.Start();
+                Call(frame, "OpenProperty");
+            }
+            Assert.Equal(new[] { "果物 1", "野菜 2" }, Array.ConvertAll(((ComboBoxField)doc.StaticObjects[0]).ComboSource.Select(), r => r["DisplayMember"] + " " + r["ValueMember"]));
+            frame.Dispose();
+        }
+        finally
+        {
+            Directory.Delete(connectDir, true);
+            File.Delete(mdb);
+        }
     }
 }
