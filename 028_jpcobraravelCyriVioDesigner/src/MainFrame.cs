@@ -184,10 +184,6 @@ namespace jp.co.braravel.CyriVioDesigner
 			CopyObject = new ArrayList();
 
 			InitializeComponent();
-			// The toolbar images are blank placeholders: Mono can't hold an ImageListStreamer in a
-			// .resx, and its buttons throw on an ImageIndex past the list (the highest used is 13).
-			while (this.toolBarCommandImageList.Images.Count < 14)
-				this.toolBarCommandImageList.Images.Add(new Bitmap(16, 16));
 			Arrange();
 			SetFontInfo();
 
@@ -2999,8 +2995,8 @@ namespace jp.co.braravel.CyriVioDesigner
 			{
 				prop.CurrentObject = mPelveVanDocument.StaticObjects[node.Index];
 				// Static objects are edited with the connection definition named by DBConnectName.
-				// For example, "Main" resolves to StartupPath\data\けんさくくん\接続定義\Main.KCD.
-				prop.ConnectXMLFilePath = Application.StartupPath + "\\data\\けんさくくん\\接続定義\\" + mPelveVanDocument.DBConnectName + ".KCD";
+				// For example, "Main" resolves to StartupPath\DATA\けんさくくん\接続定義\Main.KCD.
+				prop.ConnectXMLFilePath = Application.StartupPath + "\\DATA\\けんさくくん\\接続定義\\" + mPelveVanDocument.DBConnectName + ".KCD";
 			}
 			else
 			{
