@@ -26,15 +26,7 @@ public class WeltaVioDesignerTests : IDisposable
 
     public WeltaVioDesignerTests()
     {
-        ownKey = !File.Exists(keyPath);
-        if (ownKey)
-        {
-            // SSKEY.DAT: even-position bytes sum to 1574, odd-position bytes are the key.
-            byte[] key = new byte[18];
-            for (int i = 0; i < 17; i++) key[i] = (byte)(i % 2 == 0 ? 175 : 0x31 + i);
-            key[16] = 1574 - 8 * 175;
-            File.WriteAllBytes(keyPath, key);
-        }
+        ownKey = WeltaVioTests.MakeKey();
         ownData = !Directory.Exists(dataDir);
         ownColor = !Directory.Exists(colorDir);
         if (ownColor)

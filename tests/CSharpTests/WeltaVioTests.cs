@@ -30,7 +30,7 @@ public class WeltaVioTests
     static readonly string keyPath = Path.Combine(Application.StartupPath, "SSKEY.DAT");
 
     // Makes StartupPath's SSKEY.DAT unless there is one; true when it made it.
-    static bool MakeKey()
+    internal static bool MakeKey()
     {
         if (File.Exists(keyPath)) return false;
         // SSKEY.DAT: even-position bytes sum to 1574, odd-position bytes are the key.
