@@ -313,7 +313,8 @@ Public Class ComboBoxField
                 If Me.ValueMember = "" Then Me.ValueMember = "ValueMember"
                 mDataTableComboSource = New DataTable("ComboSource")
                 mDataTableComboSource.Columns.Add(Me.DisplayMember)
-                mDataTableComboSource.Columns.Add(Me.ValueMember)
+                ' When one column is both shown and the value, the table has it once.
+                If Me.ValueMember <> Me.DisplayMember Then mDataTableComboSource.Columns.Add(Me.ValueMember)
 
                 For loopNo1 = 0 To itemCount - 1 Step 1
                     newRow = mDataTableComboSource.NewRow

@@ -48,8 +48,8 @@ Public Class CyriVioViewerTests
         Next
     End Sub
 
-    ''' <summary>A search form written by 027's PelveVan: 商品名 (=) and 数量 (>=, a number) in group 0, 商品名 like in group 1.</summary>
-    Private Shared Function SaveForm(ByVal connect As String, Optional ByVal detailsSQL As String = "", Optional ByVal host As jp.co.braravel.Plugin.IPluginHost = Nothing) As Form_Search
+    ''' <summary>A search form written by 027's PelveVan: 商品名 (=) and 数量 (>=, a number) in group 0, 商品名 like in group 1, a combo box on comboColumn in group 2.</summary>
+    Private Shared Function SaveForm(ByVal connect As String, Optional ByVal detailsSQL As String = "", Optional ByVal host As jp.co.braravel.Plugin.IPluginHost = Nothing, Optional ByVal comboColumn As String = "区分") As Form_Search
         Dim doc As New Kfd.PelveVan(True)
         doc.SettingName = "売上検索"
         doc.DBConnectName = connect
@@ -63,8 +63,17 @@ Public Class CyriVioViewerTests
         Dim name As New Kfd.TextField(100, 10, 120, 24, doc) With {.Text = "名前", .ColumnName = "商品名"}
         Dim count As New Kfd.TextField(100, 40, 120, 24, doc) With {.Text = "数量", .ColumnName = "数量", .SelectType = Kfd.TextField.enumSelectType.GreaterThanEqualSign, .ValueType = Kfd.TextField.enumValueType.Num}
         Dim part As New Kfd.TextField(100, 70, 120, 24, doc) With {.Text = "部分", .ColumnName = "商品名", .SelectType = Kfd.TextField.enumSelectType.LikeBoth, .GroupIndex = 1}
-        Dim combo As New Kfd.ComboBoxField(100, 100, 120, 24, doc) With {.ColumnName = "区分", .GroupIndex = 2}
-        combo.ComboSource.Rows.Add("果物", "1")
+        Dim combo As New Kfd.ComboBoxField(100, 100, 120, 24, doc) With {.ColumnName = comboColumn, .GroupIndex = 2}
+        If comboColumn = "区分" Then
+            combo.ComboSource.Rows.Add("果物", "1")
+        Else
+            ' As 028 fills it from SELECT DISTINCT of one column, named as both the shown and the value column.
+            combo.DisplayColumnName = comboColumn
+            combo.ValueColumnName = comboColumn
+            For Each value As String In {"ぶどう", "みかん", "りんご"}
+                combo.ComboSource.Rows.Add(value, value)
+            Next
+        End If
         Dim check As New Kfd.CheckBoxField(100, 130, 120, 24, doc) With {.ColumnName = "在庫", .GroupIndex = 3}
         Dim label As New Kfd.LabelField(10, 10, 80, 24, doc) With {.Text = "商品名"}
         doc.StaticObjects = New Kfd.ICustomPaint() {name, count, part, combo, check, label, New Kfd.Line(5, 160, 200, 4, doc), New Kfd.Rect(4, 4, 300, 180, doc)}
@@ -162,6 +171,16 @@ Public Class CyriVioViewerTests
         export.Controls.Find("CustomTextBox_FilePath", True)(0).Text = Path.Combine(Work, "出力.csv")
         Assert.Equal("エクスポートが完了しました。", Click(export, "CustomButton_Export"))
         Assert.Equal({"""商品名"",""数量""", """みかん"",""1"""}, File.ReadAllLines(Path.Combine(Work, "出力.csv"), Encoding.GetEncoding(932)))
+    End Sub
+
+    <Fact>
+    Public Sub ComboOfOneColumnOpensWholeAndItsValueFiltersTheSearch()
+        Dim form As Form_Search = SaveForm("MDB売上", comboColumn:="商品名")
+        form.Show()
+        Assert.Single(form.Controls.OfType(Of CheckBoxField))
+        form.Controls.OfType(Of ComboBoxField).Single().SelectedIndex = 1
+        Assert.Null(Click(form, "CustomButton_Search"))
+        Assert.Equal({"みかん"}, Results().Rows.Cast(Of DataRow).Select(Function(r) r("商品名").ToString()))
     End Sub
 
     <Fact>
