@@ -124,7 +124,11 @@ namespace jp.co.braravel.WeltaVioDesigner
 			for (int i = m_document.Objects.Count - 1; i >= 0; i--)
 			{
 				ICustomPaint obj = (ICustomPaint)m_document.Objects[i];
-				if (obj.Selectable && obj.GetRegion().Contains(p))
+				Rectangle region = obj.GetRegion();
+				// 幅か高さが0の直線は、線の周り数ピクセルで当たる
+				if (region.Width == 0 || region.Height == 0)
+					region.Inflate(3, 3);
+				if (obj.Selectable && region.Contains(p))
 					return obj;
 			}
 			return null;

@@ -357,6 +357,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 					return false;
 				mDocument.SaveXML(stringFileName);
 				theFilenameToSave = stringFileName;
+				this.Text = "[" + stringFileName + "]";
 				if (m_isNewDocument)
 				{
 					this.CreateDBMenu(mDocument.SettingName);

@@ -170,17 +170,20 @@ public class WeltaVioDesignerTests : IDisposable
             frame.NewDoc();
             DesignPane pane = (DesignPane)frame.Controls.Find("designPane", true)[0];
             SSXMLPrintDocument doc = Field<SSXMLPrintDocument>(frame, "mDocument");
-            foreach (DesignPane.DesignToolType tool in new[] { DesignPane.DesignToolType.Line, DesignPane.DesignToolType.DBLine, DesignPane.DesignToolType.DBRect })
+            // A horizontal Line (height 0), a vertical DBLine (width 0) and a DBRect.
+            DesignPane.DesignToolType[] tools = { DesignPane.DesignToolType.Line, DesignPane.DesignToolType.DBLine, DesignPane.DesignToolType.DBRect };
+            System.Drawing.Rectangle[] drawn = { new System.Drawing.Rectangle(100, 50, 200, 0), new System.Drawing.Rectangle(150, 90, 0, 30), new System.Drawing.Rectangle(100, 130, 200, 30) };
+            for (int i = 0; i < 3; i++)
             {
-                pane.ActiveTool = tool;
-                Drag(pane, 100, 50 + 40 * doc.Objects.Count, 300, 80 + 40 * doc.Objects.Count);
+                pane.ActiveTool = tools[i];
+                Drag(pane, drawn[i].Left, drawn[i].Top, drawn[i].Right, drawn[i].Bottom);
             }
-            // Each selected again after a click on the empty page, and drawn as the added Rect is.
+            // Each selected again after a click on the empty page (a straight line by a click a few pixels off it), and drawn as the added Rect is.
             for (int i = 0; i < 3; i++)
             {
                 Drag(pane, 500, 500, 500, 500);
                 Assert.Empty(pane.SelectedObjects);
-                Drag(pane, 150, 60 + 40 * i, 150, 60 + 40 * i);
+                Drag(pane, drawn[i].Left + drawn[i].Width / 2 + 2, drawn[i].Top + drawn[i].Height / 2 + 2, drawn[i].Left + drawn[i].Width / 2 + 2, drawn[i].Top + drawn[i].Height / 2 + 2);
                 Assert.Same(doc.Objects[i], pane.SelectedObjects.Cast<object>().Single());
             }
             Line line = (Line)doc.Objects[0];
