@@ -38,13 +38,14 @@ Public Class OutputError
             Dim intFileCount As Integer = 0
             Dim StringFile As String
             ' By creation time, StringTraceFilePath ends on the oldest matching file and
-            ' StringCreateOldTraceFilePath on the newest, which is the file written to.
-            For Each StringFile In Directory.GetFiles(StringTraceFiledDirectryPath, StringTraceFilePathBase & "*")   '日付比較指定
-                If 0 <= DateDiff(DateInterval.Second, File.GetCreationTime(StringFile), File.GetCreationTime(StringTraceFiledDirectryPath & "\" & StringTraceFilePath)) Then
+            ' StringCreateOldTraceFilePath on the newest, which is the file written to. The first file found
+            ' starts the search for the oldest, as the 01 file may already have been deleted.
+            For Each StringFile In Directory.GetFiles(StringTraceFiledDirectryPath, ConfigurationSettings.AppSettings.Item("NowEditTraceFileName") & "*.log")   '日付比較指定
+                If intFileCount = 0 OrElse 0 <= DateDiff(DateInterval.Second, File.GetCreationTime(StringFile), File.GetCreationTime(Path.Combine(StringTraceFiledDirectryPath, StringTraceFilePath))) Then
                     StringTraceFilePath = StringFile
                 End If
 
-                If 0 <= DateDiff(DateInterval.Second, File.GetCreationTime(StringTraceFiledDirectryPath & "\" & StringCreateOldTraceFilePath), File.GetCreationTime(StringFile)) Then
+                If 0 <= DateDiff(DateInterval.Second, File.GetCreationTime(Path.Combine(StringTraceFiledDirectryPath, StringCreateOldTraceFilePath)), File.GetCreationTime(StringFile)) Then
                     StringCreateOldTraceFilePath = StringFile
                 End If
 

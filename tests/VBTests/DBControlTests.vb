@@ -123,29 +123,41 @@ Public Class DBControlTests
     End Sub
 
     ' OutputError as DBControl and the screens call it, with the program's FileOutput switch on
-    ' (in an AppDomain of its own, which reads its own configuration).
+    ' (in an AppDomain of its own, which reads its own configuration): the logs go to Log\Trace,
+    ' the next number once the newest is over TraceFileMaxSize, the oldest deleted at TraceFileMaxNum.
     <Fact>
-    Public Sub FirstTraceLogGoesToLogTrace()
+    Public Sub TraceLogsGoToLogTraceAndRotate()
         Dim name As String = "Trace" & Guid.NewGuid().ToString("N")
         Dim config As String = Path.GetTempFileName()
-        File.WriteAllText(config, "<configuration><appSettings><add key=""NowEditTraceFileName"" value=""" & name & """ /></appSettings>" &
+        File.WriteAllText(config, "<configuration><appSettings><add key=""NowEditTraceFileName"" value=""" & name & """ />" &
+                          "<add key=""TraceFileMaxSize"" value=""10"" /><add key=""TraceFileMaxNum"" value=""3"" /></appSettings>" &
                           "<system.diagnostics><switches><add name=""FileOutput"" value=""1"" /></switches></system.diagnostics></configuration>")
         Dim logFolder As String = Path.Combine(Application.StartupPath, "Log")
         Dim madeFolder As Boolean = Not Directory.Exists(logFolder)
         Dim domain As AppDomain = AppDomain.CreateDomain(name, Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = config})
         Try
-            domain.DoCallBack(AddressOf OutputFirstError)
-            Assert.Contains("一件目", File.ReadAllText(Path.Combine(logFolder, "Trace", name & "01.log")))
+            domain.DoCallBack(AddressOf OutputFiveErrors)
+            Assert.Equal({"03", "04", "05"}, Directory.GetFiles(Path.Combine(logFolder, "Trace"), name & "*").Select(Function(f) Path.GetFileNameWithoutExtension(f).Substring(name.Length)).OrderBy(Function(n) n))
+            For index As Integer = 2 To 4
+                Assert.Contains(Errors(index), File.ReadAllText(Path.Combine(logFolder, "Trace", name & "0" & (index + 1) & ".log")))
+            Next
         Finally
             AppDomain.Unload(domain)
             File.Delete(config)
-            File.Delete(name & "01.log")
-            File.Delete(Path.Combine(logFolder, "Trace", name & "01.log"))
+            For Each f As String In Directory.GetFiles(Path.Combine(logFolder, "Trace"), name & "*")
+                File.Delete(f)
+            Next
             If madeFolder AndAlso Directory.Exists(logFolder) Then Directory.Delete(logFolder, True)
         End Try
     End Sub
 
-    Private Shared Sub OutputFirstError()
-        Dim outputError As New OutputError(New Exception("一件目"), "")
+    Private Shared ReadOnly Errors As String() = {"一件目", "二件目", "三件目", "四件目", "五件目"}
+
+    ' A second apart: the logs are told apart by their times in seconds.
+    Private Shared Sub OutputFiveErrors()
+        For Each message As String In Errors
+            Dim outputError As New OutputError(New Exception(message), "")
+            Threading.Thread.Sleep(1100)
+        Next
     End Sub
 End Class
