@@ -618,13 +618,13 @@ namespace jp.co.braravel.CyriVio
                     switch (selectType)
                     {
                         case enumSelectType.LikeLeft:
-                            l_stringSQLValue = "%" + m_stringValue;
+                            l_stringSQLValue = "'%" + l_stringEscapedValue + "'";
                             break;
                         case enumSelectType.LikeRight:
-                            l_stringSQLValue = m_stringValue + "%";
+                            l_stringSQLValue = "'" + l_stringEscapedValue + "%'";
                             break;
                         case enumSelectType.LikeBoth:
-                            l_stringSQLValue = "%" + m_stringValue + "%";
+                            l_stringSQLValue = "'%" + l_stringEscapedValue + "%'";
                             break;
                     }
                     break;
@@ -781,12 +781,12 @@ namespace jp.co.braravel.CyriVio
             l_customPaintClone.TextAlignment = TextAlignment;
             l_customPaintClone.TextVerticalAlignment = TextVerticalAlignment;
             l_customPaintClone.ForegroundColor = ForegroundColor;
+            l_customPaintClone.CheckedValue = CheckedValue;
             l_customPaintClone.SelectType = SelectType;
             l_customPaintClone.ColumnName = ColumnName;
             l_customPaintClone.ANDOR = ANDOR;
             l_customPaintClone.GridSize = GridSize;
             l_customPaintClone.UseGrid = UseGrid;
-            l_customPaintClone.CheckedValue = CheckedValue;
             l_customPaintClone.Value = Value;
             return l_customPaintClone;
         }
