@@ -121,11 +121,11 @@ Public Class CheckBoxField
             Case enumCheckedValue.Num
                 Select Case selectType
                     Case enumSelectType.LikeLeft
-                        result = "%" & mValue
+                        result = "'%" & Replace(mValue, "'", "''") & "'"
                     Case enumSelectType.LikeRight
-                        result = mValue & "%"
+                        result = "'" & Replace(mValue, "'", "''") & "%'"
                     Case enumSelectType.LikeBoth
-                        result = "%" & mValue & "%"
+                        result = "'%" & Replace(mValue, "'", "''") & "%'"
                 End Select
             Case enumCheckedValue.Str
                 Select Case selectType

@@ -116,11 +116,11 @@ Public Class ComboBoxField
             Case enumValueType.Num
                 Select Case selectType
                     Case enumSelectType.LikeLeft
-                        result = "%" & ToNumericLiteral(Me.Text) & ""
+                        result = "'%" & Replace(Me.Text, "'", "''") & "'"
                     Case enumSelectType.LikeRight
-                        result = "" & ToNumericLiteral(Me.Text) & "%"
+                        result = "'" & Replace(Me.Text, "'", "''") & "%'"
                     Case enumSelectType.LikeBoth
-                        result = "%" & ToNumericLiteral(Me.Text) & "%"
+                        result = "'%" & Replace(Me.Text, "'", "''") & "%'"
                 End Select
             Case enumValueType.Str
                 Select Case selectType

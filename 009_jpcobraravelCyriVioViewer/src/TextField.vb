@@ -93,11 +93,11 @@ Public Class TextField
             Case enumValueType.Num
                 Select Case selectType
                     Case enumSelectType.LikeLeft
-                        stringValue = "%" & GetNumericText()
+                        stringValue = "'%" & Me.Text.Replace("'", "''") & "'"
                     Case enumSelectType.LikeRight
-                        stringValue = GetNumericText() & "%"
+                        stringValue = "'" & Me.Text.Replace("'", "''") & "%'"
                     Case enumSelectType.LikeBoth
-                        stringValue = "%" & GetNumericText() & "%"
+                        stringValue = "'%" & Me.Text.Replace("'", "''") & "%'"
                 End Select
             Case enumValueType.Str
                 Select Case selectType

@@ -48,7 +48,7 @@ Public Class CyriVioViewerTests
         Next
     End Sub
 
-    ''' <summary>A search form written by 027's PelveVan: 商品名 (=) and 数量 (>=, a number) in group 0, 商品名 like in group 1, a combo box on comboColumn in group 2.</summary>
+    ''' <summary>A search form written by 027's PelveVan: 商品名 (=) and 数量 (>=, a number) in group 0, 商品名 like in group 1, a combo box on comboColumn in group 2, a check box 数量 like 5% in group 3.</summary>
     Private Shared Function SaveForm(ByVal connect As String, Optional ByVal detailsSQL As String = "", Optional ByVal host As jp.co.braravel.Plugin.IPluginHost = Nothing, Optional ByVal comboColumn As String = "区分") As Form_Search
         Dim doc As New Kfd.PelveVan(True)
         doc.SettingName = "売上検索"
@@ -74,7 +74,7 @@ Public Class CyriVioViewerTests
                 combo.ComboSource.Rows.Add(value, value)
             Next
         End If
-        Dim check As New Kfd.CheckBoxField(100, 130, 120, 24, doc) With {.ColumnName = "在庫", .GroupIndex = 3}
+        Dim check As New Kfd.CheckBoxField(100, 130, 120, 24, doc) With {.ColumnName = "数量", .CheckedValue = Kfd.CheckBoxField.enumCheckedValue.NumValue, .SelectType = Kfd.CheckBoxField.enumSelectType.LikeRight, .Value = "5", .GroupIndex = 3}
         Dim label As New Kfd.LabelField(10, 10, 80, 24, doc) With {.Text = "商品名"}
         doc.StaticObjects = New Kfd.ICustomPaint() {name, count, part, combo, check, label, New Kfd.Line(5, 160, 200, 4, doc), New Kfd.Rect(4, 4, 300, 180, doc)}
         Dim file As String = Kensaku & "検索フォーム定義\売上検索.KFD"
@@ -158,6 +158,10 @@ Public Class CyriVioViewerTests
             Assert.Equal("検索されるデータがありません。", Search(form, "", "10"))
             Assert.Null(Search(form, "", "3"))
             Assert.Equal({"りんご", "ぶどう"}, Results().Rows.Cast(Of DataRow).Select(Function(r) r("商品名").ToString()))
+            form.Controls.OfType(Of CheckBoxField).Single().Checked = True
+            Assert.Null(Search(form))
+            Assert.Equal({"ぶどう"}, Results().Rows.Cast(Of DataRow).Select(Function(r) r("商品名").ToString()))
+            form.Controls.OfType(Of CheckBoxField).Single().Checked = False
             Assert.Null(Search(form, "", "", "か"))
             If connect = "MDB売上" Then Exit For
             Assert.Equal("みかん", Results().Rows(0)("商品名"))
