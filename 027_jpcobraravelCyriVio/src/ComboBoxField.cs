@@ -837,15 +837,15 @@ namespace jp.co.braravel.CyriVio
                     switch (selectType)
                     {
                         case enumSelectType.LikeLeft:
-                            stringText = "%$D{" + m_stringColumnName + "}";
+                            stringText = "'%$D{" + m_stringColumnName + "}'";
                             break;
 
                         case enumSelectType.LikeRight:
-                            stringText = "$D{" + m_stringColumnName + "}%";
+                            stringText = "'$D{" + m_stringColumnName + "}%'";
                             break;
 
                         case enumSelectType.LikeBoth:
-                            stringText = "%$D{" + m_stringColumnName + "}%";
+                            stringText = "'%$D{" + m_stringColumnName + "}%'";
                             break;
                     }
                     break;

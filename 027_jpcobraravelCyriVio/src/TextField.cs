@@ -1042,15 +1042,14 @@ namespace jp.co.braravel.CyriVio
 				switch ( selectType )
 				{
 					case enumSelectType.LikeLeft:
-						value = "%$D{" + m_stringColumnName + "}";
+						value = "'%$D{" + m_stringColumnName + "}'";
 						break;
 					case enumSelectType.LikeRight:
-						value = "$D{" + m_stringColumnName + "}%";
+						value = "'$D{" + m_stringColumnName + "}%'";
 						break;
 					case enumSelectType.LikeBoth:
-						// With ValueType String, LikeBoth on column NAME gives '%$D{NAME}%'. The
-						// Num branch emits the same pattern without quotes.
-						value = "%$D{" + m_stringColumnName + "}%";
+						// LikeBoth on column NAME gives '%$D{NAME}%', with ValueType String or Num.
+						value = "'%$D{" + m_stringColumnName + "}%'";
 						break;
 				}
 					break;
