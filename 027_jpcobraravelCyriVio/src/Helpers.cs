@@ -13,18 +13,18 @@ namespace jp.co.braravel.CyriVio
 			try
 			{
 				string strFamily = FontNode.Attributes["family"] == null ? "Arial" : FontNode.Attributes["family"].Value;
-				float intSize = FontNode.Attributes["size"] == null ? 10 : Convert.ToSingle(FontNode.Attributes["size"].Value);
+				float fltSize = FontNode.Attributes["size"] == null ? 10 : Convert.ToSingle(FontNode.Attributes["size"].Value);
 				string strStyle = FontNode.Attributes["style"] == null ? "Regular" : FontNode.Attributes["style"].Value;
 
 				// Case-sensitive match; any other style value gets Regular.
 				switch (strStyle)
 				{
-					case "Bold, Italic": return new Font(strFamily, intSize, FontStyle.Bold | FontStyle.Italic);
-					case "Bold":  return new Font(strFamily, intSize, FontStyle.Bold);
-					case "Italic":  return new Font(strFamily, intSize, FontStyle.Italic);
+					case "Bold, Italic": return new Font(strFamily, fltSize, FontStyle.Bold | FontStyle.Italic);
+					case "Bold":  return new Font(strFamily, fltSize, FontStyle.Bold);
+					case "Italic":  return new Font(strFamily, fltSize, FontStyle.Italic);
 				}
 				
-				return new Font(strFamily, intSize, FontStyle.Regular);
+				return new Font(strFamily, fltSize, FontStyle.Regular);
 			}
 			catch (Exception)
 			{
