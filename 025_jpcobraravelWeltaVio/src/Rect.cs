@@ -91,8 +91,7 @@ namespace jp.co.braravel.WeltaVio
 		/// </summary>
 		public override object Clone()
 		{
-			Rect tempRect = (Rect)this.MemberwiseClone();
-			return tempRect;
+			return this.MemberwiseClone();
 		}
 		/// <summary>
 		/// Graphicsを使って指定されたズーム値で描画します

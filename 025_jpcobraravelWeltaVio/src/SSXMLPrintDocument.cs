@@ -234,8 +234,7 @@ namespace jp.co.braravel.WeltaVio
 		/// </summary>
 		private string OpenFile(string stringEncodeData)
 		{
-			CryptFLSSKey crpytKey = new CryptFLSSKey();
-			return crpytKey.Decode(stringEncodeData, this.KeyFilePath(), CryptFLSSKey.CryptFLType.SkipChar);
+			return new CryptFLSSKey().Decode(stringEncodeData, this.KeyFilePath(), CryptFLSSKey.CryptFLType.SkipChar);
 		}
 		/// <summary>
 		/// 起動フォルダの SSKEY.DAT のパス。無い場合は例外です。
