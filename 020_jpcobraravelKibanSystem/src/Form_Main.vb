@@ -477,7 +477,7 @@ Partial Public Class Form_Main
         Dim booleanEnabled As Boolean = True
         Dim stringFileName As String
         Dim Connection As String
-        stringFileName = Path.Combine(Application.StartupPath, "data.mdb")
+        stringFileName = Path.Combine(Application.StartupPath, DBControl.DataFileName)
         '指定されたパスのファイルが存在する場合
         If Not File.Exists(stringFileName) Then
 
