@@ -502,7 +502,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			mRowInfoNode = new TreeNode("列情報", 0, 1);
 			staticContentsNode = new TreeNode("オブジェクト", 0, 1);
 			// A search form has no dynamic objects: the node stays out of the tree, so no node is
-			// taken for one of its children (the root's null parent matched a null node).
+			// taken for one of its children (a null node would match the root's null parent).
 			dynamicContentsNode = new TreeNode("動的オブジェクト", 0, 1);
 			
 			
