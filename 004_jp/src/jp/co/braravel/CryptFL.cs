@@ -121,8 +121,9 @@ namespace CryptFL {
             try {
                 if (crypttype == CryptFLType.DES) {
                     DecodeDES(stringEncodeFileName, stringOutputFileName, stringKeyFilePath);
+                    return true;
                 }
-                return true;
+                return false;
             }
             catch  {
                 return false;
@@ -259,6 +260,11 @@ namespace CryptFL {
 	        }
 	        catch (Exception ex) {
 		        throw ex;
+	        }
+	        finally {
+		        if (fsIn != null) {
+			        fsIn.Close();
+		        }
 	        }
         }
 
