@@ -84,20 +84,20 @@ namespace jp.co.braravel.CSharpUtil
 		public double RoundingUp(double doubleInputData, int intInputType)
 		{
 			double doubleKakeru;
-			// The power is negative, so the scale is a fraction: digit 1 gives 0.1 and digit 2
-			// gives 0.01, which moves rounding to the left of the decimal point.
-			doubleKakeru = Math.Pow(10, (-1) * intInputType);	// 小数点何位か
+			// The scale is a power of ten: digit 1 gives 10 and digit 2 gives 100, which keeps
+			// that many decimal places.
+			doubleKakeru = Math.Pow(10, intInputType);	// 小数点何位か
 
 			if ( doubleInputData > 0 )
 			{
-				// Adding 0.5 before Floor gives half-up rounding: 1234 with digit 1 gives
-				// floor(123.4 + 0.5) / 0.1 = 1230, and 1235 gives 1240.
+				// Adding 0.5 before Floor gives half-up rounding: 1.24 with digit 1 gives
+				// floor(12.4 + 0.5) / 10 = 1.2, and 1.25 gives 1.3.
 				return Math.Floor(doubleInputData*doubleKakeru + 0.5) / doubleKakeru;	// 切り上げ処理
 			}
 			else
 			{
-                // Zero and negatives come here and round half away from zero: -1235 with digit 1
-                // gives -1240.
+                // Zero and negatives come here and round half away from zero: -1.25 with digit 1
+                // gives -1.3.
                 return Math.Ceiling(doubleInputData * doubleKakeru - 0.5) / doubleKakeru;		 // 切り捨て処理
 			}		
 		}
@@ -117,12 +117,12 @@ namespace jp.co.braravel.CSharpUtil
 		public double Truncate(double doubleInputData, int intInputType)
 		{
 			double doubleKakeru;
-			doubleKakeru = Math.Pow(10, (-1) * intInputType);		// 小数点何位か
+			doubleKakeru = Math.Pow(10, intInputType);		// 小数点何位か
 
 			if ( doubleInputData > 0 )
 			{
-				// Rounds toward zero on both signs: 1239 with digit 1 gives 1230, and -1239 gives
-				// -1230.
+				// Rounds toward zero on both signs: 1.29 with digit 1 gives 1.2, and -1.29 gives
+				// -1.2.
 				return Math.Floor(doubleInputData * doubleKakeru) / doubleKakeru;	// 切り捨て処理
 			}
 			else
@@ -148,11 +148,11 @@ namespace jp.co.braravel.CSharpUtil
 		{
 			// 数値処理の残りを、切捨てや切上げで取り決める場合に使用します。
 			double doubleKakeru;
-			doubleKakeru = Math.Pow(10, (-1) * intInputType);		// 小数点何位か
+			doubleKakeru = Math.Pow(10, intInputType);		// 小数点何位か
 
 			if ( doubleInputData > 0 )
 			{
-				// Rounds away from zero: 1231 with digit 1 gives 1240, and -1231 gives -1240.
+				// Rounds away from zero: 1.21 with digit 1 gives 1.3, and -1.21 gives -1.3.
 				return Math.Ceiling(doubleInputData * doubleKakeru) / doubleKakeru;	// 切り上げ処理
 			}
 			else
