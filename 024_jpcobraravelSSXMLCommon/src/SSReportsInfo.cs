@@ -109,7 +109,9 @@ namespace jp.co.braravel.SSXMLCommon
                 m_dataset_SSReportsInfo.Clear();
 
                 // Doubled backslashes in the path are collapsed to single ones before reading.
-                m_dataset_SSReportsInfo.ReadXml(m_stringSSReportsInfoXMLFilePath.Replace("\\\\", @"\"));
+                m_dataset_SSReportsInfo.ReadXml(
+                    (m_stringSSReportsInfoXMLFilePath.StartsWith(@"\\") ? @"\\" : "")
+                    + (m_stringSSReportsInfoXMLFilePath.StartsWith(@"\\") ? m_stringSSReportsInfoXMLFilePath.Substring(2) : m_stringSSReportsInfoXMLFilePath).Replace("\\\\", @"\"));
                 // The path is stored only after a successful read, so a failed load leaves it
                 // empty and a later Save() fails.
                 this.m_stringSSReportsInfoXMLFilePath = m_stringSSReportsInfoXMLFilePath;
