@@ -487,6 +487,10 @@ namespace jp.co.braravel.WeltaVio
 			tempLine.LineMode = this.LineMode;
 			tempLine.UseGrid = this.UseGrid;
 			tempLine.GridSize = this.GridSize;
+			tempLine.Selectable = this.Selectable;
+			tempLine.RepeatOnMultiplePages = this.RepeatOnMultiplePages;
+			tempLine.horizontalAlignment = this.horizontalAlignment;
+			tempLine.verticalAlignment = this.verticalAlignment;
 			return tempLine ;
 		}
 		/// <summary>
@@ -520,7 +524,7 @@ namespace jp.co.braravel.WeltaVio
 			//背景色 を印刷
 			if (this.mBackgroundColor != Color.Transparent)
 			{
-				g.FillRectangle(new SolidBrush(this.mBackgroundColor), this.mRegion);
+				g.FillRectangle(new SolidBrush(this.mBackgroundColor), (int)(this.mRegion.X * fltZoom), (int)(this.mRegion.Y * fltZoom), (int)(this.mRegion.Width * fltZoom), (int)(this.mRegion.Height * fltZoom));
 			}
 			// A zero or negative width draws no line, only the background.
 			if (this.mBorderWidth > 0)
