@@ -618,18 +618,23 @@ namespace jp.co.braravel.WeltaVioDesigner
                 int startPointY = int.Parse(customTextBox_StartPointY.Text);
                 int endPointX = int.Parse(customTextBox_EndPointX.Text);
                 int endPointY = int.Parse(customTextBox_EndPointY.Text);
+                int borderWidth = int.Parse(customTextBox_DBRectWidth.Text);
+                int rowNumberOfPage = int.Parse(customTextBox_RowNumOfPage.Text);
+                int rowSpace = int.Parse(customTextBox_RowDiv.Text);
 
                 //開始と終了の値のソート
                 if (startPointX > endPointX)
                 {
-                    // Both coordinates of the two points are exchanged together, so the start
-                    // becomes the left corner. Y is reordered only along with X and is never
-                    // compared on its own.
+                    // X and Y are each sorted on their own, so the start becomes the top-left
+                    // corner.
                     int temp;
                     temp = endPointX;
                     endPointX = startPointX;
                     startPointX = temp;
-                    
+                }
+                if (startPointY > endPointY)
+                {
+                    int temp;
                     temp = endPointY;
                     endPointY = startPointY;
                     startPointY = temp;
@@ -640,14 +645,12 @@ namespace jp.co.braravel.WeltaVioDesigner
                 ((jp.co.braravel.WeltaVio.ICustomPaint)this.DBRect).Width = endPointX - startPointX;
                 ((jp.co.braravel.WeltaVio.ICustomPaint)this.DBRect).Height = endPointY - startPointY;
 
-                // This field is parsed only after the position has been stored. A failure from
-                // here on leaves the new position, and any earlier field in this block, already
-                // written to DBRect.
-                this.DBRect.BorderWidth = int.Parse(customTextBox_DBRectWidth.Text);
+                // All fields are parsed before anything is written to DBRect.
+                this.DBRect.BorderWidth = borderWidth;
                 this.DBRect.BorderColor = userControl_ColorSet_Fore.SelectedColor;
                 this.DBRect.BackgroundColor = userControl_ColorSet_Back.SelectedColor;
-                this.DBRect.RowNumberOfPage = int.Parse(customTextBox_RowNumOfPage.Text);
-                this.DBRect.RowSpace = int.Parse(customTextBox_RowDiv.Text);
+                this.DBRect.RowNumberOfPage = rowNumberOfPage;
+                this.DBRect.RowSpace = rowSpace;
             }
             catch (Exception)
             {
