@@ -303,7 +303,10 @@ namespace jp.co.braravel.WeltaVioDesigner
 					sizeSource.Height *= offset;
 
 					//	Imageの描画領域の取得
-					Graphics g = this.pictureBox_Thumbnail.CreateGraphics();
+					System.Drawing.Bitmap bitmapThumbnail = new System.Drawing.Bitmap(
+						System.Math.Max( 1, this.pictureBox_Thumbnail.Width ),
+						System.Math.Max( 1, this.pictureBox_Thumbnail.Height ) );
+					Graphics g = System.Drawing.Graphics.FromImage( bitmapThumbnail );
 					g.ResetTransform();
 
 					//	描画ポイントの設定と描画
@@ -331,6 +334,12 @@ namespace jp.co.braravel.WeltaVioDesigner
 					// released before returning.
 					image.Dispose();
 					g.Dispose();
+					System.Drawing.Image imageOld = this.pictureBox_Thumbnail.Image;
+					this.pictureBox_Thumbnail.Image = bitmapThumbnail;
+					if( imageOld != null )
+					{
+						imageOld.Dispose();
+					}
 					this.pictureBox_Thumbnail.Visible = true;
 					return true;
 				}
