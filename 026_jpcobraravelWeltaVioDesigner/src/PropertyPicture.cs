@@ -746,7 +746,13 @@ namespace jp.co.braravel.WeltaVioDesigner {
 					return;
 				}
 				// Image.FromFile keeps the file open for as long as the image lives.
-				pictureBox_Sample.Image = System.Drawing.Image.FromFile(customTextBox_FilePath.Text);
+				try {
+					pictureBox_Sample.Image = System.Drawing.Image.FromFile(customTextBox_FilePath.Text);
+				}
+				catch (Exception) {
+					SSMessageBox.Show("ファイルパスが無効です。", "ファイルパス無効", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+					e.Cancel = true;
+				}
 			}
 		}
 	}
