@@ -485,6 +485,7 @@ namespace jp.co.braravel.WeltaVioDesigner
                 int start_y = int.Parse(this.customTextBox_StartPointY.Text);
                 int end_x = int.Parse(this.customTextBox_EndPointX.Text);
                 int end_y = int.Parse(this.customTextBox_EndPointY.Text);
+                int border_width = int.Parse(this.customTextBox_RectWidth.Text);
                 int swap;
                 // The corners are ordered so Width and Height are never negative. For example, a
                 // start of (50,80) and an end of (10,20) become X=10, Y=20, Width=40, Height=60.
@@ -504,8 +505,8 @@ namespace jp.co.braravel.WeltaVioDesigner
                 this.Rect.Y = start_y;
                 this.Rect.Width = end_x - start_x;
                 this.Rect.Height = end_y - start_y;
-                // This is parsed after the position and size have already been written to Rect.
-                this.Rect.BorderWidth = int.Parse(this.customTextBox_RectWidth.Text);
+                // This is parsed before the position and size are written to Rect.
+                this.Rect.BorderWidth = border_width;
                 this.Rect.BorderColor = this.userControl_ColorSet_Fore.SelectedColor;
                 this.Rect.BackgroundColor = this.userControl_ColorSet_Back.SelectedColor;
                 return true;
