@@ -1058,15 +1058,39 @@ namespace jp.co.braravel.WeltaVioDesigner
 			try 
 			{
 				// 位置X
-				textField.X = System.Convert.ToInt32(customTextBox_LocationX.Text);
+				int intX = System.Convert.ToInt32(customTextBox_LocationX.Text);
 				// 位置Y
-				textField.Y = System.Convert.ToInt32(customTextBox_LocationY.Text);
+				int intY = System.Convert.ToInt32(customTextBox_LocationY.Text);
 				// サイズX
-				textField.Width = System.Convert.ToInt32(customTextBox_SizeX.Text);
+				int intWidth = System.Convert.ToInt32(customTextBox_SizeX.Text);
 				// サイズY
-				textField.Height = System.Convert.ToInt32(customTextBox_SizeY.Text);
+				int intHeight = System.Convert.ToInt32(customTextBox_SizeY.Text);
 				// 線の太さ
-				textField.BorderWidth = System.Convert.ToInt32(customTextBox_LineWidth.Text);
+				int intBorderWidth = System.Convert.ToInt32(customTextBox_LineWidth.Text);
+
+				// フォント
+				FontStyle FontStyle = 0;
+				// This rebuilds the flags in reverse of LoadInputData. For example, index 3 with
+				// underline checked gives 3 + 4 = 7, which is Bold, Italic and Underline. An index
+				// of -1 would give an invalid style.
+				FontStyle += customComboBox_FontStyle.SelectedIndex;
+				if ( this.checkBox_UnderLine.Checked )
+				{
+					FontStyle += 4;
+				}
+				if ( this.checkBox_StrikeOut.Checked )
+				{
+					FontStyle += 8;
+				}
+				// float.Parse follows the current culture's decimal separator. Empty or
+				// non-numeric text throws here and is handled by the catch below.
+				Font objFont = new Font(customFontComboBox_FontName.Text, float.Parse(customTextBox_FontSize.Text), FontStyle);
+
+				textField.X = intX;
+				textField.Y = intY;
+				textField.Width = intWidth;
+				textField.Height = intHeight;
+				textField.BorderWidth = intBorderWidth;
 				// Text
 				textField.Text = customTextBox_Text.Text;
 				// Align
@@ -1100,22 +1124,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 				}
 
 				// フォント
-				FontStyle FontStyle = 0;
-				// This rebuilds the flags in reverse of LoadInputData. For example, index 3 with
-				// underline checked gives 3 + 4 = 7, which is Bold, Italic and Underline. An index
-				// of -1 would give an invalid style.
-				FontStyle += customComboBox_FontStyle.SelectedIndex;
-				if ( this.checkBox_UnderLine.Checked )
-				{
-					FontStyle += 4;
-				}
-				if ( this.checkBox_StrikeOut.Checked )
-				{
-					FontStyle += 8;
-				}
-				// float.Parse follows the current culture's decimal separator. Empty or
-				// non-numeric text throws here and is handled by the catch below.
-				textField.Font = new Font(customFontComboBox_FontName.Text, float.Parse(customTextBox_FontSize.Text), FontStyle);
+				textField.Font = objFont;
 			
 				// ForeColor
 				textField.ForegroundColor = userControl_ColorSet_ForeColor.SelectedColor;
