@@ -616,7 +616,7 @@ namespace jp.co.braravel.CyriVio
                         // is kept.
                         try
                         {
-                            m_colorForeGround = Color.FromName(list[i].Attributes["color"].Value);
+                            m_colorForeGround = Helpers.ResolveColor(list[i].Attributes["color"].Value);
                         }
                         catch (Exception) { }
                         break;
@@ -624,7 +624,7 @@ namespace jp.co.braravel.CyriVio
                     case "backgroundColor":
                         try
                         {
-                            m_colorBackGround = Color.FromName(list[i].Attributes["color"].Value);
+                            m_colorBackGround = Helpers.ResolveColor(list[i].Attributes["color"].Value);
                         }
                         catch (Exception) { }
                         break;
@@ -634,7 +634,7 @@ namespace jp.co.braravel.CyriVio
                         {
                             // The color is read first, so when it is missing the width is not read
                             // either.
-                            m_colorBorder = Color.FromName(list[i].Attributes["color"].Value);
+                            m_colorBorder = Helpers.ResolveColor(list[i].Attributes["color"].Value);
                             m_integerBorderWidth = (list[i].Attributes["width"] == null) ? 0 : System.Convert.ToInt32(list[i].Attributes["width"].Value); ;
                         }
                         catch (Exception) { }

@@ -1,4 +1,5 @@
 using System;
+using System.Globalization;
 using System.Linq;
 using System.Xml;
 using System.Drawing;
@@ -32,6 +33,18 @@ namespace jp.co.braravel.CyriVio
 				// than the per-attribute defaults.
 				return new Font("Arial", 8.0f);
 			}
+		}
+
+		/// <summary>
+		/// Colours are saved by Color.Name: a known name, or the ARGB in hex for a custom colour.
+		/// </summary>
+		public static Color ResolveColor(string Name)
+		{
+			int argb;
+			Color color = Color.FromName(Name);
+			if (!color.IsKnownColor && int.TryParse(Name, NumberStyles.HexNumber, CultureInfo.InvariantCulture, out argb))
+				color = Color.FromArgb(argb);
+			return color;
 		}
 
 		/// <summary>
