@@ -148,7 +148,7 @@ public class Line: ICustomPaint
     public override void AddXMLToWriter(ref XmlTextWriter CurrentWriter)
 	{
 		// The attribute names written here must match those read in LoadFromXMLNode. Colours are
-		// saved by Color.Name, so reloading relies on Color.FromName resolving that name.
+		// saved by Color.Name, so reloading resolves that name, or its hex ARGB form for custom colours.
 		CurrentWriter.WriteStartElement( "Line" );
 		CurrentWriter.WriteAttributeString( "x", X.ToString() );
 		CurrentWriter.WriteAttributeString( "y", Y.ToString() );
@@ -223,7 +223,7 @@ public class Line: ICustomPaint
 				// Color.FromName yields a colour for any name, so an unknown name does not throw.
 				try
 				{
-					m_colorBackGround = Color.FromName( CurNode[i].Attributes[ "color" ].Value );
+					m_colorBackGround = Helpers.ResolveColor( CurNode[i].Attributes[ "color" ].Value );
 				}
 				catch( Exception ) { }
 				break;
@@ -232,7 +232,7 @@ public class Line: ICustomPaint
 				{
 					// A missing border color throws before the width is read, so the width is also
 					// kept unchanged in that case.
-					m_colorBorder = Color.FromName( CurNode[i].Attributes[ "color" ].Value );
+					m_colorBorder = Helpers.ResolveColor( CurNode[i].Attributes[ "color" ].Value );
 					m_integerBorderWidth = ( CurNode[i].Attributes[ "width" ] == null ) ? 0 : Convert.ToInt32( CurNode[i].Attributes[ "width" ].Value );
 				}
 				catch( Exception ) { }
