@@ -124,7 +124,7 @@ namespace jp.co.braravel.CyriVio
         public override void AddXMLToWriter(ref XmlTextWriter CurrentWriter)
 		{
 			// The attribute names written here must match those read in LoadFromXMLNode. Colours
-			// are saved by Color.Name for Color.FromName on reload.
+			// are saved by Color.Name and resolved by name or ARGB hex on reload.
 			CurrentWriter.WriteStartElement( "Rect" );
 			CurrentWriter.WriteAttributeString( "x", X.ToString() );
 			CurrentWriter.WriteAttributeString( "y", Y.ToString() );
@@ -177,7 +177,7 @@ namespace jp.co.braravel.CyriVio
 				case "backgroundColor":
 					try
 					{
-						m_colorBackGround = Color.FromName( CurNode[i].Attributes[ "color" ].Value );
+						m_colorBackGround = Helpers.ResolveColor( CurNode[i].Attributes[ "color" ].Value );
 					}
 					catch( Exception ) { }
 					break;
@@ -186,7 +186,7 @@ namespace jp.co.braravel.CyriVio
 					{
 						// A missing color attribute throws before the width is read, leaving both
 						// values unchanged.
-						m_colorBorder = Color.FromName( CurNode[i].Attributes[ "color" ].Value );
+						m_colorBorder = Helpers.ResolveColor( CurNode[i].Attributes[ "color" ].Value );
 						m_integerBorderWidth = ( CurNode[i].Attributes[ "width" ] == null ) ? 0 : Convert.ToInt32( CurNode[i].Attributes[ "width" ].Value );
 					}
 					catch( Exception ) { }
@@ -387,7 +387,7 @@ namespace jp.co.braravel.CyriVio
 		public override object Clone()
 		{
 			// Alignments keep their defaults on the copy while X, Y, Width and Height are
-			// assigned. Selectable is not copied.
+			// assigned; the region, alignments and Selectable are then copied directly.
 			Rect temp = new Rect();
 
 			// The document is set first, because the copy's alignment logic reads its margins and
@@ -402,6 +402,10 @@ namespace jp.co.braravel.CyriVio
 			temp.BackgroundColor = BackgroundColor;
 			temp.UseGrid		= UseGrid;		
 			temp.GridSize		= GridSize;		
+			temp.m_rectangleRegion		= m_rectangleRegion;
+			temp.horizontalAlignment	= horizontalAlignment;
+			temp.verticalAlignment		= verticalAlignment;
+			temp.m_isSelectable			= m_isSelectable;
 			return ( object )temp;
 		}
 
