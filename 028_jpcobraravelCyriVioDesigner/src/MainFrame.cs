@@ -1342,6 +1342,8 @@ namespace jp.co.braravel.CyriVioDesigner
 			}
 
 			propertyGrid.SelectedObjects = obj.ToArray() ;
+			customComboBox_FontFamily.SelectedValueChanged -= new System.EventHandler(this.customComboBox_FontFamily_SelectedValueChanged);
+			numericUpDown_FontSize.ValueChanged -= new System.EventHandler(this.numericUpDown_FontSize_ValueChanged);
 
 			// Only text, combo box, label and check box fields carry a font here. The toolbar font
 			// controls end up showing the font of the last such object in the selection.
@@ -1350,8 +1352,8 @@ namespace jp.co.braravel.CyriVioDesigner
 				case "TextField":
 					TextField wTextField = (TextField)obj[i];
 					customComboBox_FontFamily.Text = wTextField.Font.FontFamily.Name;
-					// Setting the size control raises its ValueChanged handler when the value
-					// differs, which reapplies that size to every selected static object.
+					// The change handlers are detached while this runs, so setting the size
+					// control only shows the value and does not change the selected objects.
 					numericUpDown_FontSize.Value = (decimal)wTextField.Font.Size;
 					break;
 
@@ -1371,6 +1373,9 @@ namespace jp.co.braravel.CyriVioDesigner
 					numericUpDown_FontSize.Value = (decimal)wCheckBoxField.Font.Size;					
 					break;
 			}
+
+			customComboBox_FontFamily.SelectedValueChanged += new System.EventHandler(this.customComboBox_FontFamily_SelectedValueChanged);
+			numericUpDown_FontSize.ValueChanged += new System.EventHandler(this.numericUpDown_FontSize_ValueChanged);
 
 			// With nothing selected, the property grid falls back to the document's own settings.
 			if (obj.Count == 0)
@@ -1934,6 +1939,10 @@ namespace jp.co.braravel.CyriVioDesigner
 					WriteMessage("保存完了");
 
 				}
+				else
+				{
+					return false;
+				}
 				this.m_stringLoadedSettingName = mPelveVanDocument.SettingName;
 				m_isEdit = false;
 
@@ -1995,6 +2004,10 @@ namespace jp.co.braravel.CyriVioDesigner
 						}
 						WriteMessage("保存完了");
 
+					}
+					else
+					{
+						return false;
 					}
 					this.m_stringLoadedSettingName = mPelveVanDocument.SettingName;
 					m_isEdit = false;
@@ -2426,7 +2439,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			int objectLength = mPelveVanDocument.StaticObjects.Length;
 			int index = objectBrowser.staticContentsNode.Nodes.IndexOf(objectBrowser.SelectedNode);
 			// The last index is already front-most, so nothing moves.
-			if (index >= objectBrowser.staticContentsNode.Nodes.Count - 1) return;
+			if (index < 0 || index >= objectBrowser.staticContentsNode.Nodes.Count - 1) return;
 			
 			ICustomPaint[] newCollection = new ICustomPaint[objectLength];
 			// Moves the selected object to the end of the array. The last element is the
@@ -2456,7 +2469,7 @@ namespace jp.co.braravel.CyriVioDesigner
 		private void forwardOneStaticMenuItem_Click(object sender, System.EventArgs e)
 		{
 			int index = objectBrowser.staticContentsNode.Nodes.IndexOf(objectBrowser.SelectedNode);
-			if (index >= objectBrowser.staticContentsNode.Nodes.Count-1) return;
+			if (index < 0 || index >= objectBrowser.staticContentsNode.Nodes.Count-1) return;
 			
 			SwitchObjects(mPelveVanDocument.StaticObjects, index, index+1);
 			
@@ -2973,12 +2986,14 @@ namespace jp.co.braravel.CyriVioDesigner
 					{
 						mPelveVanDocument.StaticObjects[node.Index].X += moveX;
 						mPelveVanDocument.StaticObjects[node.Index].Y += moveY;
+						m_isEdit = true;
 					}
 					
 					if (objectBrowser.IsDynamicNode(node))
 					{
 						mPelveVanDocument.DynamicObjects[node.Index].X += moveX;
 						mPelveVanDocument.DynamicObjects[node.Index].Y += moveY;
+						m_isEdit = true;
 					}
 				}
 				designPane.Refresh();
@@ -3138,6 +3153,7 @@ namespace jp.co.braravel.CyriVioDesigner
 							wCheckBoxField.Font = new Font(this.customComboBox_FontFamily.Text,wCheckBoxField.Font.Size);
 							break;
 					}
+					m_isEdit = true;
 
 				}
 			}
@@ -3177,6 +3193,7 @@ namespace jp.co.braravel.CyriVioDesigner
 							wCheckBoxField.Font = new Font(wCheckBoxField.Font.FontFamily,(float)this.numericUpDown_FontSize.Value);
 							break;
 					}
+					m_isEdit = true;
 					
 				}
 			}
