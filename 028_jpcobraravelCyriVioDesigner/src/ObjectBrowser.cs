@@ -286,7 +286,14 @@ namespace jp.co.braravel.CyriVioDesigner
       }
       set
       {
-        mNodesCollection.Clear();
+        if (mRootNode != null)
+        {
+          removePaintFromNodes(mRootNode);
+        }
+        if (value != mNodesCollection)
+        {
+          mNodesCollection.Clear();
+        }
         // The assigned list itself becomes the live selection, so later changes to that list
         // change the selection.
         mNodesCollection = value;
@@ -389,12 +396,12 @@ namespace jp.co.braravel.CyriVioDesigner
 			{
 				#region 変数定義
 				Queue nodesQueue = new Queue();
-				TreeNode startNode = mFirstNode;
+				TreeNode startNode = mFirstNode != null ? mFirstNode : e.Node;
 				TreeNode endNode = e.Node;
 				// isParent is also true when both nodes are the same. If the anchor is not an
 				// ancestor of the clicked node, the reverse is tried, and startNode always ends up
 				// as the ancestor.
-				bool isParentsNode = isParent(mFirstNode, e.Node);
+				bool isParentsNode = isParent(startNode, e.Node);
 				if (!isParentsNode)
 				{
 					isParentsNode = isParent(endNode, startNode);
