@@ -977,13 +977,37 @@ namespace jp.co.braravel.CyriVioDesigner
 		private bool SaveInputData()
 		{
 			// Any failure, such as empty or non-numeric text, overflow or a rejected font, ends in
-			// the catch. Assignments made before the failing step stay on checkBoxField.
+			// the catch. Nothing is written to checkBoxField until every value has been read.
 			try
 			{
-				checkBoxField.X = int.Parse(this.customTextBox_LocationX.Text);
-				checkBoxField.Y = int.Parse(this.customTextBox_LocationY.Text);
-				checkBoxField.Width = int.Parse(this.customTextBox_SizeX.Text);
-				checkBoxField.Height = int.Parse(this.customTextBox_SizeY.Text);
+				// フォントスタイル
+				FontStyle FontStyle_Style = new FontStyle();
+
+				FontStyle_Style = 0;
+
+				// The selected index is added as the flag value, which mirrors the decoding in
+				// LoadInputData. This needs an item to be selected.
+				FontStyle_Style = FontStyle_Style + this.customComboBox_FontStyle.SelectedIndex;
+
+				if (this.checkBox_UnderLine.Checked)
+					FontStyle_Style = FontStyle_Style + 4;
+
+				if (this.checkBox_StrikeOut.Checked)
+					FontStyle_Style = FontStyle_Style + 8;
+
+				// The size is parsed with the current culture, which matches the ToString used
+				// when loading.
+				Font fontNew = new Font(this.customFontComboBox_FontName.Text, float.Parse(this.customTextBox_FontSize.Text), FontStyle_Style);
+
+				int intX = int.Parse(this.customTextBox_LocationX.Text);
+				int intY = int.Parse(this.customTextBox_LocationY.Text);
+				int intWidth = int.Parse(this.customTextBox_SizeX.Text);
+				int intHeight = int.Parse(this.customTextBox_SizeY.Text);
+
+				checkBoxField.X = intX;
+				checkBoxField.Y = intY;
+				checkBoxField.Width = intWidth;
+				checkBoxField.Height = intHeight;
 				checkBoxField.Text = this.customTextBox_Text.Text;
 
 				switch(this.customComboBox_ANDOR.Text)
@@ -1009,24 +1033,7 @@ namespace jp.co.braravel.CyriVioDesigner
 						break;
 				}
 
-				// フォントスタイル
-				FontStyle FontStyle_Style = new FontStyle();
-
-				FontStyle_Style = 0;
-
-				// The selected index is added as the flag value, which mirrors the decoding in
-				// LoadInputData. This needs an item to be selected.
-				FontStyle_Style = FontStyle_Style + this.customComboBox_FontStyle.SelectedIndex;
-
-				if (this.checkBox_UnderLine.Checked)
-					FontStyle_Style = FontStyle_Style + 4;
-
-				if (this.checkBox_StrikeOut.Checked)
-					FontStyle_Style = FontStyle_Style + 8;
-
-				// The size is parsed with the current culture, which matches the ToString used
-				// when loading.
-				checkBoxField.Font = new Font(this.customFontComboBox_FontName.Text, float.Parse(this.customTextBox_FontSize.Text), FontStyle_Style);
+				checkBoxField.Font = fontNew;
 				checkBoxField.ForegroundColor = this.userControl_ColorSet_ForeColor.SelectedColor;
 				checkBoxField.BackgroundColor = this.userControl_ColorSet_BackColor.SelectedColor;
 
