@@ -1243,9 +1243,9 @@ namespace jp.co.braravel.CyriVioDesigner
 			customTextBox_DataSourceSQL.Text = comboBoxField.DataSourceSQL;
 			customTextBox_DisplayMember.Text = comboBoxField.DisplayColumnName;
 			customTextBox_ValueMember.Text = comboBoxField.ValueColumnName;
-			// The grid is bound to the field's own ComboSource table, so row edits in the grid and
-			// the Clear and DB buttons change the field directly, even before OK.
-			dataGrid_ItemList.DataSource = comboBoxField.ComboSource;
+			// The grid is bound to a copy of the field's ComboSource table, so row edits in the grid and
+			// the Clear and DB buttons reach the field only when OK saves them.
+			dataGrid_ItemList.DataSource = comboBoxField.ComboSource == null ? null : comboBoxField.ComboSource.Copy();
 			customTextBox_TableName.Text = comboBoxField.TableName;
 			checkBox_EnterNextFocus.Checked = comboBoxField.EnterNextFocus;
 			customTextBox_RowName.Text = comboBoxField.ColumnName;
@@ -1352,9 +1352,9 @@ namespace jp.co.braravel.CyriVioDesigner
 
 		private void customButton_Clear_Click(object sender, System.EventArgs e)
 		{
-			// This empties the field's table at once. Pressing Cancel afterwards does not restore
-			// the rows.
-			this.comboBoxField.ComboSource.Rows.Clear();
+			// This empties the grid's copy of the table. Pressing Cancel afterwards keeps the
+			// field's rows.
+			((DataTable)dataGrid_ItemList.DataSource).Rows.Clear();
 		}
 
 		private void customButton_DBGet_Click(object sender, System.EventArgs e)
@@ -1402,11 +1402,11 @@ namespace jp.co.braravel.CyriVioDesigner
 				// result leaves the current list as it is.
 				if(ds.Tables[0].Rows.Count>0)
 				{
-					this.comboBoxField.ComboSource.Rows.Clear();
+					((DataTable)dataGrid_ItemList.DataSource).Rows.Clear();
 				}
 				for(int i=0;ds.Tables[0].Rows.Count>i;i++)
 				{
-					System.Data.DataRow row = this.comboBoxField.ComboSource.NewRow();
+					System.Data.DataRow row = ((DataTable)dataGrid_ItemList.DataSource).NewRow();
 					row.BeginEdit();
 					// Rows are read by the column names typed in the two boxes, so a custom SQL
 					// statement must also return columns with those names. Values are stored as
@@ -1415,11 +1415,11 @@ namespace jp.co.braravel.CyriVioDesigner
 					row["DisplayMember"] = ds.Tables[0].Rows[i][customTextBox_DisplayMember.Text].ToString();
 					row["ValueMember"] = ds.Tables[0].Rows[i][customTextBox_ValueMember.Text].ToString();
 					row.EndEdit();
-					this.comboBoxField.ComboSource.Rows.Add(row);
+					((DataTable)dataGrid_ItemList.DataSource).Rows.Add(row);
 					
 				}
 				// This marks the loaded rows as unchanged.
-				this.comboBoxField.ComboSource.AcceptChanges();
+				((DataTable)dataGrid_ItemList.DataSource).AcceptChanges();
 				cn.Dispose();
 			}
 			catch(System.Exception)
