@@ -355,8 +355,10 @@ namespace jp.co.braravel.CyriVioResultDesigner
             #region フォントの部品を表示する
             {
                 // With several fields selected, the font controls end up showing the last one.
-                // Setting the numeric value raises ValueChanged when it differs, and that runs
-                // numericUpDown_FontSize_ValueChanged on the current tree selection.
+                // The change handlers are detached while the controls are loaded, so showing a
+                // field's font does not apply it to the current tree selection.
+                this.numericUpDown_FontSize.ValueChanged -= new System.EventHandler(this.numericUpDown_FontSize_ValueChanged);
+                this.customComboBox_FontFamily.SelectedValueChanged -= new System.EventHandler(this.customComboBox_FontFamily_SelectedValueChanged);
                 for (int i = 0; selectedObjects.Count > i; i++)
                 {            
                     switch (selectedObjects[i].GetType().Name)
@@ -380,6 +382,9 @@ namespace jp.co.braravel.CyriVioResultDesigner
                     }
                 }
 
+                this.numericUpDown_FontSize.ValueChanged += new System.EventHandler(this.numericUpDown_FontSize_ValueChanged);
+                this.customComboBox_FontFamily.SelectedValueChanged += new System.EventHandler(this.customComboBox_FontFamily_SelectedValueChanged);
+
                 if (selectedObjects.Count == 0)
                 {
                     propertyGrid.SelectedObject = mPelveVanResultsDocument;
@@ -396,6 +401,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
         /// </summary>
         private void propertyGrid_PropertyValueChanged(Object s, System.Windows.Forms.PropertyValueChangedEventArgs e)
         {
+            m_isEdit = true;
             TreeNode node = objectBrowser.SelectedNode;
             // Editing a static object changes only its tree label. Root edits can change page
             // size, SQL and grid, so those are pushed to the pane and the tree is rebuilt.
@@ -510,7 +516,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
         /// <summary>
         /// Requires a non-empty SettingName. The file always goes to DATA\けんさくくん\単票表示定義 under the
         /// startup folder, named after the setting; for example, SettingName "A" is written there
-        /// as "A.KRD". Returns false only when the name is empty.
+        /// as "A.KRD". Returns false when the name is empty or the file cannot be written.
         /// </summary>
         private bool saveAsMenu()
         {
@@ -522,7 +528,11 @@ namespace jp.co.braravel.CyriVioResultDesigner
             
             theFilenameToSave = System.Windows.Forms.Application.StartupPath + @"\DATA\けんさくくん\単票表示定義\" + mPelveVanResultsDocument.SettingName +".KRD" ;
 
-            mPelveVanResultsDocument.SaveXMLDocument(theFilenameToSave);
+            if (!mPelveVanResultsDocument.SaveXMLDocument(theFilenameToSave))
+            {
+                WriteMessage("保存失敗");
+                return false;
+            }
             WriteMessage("保存完了");
 
             //編集は保存された。
@@ -536,8 +546,9 @@ namespace jp.co.braravel.CyriVioResultDesigner
 
         /// <summary>
         /// With no remembered path, this falls through to saveAsMenu. With one, it saves there and
-        /// offers to close the designer and return to the search results. It returns false only
-        /// when saveAsMenu refuses, and MainFrame_Closing uses that to cancel closing.
+        /// offers to close the designer and return to the search results. It returns false when
+        /// saveAsMenu refuses or the file cannot be written, and MainFrame_Closing uses that to
+        /// cancel closing.
         /// </summary>
         private bool saveMenu()
         {
@@ -547,10 +558,12 @@ namespace jp.co.braravel.CyriVioResultDesigner
             }
             else
             {
-                if (mPelveVanResultsDocument.SaveXMLDocument(theFilenameToSave))
+                if (!mPelveVanResultsDocument.SaveXMLDocument(theFilenameToSave))
                 {
-                    WriteMessage("保存完了");
+                    WriteMessage("保存失敗");
+                    return false;
                 }
+                WriteMessage("保存完了");
 
                 DialogResult mResult = SSMessageBox.Show("検索結果に戻りますか？", "終了確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Information);
 
@@ -836,6 +849,8 @@ namespace jp.co.braravel.CyriVioResultDesigner
         {
             mPelveVanResultsDocument = new PelveVan(true);
             mPelveVanResultsDocument.setXML(filename);
+            mPelveVanResultsDocument.OnMarginsChanged += new MarginsChangedHandler(RepeatAlignments);
+            mPelveVanResultsDocument.OnPageLayoutChanged += new PageLayoutChangedHandler(RepeatAlignments);
             mPelveVanResultsDocument.OnPageLayoutChanged += new PageLayoutChangedHandler(ResizeDesignPane);
 
             objectBrowser.SetData(mPelveVanResultsDocument.Parameters,
@@ -2218,6 +2233,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
                     objectBrowser.SelectedNode = objectBrowser.Nodes[0];
                 }
                 designPane.Refresh();
+                this.m_isEdit = true;
             }
         }
 
@@ -2282,11 +2298,13 @@ namespace jp.co.braravel.CyriVioResultDesigner
                     {
                         mPelveVanResultsDocument.StaticObjects[node.Index].X += x;
                         mPelveVanResultsDocument.StaticObjects[node.Index].Y += y;
+                        this.m_isEdit = true;
                     }
                     if (objectBrowser.IsDynamicNode(node))
                     {
                         mPelveVanResultsDocument.DynamicObjects[node.Index].X += x;
                         mPelveVanResultsDocument.DynamicObjects[node.Index].Y += y;
+                        this.m_isEdit = true;
                     }
                 }
                 designPane.Refresh();
@@ -2316,12 +2334,14 @@ namespace jp.co.braravel.CyriVioResultDesigner
                             //テキスト
                             TextField txt = (TextField)mPelveVanResultsDocument.StaticObjects[node.Index];
                             txt.Font = new System.Drawing.Font(this.customComboBox_FontFamily.Text, txt.Font.Size);
+                            this.m_isEdit = true;
                             break;
 
                         case "LabelField":
                             //ラベル
                             LabelField lbl = (LabelField)mPelveVanResultsDocument.StaticObjects[node.Index];
                             lbl.Font = new System.Drawing.Font(this.customComboBox_FontFamily.Text, lbl.Font.Size);
+                            this.m_isEdit = true;
                             break;
 
                         default:
@@ -2363,12 +2383,14 @@ namespace jp.co.braravel.CyriVioResultDesigner
                             //テキスト
                             TextField txt = (TextField)mPelveVanResultsDocument.StaticObjects[node.Index];
                             txt.Font = new System.Drawing.Font(txt.Font.FontFamily, (float)this.numericUpDown_FontSize.Value);
+                            this.m_isEdit = true;
                             break;
 
                         case "LabelField":
                             //ラベル
                             LabelField lbl = (LabelField)mPelveVanResultsDocument.StaticObjects[node.Index];
                             lbl.Font = new System.Drawing.Font(lbl.Font.FontFamily, (float)this.numericUpDown_FontSize.Value);
+                            this.m_isEdit = true;
                             break;
 
                         default:
@@ -2388,7 +2410,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 
         /// <summary>
         /// Asks to save only when m_isEdit is set. No closes without saving. Yes saves, and cancels
-        /// closing if the save is refused for lack of a setting name. Cancel, or any other result,
+        /// closing if the save is refused or the file cannot be written. Cancel, or any other result,
         /// keeps the form open.
         /// </summary>
         private void MainFrame_Closing(object sender, System.ComponentModel.CancelEventArgs e)
