@@ -691,16 +691,14 @@ namespace jp.co.braravel.CyriVioResultDesigner
 		private bool SaveInputData()
 		{
 			// Any parse failure, including an empty box, lands in the catch with a warning and
-			// returns false, so the dialog stays open. Values assigned before the failing line
-			// remain on the label.
+			// returns false, so the dialog stays open. The label is only changed once every
+			// value has been read successfully.
 			try
 			{
-				this.labelField.X = int.Parse(customTextBox_LocationX.Text);
-				this.labelField.Y = int.Parse(customTextBox_LocationY.Text);
-				this.labelField.Width = int.Parse(customTextBox_SizeX.Text);
-				this.labelField.Height = int.Parse(customTextBox_SizeY.Text);
-
-				this.labelField.Text = this.customTextBox_Text.Text;
+				int x = int.Parse(customTextBox_LocationX.Text);
+				int y = int.Parse(customTextBox_LocationY.Text);
+				int width = int.Parse(customTextBox_SizeX.Text);
+				int height = int.Parse(customTextBox_SizeY.Text);
 
                 //フォントStyleを計算
                 System.Drawing.FontStyle fontstyle = 0;
@@ -716,9 +714,18 @@ namespace jp.co.braravel.CyriVioResultDesigner
                     fontstyle = (FontStyle)(fontstyle + (int)System.Drawing.FontStyle.Strikeout);
                 }
 				//labelFieldにフォント設定
-				this.labelField.Font = new Font(this.customFontComboBox_FontName.Text ,float.Parse(
+				Font font = new Font(this.customFontComboBox_FontName.Text ,float.Parse(
 					this.customTextBox_FontSize.Text),
                     fontstyle);
+
+				this.labelField.X = x;
+				this.labelField.Y = y;
+				this.labelField.Width = width;
+				this.labelField.Height = height;
+
+				this.labelField.Text = this.customTextBox_Text.Text;
+
+				this.labelField.Font = font;
 
 				this.labelField.ForegroundColor = this.userControl_ColorSet_ForeColor.SelectedColor;
 				this.labelField.BackgroundColor = this.userControl_ColorSet_BackColor.SelectedColor;
