@@ -1239,16 +1239,39 @@ namespace jp.co.braravel.CyriVioResultDesigner
 		/// <returns></returns>
 		private bool SaveInputData()
 		{
-			// Any failed parse jumps to the warning and returns false. Assignments run in order,
-			// so values set before the throwing line have already been written to textField.
+			// Any failed parse jumps to the warning and returns false. Every entry that can fail
+			// is parsed before the first value is written to textField.
 			try
 			{
+				int intX = int.Parse(this.customTextBox_LocationX.Text);
+				int intY = int.Parse(this.customTextBox_LocationY.Text);
+				int intWidth = int.Parse(this.customTextBox_SizeX.Text);
+				int intHeight = int.Parse(this.customTextBox_SizeY.Text);
+				int intMaxLength = int.Parse(this.customTextBox_MaxLength.Text);
+
+				//フォント
+				FontStyle intFontStyle = 0;
+				// This rebuilds the same flag sum as the load step. The combo index 0 to 3 already
+				// equals the Bold and Italic bits, so index 3 plus underline gives 3 + 4 = 7.
+				intFontStyle = (FontStyle)intFontStyle + this.customComboBox_FontStyle.SelectedIndex;
+				if(this.checkBox_UnderLine.Checked)
+				{
+					intFontStyle = (FontStyle)intFontStyle + 4;
+				}
+				if(this.checkBox_StrikeOut.Checked)
+				{
+					intFontStyle = (FontStyle)intFontStyle + 8;
+				}
+				// A non-numeric font size makes float.Parse throw here, which ends in the warning
+				// below.
+				Font font = new Font(this.customFontComboBox_FontName.Text, float.Parse(this.customTextBox_FontSize.Text), intFontStyle);
+
 				//座標
-				this.textField.X = int.Parse(this.customTextBox_LocationX.Text);
-				this.textField.Y = int.Parse(this.customTextBox_LocationY.Text);
+				this.textField.X = intX;
+				this.textField.Y = intY;
 				//サイズ
-				this.textField.Width = int.Parse(this.customTextBox_SizeX.Text);
-				this.textField.Height = int.Parse(this.customTextBox_SizeY.Text);
+				this.textField.Width = intWidth;
+				this.textField.Height = intHeight;
 
 				//文字列
 				this.textField.Text = this.customTextBox_Text.Text;
@@ -1276,21 +1299,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 				}
 
 				//フォント
-				FontStyle intFontStyle = 0;
-				// This rebuilds the same flag sum as the load step. The combo index 0 to 3 already
-				// equals the Bold and Italic bits, so index 3 plus underline gives 3 + 4 = 7.
-				intFontStyle = (FontStyle)intFontStyle + this.customComboBox_FontStyle.SelectedIndex;
-				if(this.checkBox_UnderLine.Checked)
-				{
-					intFontStyle = (FontStyle)intFontStyle + 4;
-				}
-				if(this.checkBox_StrikeOut.Checked)
-				{
-					intFontStyle = (FontStyle)intFontStyle + 8;
-				}
-				// A non-numeric font size makes float.Parse throw here, which ends in the warning
-				// below.
-				this.textField.Font = new Font(this.customFontComboBox_FontName.Text, float.Parse(this.customTextBox_FontSize.Text), intFontStyle);
+				this.textField.Font = font;
 			
 				//前景色
 				this.textField.ForegroundColor = this.userControl_ColorSet_ForeColor.SelectedColor;
@@ -1324,7 +1333,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 				this.textField.InputFormat = this.customTextBox_InputFormat.Text;
 
 				//最大文字数
-				this.textField.MaxLength = int.Parse(this.customTextBox_MaxLength.Text);
+				this.textField.MaxLength = intMaxLength;
 
 				//入力見種別
 				switch (this.customComboBox_FEP.Text)
