@@ -304,6 +304,10 @@ namespace jp.co.braravel.CyriVioResultDesigner
 						}
 					}
 				}
+				else {
+					customComboBox_ColorSet.SelectedIndex = 0;
+					panel_Color.BackColor = colorSelected;
+				}
 				// The text boxes are refreshed for every colour kind, so in custom mode they show
 				// the exact R, G and B values passed in.
 				customTextBox_R.Text = colorSelected.R.ToString();
@@ -315,9 +319,9 @@ namespace jp.co.braravel.CyriVioResultDesigner
 			get {
 				//もしも、カスタムが選択されていないとき
 				//Listから選択されている色を取り出す
-				if(customComboBox_ColorSet.SelectedIndex != 0) {
-					// The list's selected item is read only while mode 1 or 2 is chosen; a null
-					// selection there makes this cast and member access throw.
+				if(customComboBox_ColorSet.SelectedIndex != 0 && customPaintListBox.SelectedItem != null) {
+					// The list's selected item is read only while mode 1 or 2 is chosen and an
+					// item is selected; otherwise the colour comes from the text boxes.
 					return Color.FromName(((ColorPaint)customPaintListBox.SelectedItem).KnownName);
 				}
 				else {
@@ -330,8 +334,10 @@ namespace jp.co.braravel.CyriVioResultDesigner
 
 		private void UserControl_ColorSet_Load(object sender, System.EventArgs e)
 		{
-			// Starting in custom mode leaves the list disabled until the user picks a named kind.
-			customComboBox_ColorSet.SelectedIndex = 0;
+			// When no kind has been set yet, starting in custom mode leaves the list disabled until the user picks a named kind.
+			if(customComboBox_ColorSet.SelectedIndex < 0) {
+				customComboBox_ColorSet.SelectedIndex = 0;
+			}
 		}
 
 		private void customTextBox_R_Validating(object sender, System.ComponentModel.CancelEventArgs e)
