@@ -23,6 +23,7 @@ Partial Public Class CustomButton
 
     Protected m_isEnterFontBold As Boolean
     Protected m_fontWork As Drawing.Font
+    Private m_fontBold As Drawing.Font
 
 #End Region
 
@@ -54,10 +55,12 @@ Partial Public Class CustomButton
             If (Me.m_integerRectWidth <> 0 AndAlso Me.m_useForcusedRect) Then
                 pe.Graphics.DrawRectangle(thePen, Me.ClientRectangle)
             End If
+            thePen.Dispose()
             Dim Sf As New StringFormat()
             Sf.Alignment = StringAlignment.Center
             Sf.LineAlignment = StringAlignment.Center
             Sf.HotkeyPrefix = Drawing.Text.HotkeyPrefix.Show
+            Sf.Dispose()
             Brush.Dispose()
         Catch myex As Exception
             Throw myex
@@ -67,12 +70,13 @@ Partial Public Class CustomButton
     Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
         Try
             If (Me.m_isEnterFontBold) Then
-                ' The font must be saved before it is replaced, because OnLeave rebuilds from this
-                ' copy.
+                ' The font must be saved before it is replaced, because OnLeave restores this
+                ' font.
                 Me.m_fontWork = Me.Font
                 ' Only the style changes, to Bold alone, so italic or underline is dropped while
                 ' focused.
-                Me.Font = New Drawing.Font(Me.Font.FontFamily, Me.Font.Size, FontStyle.Bold, Me.Font.Unit, Me.Font.GdiCharSet, Me.Font.GdiVerticalFont)
+                Me.m_fontBold = New Drawing.Font(Me.Font.FontFamily, Me.Font.Size, FontStyle.Bold, Me.Font.Unit, Me.Font.GdiCharSet, Me.Font.GdiVerticalFont)
+                Me.Font = Me.m_fontBold
             End If
             Me.m_colorPenColor = m_colorRectColor
             MyBase.OnEnter(e)
@@ -86,7 +90,11 @@ Partial Public Class CustomButton
             If (Me.m_isEnterFontBold) Then
                 ' This needs m_fontWork set by OnEnter, so the flag must have been on at the last
                 ' Enter.
-                Me.Font = New Drawing.Font(Me.m_fontWork.FontFamily, Me.m_fontWork.Size, Me.m_fontWork.Style, Me.m_fontWork.Unit, Me.m_fontWork.GdiCharSet, Me.m_fontWork.GdiVerticalFont)
+                Me.Font = Me.m_fontWork
+            End If
+            If (Me.m_fontBold IsNot Nothing AndAlso Me.Font IsNot Me.m_fontBold) Then
+                Me.m_fontBold.Dispose()
+                Me.m_fontBold = Nothing
             End If
             ' The frame is still drawn after leaving, in this colour, and with the default
             ' Transparent it is invisible.
