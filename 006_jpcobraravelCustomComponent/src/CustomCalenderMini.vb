@@ -337,6 +337,9 @@ Partial Public Class CustomCalenderMini
 #Region "コントロールイベントメソッド"
 
     Private Sub init()
+        If Me.m_datetimeCurrentDate = Date.MinValue Then
+            Me.m_datetimeCurrentDate = Date.Today
+        End If
     End Sub
 
     ''' <summary>
@@ -363,6 +366,8 @@ Partial Public Class CustomCalenderMini
             While enu.MoveNext()
                 Dim c As CustomLabel = CType(enu.Current, CustomLabel)
                 c.Text = ""
+                c.ResetForeColor()
+                c.BackColor = SystemColors.Window
             End While
             '月の最後の日時
             daynum = Date.DaysInMonth(Me.m_datetimeCurrentDate.Year, Me.m_datetimeCurrentDate.Month)
@@ -380,7 +385,7 @@ Partial Public Class CustomCalenderMini
             ' DayOfWeek counts from Sunday as 0, so a Monday start shifts every weekday one column
             ' left. For example, Wednesday moves from cell 3 to cell 2.
             If Me.StartWeekDay = ListCheckWeekDay.Monday Then
-                wd -= 1
+                wd = (wd + 6) Mod 7
             End If
 
             ' Each MoveNext advances one cell, so wd + 1 calls leave Current on cell wd. For a
@@ -393,7 +398,7 @@ Partial Public Class CustomCalenderMini
             ' This restores wd to the Sunday-based weekday of the 1st, so the indexes passed to
             ' m_calendarInfoWork do not depend on StartWeekDay.
             If Me.StartWeekDay = ListCheckWeekDay.Monday Then
-                wd += 1
+                wd = CType(cale.DayOfWeek, Integer)
             End If
 
             ' The index runs from wd to wd + daynum - 1. For a 31-day month starting on a
@@ -439,11 +444,11 @@ Partial Public Class CustomCalenderMini
     Private Sub CustomButton_Today_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Try
             Call init()
-            Call DispCalender()
             Me.m_calenderInfoSelectedDay = New CalenderInfo(Date.Now)
             ' Unlike a clicked day, this stores the current time of day as well, so SelectDate is
             ' not at midnight here.
             Me.m_datetimeCurrentDate = Date.Now
+            Call DispCalender()
             Me.m_isSelected = True
 
             OnDaySelected()
