@@ -67,6 +67,7 @@ Public Class CustomComboBox
     Protected m_colorButtonForeColor As Color
     Protected m_penBorder As Pen
     Protected m_fontDefault As Font
+    Private m_fontBoldWork As Font
 #End Region
 
 #Region "追加定義"
@@ -393,7 +394,7 @@ Public Class CustomComboBox
             MyBase.WndProc(m)
             Try
                 If Not MyBase.Parent Is Nothing Then
-                    m_penParentBackGround = New Pen(MyBase.Parent.BackColor)
+                    m_penParentBackGround.Color = MyBase.Parent.BackColor
                 End If
             Catch ex As Exception
             End Try
@@ -433,7 +434,9 @@ Public Class CustomComboBox
                     If Enabled Then
                         ' A disabled control fills the text part with the button colour instead of
                         ' the back colour.
-                        g.FillRectangle(New SolidBrush(MyBase.BackColor), rectGripper)
+                        Using brushBackGround As New SolidBrush(MyBase.BackColor)
+                            g.FillRectangle(brushBackGround, rectGripper)
+                        End Using
                     Else
                         g.FillRectangle(m_solidbrushButton, rectGripper)
                     End If
@@ -535,10 +538,10 @@ Public Class CustomComboBox
                         g.DrawString("6", m_fontArrow, m_solidbrushButtonText, rectButton, sf)
                         m_solidbrushButtonText.Color = SystemColors.WindowText
                     End If
-
-                    '後始末
-                    g.Dispose()
                 End If
+
+                '後始末
+                g.Dispose()
             End If
 
             ' This runs after every message: while focused the border is redrawn in
@@ -658,8 +661,9 @@ Public Class CustomComboBox
                 ' OnEnterBoldedControl while this control has focus would give the saved font to
                 ' the new control and leave the old one bold.
                 m_fontDefault = m_controlBoldControl.Font
-                m_controlBoldControl.Font = New Font(m_fontDefault.FontFamily, m_fontDefault.Size, FontStyle.Bold, _
+                m_fontBoldWork = New Font(m_fontDefault.FontFamily, m_fontDefault.Size, FontStyle.Bold, _
                                                      m_fontDefault.Unit, m_fontDefault.GdiCharSet, m_fontDefault.GdiVerticalFont)
+                m_controlBoldControl.Font = m_fontBoldWork
             End If
         Catch ex As System.Exception
             Throw ex
@@ -670,7 +674,12 @@ Public Class CustomComboBox
         Try
             MyBase.OnLeave(e)
             If Not m_controlBoldControl Is Nothing Then
+                Dim fontBold As Font = m_controlBoldControl.Font
                 m_controlBoldControl.Font = m_fontDefault
+                If Not fontBold Is Nothing AndAlso fontBold Is m_fontBoldWork Then
+                    fontBold.Dispose()
+                    m_fontBoldWork = Nothing
+                End If
             End If
             ' The border is repainted in ControlText as soon as focus leaves.
             If m_useRectCheck Then
@@ -860,7 +869,7 @@ Public Class CustomComboBox
                 Dim ret3 As String
                 ret3 = Me.Text
                 Dim index As Integer = MyBase.FindString(ret3)
-                If index > 0 Then
+                If index >= 0 AndAlso ret3.Length > 0 Then
                     ' Edit mode is off while SelectedIndex is set, because that changes Text and
                     ' re-enters this method; the search must not run again on the completed text.
                     m_isEditMode = False
