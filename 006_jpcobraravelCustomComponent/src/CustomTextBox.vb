@@ -599,6 +599,15 @@ Public Property UseFloatNumber() As Boolean
                 End If
             End If
             MyBase.Dispose(disposing)
+            If disposing Then
+                Me.m_solidbrushBackground.Dispose()
+                Me.m_solidbrushButton.Dispose()
+                Me.m_solidbrushButtonText.Dispose()
+                Me.m_solidbrushText.Dispose()
+                Me.m_fontArrow.Dispose()
+                Me.m_contextMenuEmpty.Dispose()
+                ' The border pen is kept: WndProc still draws with it while the handle is destroyed.
+            End If
         Catch ex As Exception
             Throw ex
         End Try
@@ -650,6 +659,7 @@ Public Property UseFloatNumber() As Boolean
                 Dim rf As New RectangleF(Me.ClientRectangle.Left, Me.ClientRectangle.Top, _
                     Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
                 g.DrawRectangle(Me.m_penBorder, Rectangle.Ceiling(rf))
+                g.Dispose()
             End If
         Else
             If m_useRectCheck Then
@@ -658,6 +668,7 @@ Public Property UseFloatNumber() As Boolean
                 Dim rf As New RectangleF(Me.ClientRectangle.Left, Me.ClientRectangle.Top, _
                     Me.ClientRectangle.Width - 1, Me.ClientRectangle.Height - 1)
                 g.DrawRectangle(Me.m_penBorder, Rectangle.Ceiling(rf))
+                g.Dispose()
             End If
         End If
     End Sub
@@ -671,8 +682,9 @@ Public Property UseFloatNumber() As Boolean
             If Not (m_controlBoldControl Is Nothing) Then
                 ' The original font is kept so OnLeave can put it back.
                 m_fontDefault = m_controlBoldControl.Font
-                m_controlBoldControl.Font = New Font(m_fontDefault.FontFamily, m_fontDefault.Size, FontStyle.Bold, _
+                m_fontBold = New Font(m_fontDefault.FontFamily, m_fontDefault.Size, FontStyle.Bold, _
                                                  m_fontDefault.Unit, m_fontDefault.GdiCharSet, m_fontDefault.GdiVerticalFont)
+                m_controlBoldControl.Font = m_fontBold
             End If
             MyBase.OnEnter(e)
             ' m_useEnter is set by OnValidated and FormatTextBox, so the formatted display is
@@ -735,6 +747,10 @@ Public Property UseFloatNumber() As Boolean
         Try
             If Not (m_controlBoldControl Is Nothing) Then
                 m_controlBoldControl.Font = m_fontDefault
+                If m_fontBold IsNot Nothing Then
+                    m_fontBold.Dispose()
+                    m_fontBold = Nothing
+                End If
             End If
             Me.m_penBorder.Color = SystemColors.ControlText
             If m_useRectCheck Then
@@ -750,6 +766,7 @@ Public Property UseFloatNumber() As Boolean
         End Try
     End Sub
     Protected m_isEditMode As Boolean = False
+    Private m_fontBold As Font
     ''' <summary>
     ''' キーダウンをオーバーライドします
     ''' </summary>
@@ -871,11 +888,11 @@ Public Property UseFloatNumber() As Boolean
             End Select
 
 
-            ' Formats the first non-empty text once, then turns itself off.
+            ' Formats the first non-empty text once, turning itself off first.
             If Me.IsInitial Then
                 If 0 < Me.Text.Length Then
-                    FormatTextBox()
                     Me.IsInitial = False
+                    FormatTextBox()
                 End If
             End If
             ' Compares character count, not bytes as elsewhere. With double-byte input, the byte
@@ -895,6 +912,7 @@ Public Property UseFloatNumber() As Boolean
             If Me.m_useSelectExact AndAlso Me.m_datatableItemList IsNot Nothing AndAlso m_isEditMode Then
                 Dim stringNow As String = Me.Text
                 If stringNow.Trim.Length = 0 Then
+                    MyBase.OnTextChanged(e)
                     Exit Sub
                 End If
                 Dim stringFind As String = Me.FindString(stringNow)
@@ -1050,8 +1068,9 @@ Public Property UseFloatNumber() As Boolean
         End If
 
 
-        ' Backspace bypasses both the length check and the format filters.
-        If e.KeyChar = ControlChars.Back Then
+        ' Backspace bypasses both the length check and the format filters; other control keys
+        ' except Enter bypass the format filters.
+        If e.KeyChar = ControlChars.Back OrElse (Char.IsControl(e.KeyChar) AndAlso e.KeyChar <> ControlChars.Cr) Then
             MyBase.OnKeyPress(e)
             Exit Sub
         End If
@@ -1209,6 +1228,9 @@ Public Property UseFloatNumber() As Boolean
             Select Case Me.CheckFormat
                 Case ListCheckMethod.None
                 Case ListCheckMethod.Number
+                    If Not IsNumeric(Me.Text) Then
+                        Return False
+                    End If
                     Me.Text = Format(CDbl(Me.Text), Me.NumberFormat)
                 Case ListCheckMethod.DateOnly
                     ' Length selects the input form: 7 is an era code and 8 is YYYYMMDD. Any other
@@ -1221,7 +1243,7 @@ Public Property UseFloatNumber() As Boolean
                             Me.Text = Me.FormatDate8Code()
                             ret = True
                         Case Else
-                            ret = False
+                            Return False
                     End Select
                 Case ListCheckMethod.Zenkaku
                 Case ListCheckMethod.Alpha
@@ -1276,7 +1298,7 @@ Public Property UseFloatNumber() As Boolean
                     Dim w_day As Integer = Integer.Parse(MyBase.Text.Substring(5, 2))
                     w = w & w_month.ToString & "月"
                     w = w & w_day.ToString & "日"
-                    Dim w_datetime As Date = Date.Parse(w)
+                    Dim w_datetime As Date = Date.Parse(w, culture)
                     w = w_datetime.ToString("ggyy年MM月dd日", culture)
                     ' Year 1 of an era is shown as 元年, matching the reverse replacement in the
                     ' de-format functions.
