@@ -8,7 +8,7 @@ Public Class DataGridComboBox
 	''' <summary>
 	''' 257 is the Win32 WM_KEYUP message code.
 	''' </summary>
-	Const WM_KEYUP = 257
+	Const WM_KEYUP As Integer = 257
 
 	Protected Overrides Sub WndProc(ByRef theMessage As Message)
 
