@@ -45,10 +45,11 @@ Public Class FormCalender
         Me.Hide()
     End Sub
     ''' <summary>
-    ''' Load fires only on the first show, so the current date is passed to the calendar only then.
+    ''' VisibleChanged fires on every show, so the current date is passed to the calendar each time.
     ''' </summary>
-    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
-        MyBase.OnLoad(e)
+    Protected Overrides Sub OnVisibleChanged(ByVal e As EventArgs)
+        MyBase.OnVisibleChanged(e)
+        If Not Me.Visible Then Return
         Me.customCalenderMini1.SelectDate = Me.DateCurrentDate
         Me.customCalenderMini1.DispCalender()
         '再表示時にサイズを設定しないとImage領域が消えてしまう
