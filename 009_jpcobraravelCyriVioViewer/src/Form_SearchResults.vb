@@ -285,6 +285,15 @@ Public Class Form_SearchResults
 
         printDocument.setXML(templatePath)
 
+        'ページサイズはセットされた帳票定義XML情報にしたがう
+        If printDocument.Layout = SSXMLPrintDocument.LayoutType.Portrait Then
+            printDocument.DefaultPageSettings.Landscape = False
+            printDocument.DefaultPageSettings.PaperSize = New System.Drawing.Printing.PaperSize("Custom", CInt(printDocument.PaperWidth), CInt(printDocument.PaperHeight))
+        Else
+            printDocument.DefaultPageSettings.Landscape = True
+            printDocument.DefaultPageSettings.PaperSize = New System.Drawing.Printing.PaperSize("Custom", CInt(printDocument.PaperHeight), CInt(printDocument.PaperWidth))
+        End If
+
         If RadioButton_AllRecord.Checked Then
             '全レコード印刷が指定された場合
 
