@@ -212,8 +212,8 @@ Public Class SearchRun
         Next
 
         intActiveGroupCount = 0
-        For i = 0 To hashTableGroupIndex.Count
-            intActiveGroupCount += hashTableGroupIndex.Item(i)
+        For Each groupValue As Object In hashTableGroupIndex.Values
+            intActiveGroupCount += CInt(groupValue)
         Next
 
         Select Case intActiveGroupCount
