@@ -119,6 +119,9 @@ Public Class Form_Main
 
         ' Opens the preview under the same MDI parent as this form, or as a plain window when
         ' there is none.
+        If PrintPreviewDialog1.IsDisposed Then
+            PrintPreviewDialog1 = New PrintPreviewDialog
+        End If
         PrintPreviewDialog1.MdiParent = Me.MdiParent
 
         Me.PrintPreviewDialog1.Document = ssPrintDocument
@@ -213,11 +216,12 @@ Public Class Form_Main
         Do
             ' The bitmap is sized one pixel per paper unit, so each saved page image matches the
             ' layout's paper width and height.
+            If pic.Image IsNot Nothing Then pic.Image.Dispose()
             pic.Image = New Bitmap(Integer.Parse(ssPrintDocument.PaperWidth.ToString), Integer.Parse(ssPrintDocument.PaperHeight.ToString))
 
             Dim gr As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(pic.Image)
 
-            gr.FillRectangle(New SolidBrush(Color.White), 0, 0, Integer.Parse(ssPrintDocument.PaperWidth.ToString), Integer.Parse(ssPrintDocument.PaperHeight.ToString))
+            gr.FillRectangle(Brushes.White, 0, 0, Integer.Parse(ssPrintDocument.PaperWidth.ToString), Integer.Parse(ssPrintDocument.PaperHeight.ToString))
 
             ' The page is saved even when this returns False, so the final page is written and at
             ' least one file is always produced.
@@ -226,10 +230,14 @@ Public Class Form_Main
             ' Each page gets its own numbered file: a chosen path of out\rep.tif gives
             ' out\rep_1.tif, out\rep_2.tif and so on.
             pic.Image.Save(FilePath & "\" & FileName & "_" & i_page.ToString & FileExt, formatImage)
+            gr.Dispose()
 
             i_page += 1
 
         Loop While clickImageButton = True
+
+        pic.Image.Dispose()
+        pic.Dispose()
 
         ' The counter ends one past the last saved page; three pages saved leaves i_page at 4,
         ' giving 3.
