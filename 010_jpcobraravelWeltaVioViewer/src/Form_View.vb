@@ -316,9 +316,11 @@ Public Class Form_View
             gp = Graphics.FromImage(pictureBoxDest.Image)
             ' A new Bitmap starts fully transparent, and BMP and JPEG keep no alpha, so without
             ' this fill the page background would not come out white.
-            gp.FillRectangle(New SolidBrush(Color.White), 0, 0, _
-                             Integer.Parse(ssPrintDocument.PaperWidth.ToString), _
-                             Integer.Parse(ssPrintDocument.PaperHeight.ToString))
+            Using whiteBrush As New SolidBrush(Color.White)
+                gp.FillRectangle(whiteBrush, 0, 0, _
+                                 Integer.Parse(ssPrintDocument.PaperWidth.ToString), _
+                                 Integer.Parse(ssPrintDocument.PaperHeight.ToString))
+            End Using
             bitImage = ssPrintDocument.SSXMLPrintDocument_PrintPage(gp)
 
             ' Pages go beside the chosen name with a counter, e.g. C:\out\rep.jpg gives
@@ -326,6 +328,8 @@ Public Class Form_View
             pictureBoxDest.Image.Save(stringDirectory + System.IO.Path.DirectorySeparatorChar + stringFileNameWithoutExt + _
                     "_" + counter.ToString + stringFileNameExt, saveFormat)
             counter = counter + 1
+            gp.Dispose()
+            pictureBoxDest.Image.Dispose()
 
         Loop
         ' The counter starts at 1 and is incremented after every save, so three pages leave it at
