@@ -10,7 +10,7 @@ Public Class ExportCSV
             Dim intColumns As Integer = targetDataTable.Columns.Count
 
             'ファイルに書き込む準備してOpen
-            Dim sw As New StreamWriter(stringExportFileName, False, System.Text.Encoding.GetEncoding(932))
+            Using sw As New StreamWriter(stringExportFileName, False, System.Text.Encoding.GetEncoding(932))
 
             If isOutputColumns Then
                 For index1 As Integer = 0 To intColumns - 1
@@ -36,6 +36,7 @@ Public Class ExportCSV
             Next
 
             sw.Close()
+            End Using
             ExportFile = True
 
         Catch
@@ -58,7 +59,7 @@ Public Class ExportCSV
             Dim intColumns As Integer = stringColumnsName.Length
 
             'ファイルに書き込む準備してOpen
-            Dim sw As New StreamWriter(stringExportFileName, False, System.Text.Encoding.GetEncoding(932))
+            Using sw As New StreamWriter(stringExportFileName, False, System.Text.Encoding.GetEncoding(932))
 
             If isOutputColumns Then
                 For index1 As Integer = 0 To intColumns - 1
@@ -83,6 +84,7 @@ Public Class ExportCSV
             Next
 
             sw.Close()
+            End Using
             ExportFile = True
 
         Catch
