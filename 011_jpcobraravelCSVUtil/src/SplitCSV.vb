@@ -20,11 +20,11 @@ Public Class SplitCSV
             '1行ずつ取得
             Dim row As DataRow
             For index1 As Integer = 0 To result.Length - 1
-                ' The columns are named "0", "1", ... and their count comes from the first line's
-                ' field count.
-                If index1 = 0 Then
+                ' The columns are named "0", "1", ... and are added as needed to fit the widest
+                ' line read so far.
+                If dt.Columns.Count < result(index1).Length Then
                     '列を作る
-                    For index2 As Integer = 0 To result(index1).Length - 1
+                    For index2 As Integer = dt.Columns.Count To result(index1).Length - 1
                         dt.Columns.Add(index2.ToString)
                     Next
                 End If
