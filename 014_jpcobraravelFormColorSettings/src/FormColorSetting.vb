@@ -41,6 +41,7 @@ Public Class FormColorSetting
         datagridtablestyle_Target.HeaderBackColor = m_Color2String.StringToColor(m_DataSet_ColorSetting.Tables("データグリッド配色").Rows(0).Item("ヘッダの背景").ToString)
         datagridtablestyle_Target.HeaderForeColor = m_Color2String.StringToColor(m_DataSet_ColorSetting.Tables("データグリッド配色").Rows(0).Item("ヘッダの文字").ToString)
         datagridtablestyle_Target.AlternatingBackColor = m_Color2String.StringToColor(m_DataSet_ColorSetting.Tables("データグリッド配色").Rows(0).Item("偶数列の背景").ToString)
+        Return True
     End Function
 
     ''' <summary>
@@ -50,6 +51,7 @@ Public Class FormColorSetting
     Public Function SetControlColorBaseSetting(ByVal controlTarget As Control) As Boolean
         controlTarget.BackColor = m_Color2String.StringToColor(m_DataSet_ColorSetting.Tables("基本配色").Rows(0).Item("背景").ToString)
         controlTarget.ForeColor = m_Color2String.StringToColor(m_DataSet_ColorSetting.Tables("基本配色").Rows(0).Item("文字").ToString)
+        Return True
     End Function
 
     ''' <summary>
