@@ -89,14 +89,14 @@ Partial Public Class Form_ErrorDialog
             ' %0D%0A is a percent-encoded CR LF, which keeps the line breaks inside the mailto
             ' body.
             mailString = mailString & "【エラー内容】" & "%0D%0A" & "%0D%0A"
-            mailString = mailString & ex.Message & "%0D%0A" & "%0D%0A"
+            mailString = mailString & Uri.EscapeDataString(ex.Message & "") & "%0D%0A" & "%0D%0A"
             mailString = mailString & "【スタックトレース】" & "%0D%0A" & "%0D%0A"
-            mailString = mailString & ex.StackTrace
+            mailString = mailString & Uri.EscapeDataString(ex.StackTrace & "")
 
             ' A mailto URI is opened by the shell's default mail handler, not run as a program.
             proc = Diagnostics.Process.Start(mailString)
-            ' This blocks the UI thread until the started process exits.
-            proc.WaitForExit()
+            ' The shell may hand the URI to a running client and return no process.
+            If proc IsNot Nothing Then proc.Dispose()
 
         Catch ex As Exception
 
