@@ -113,8 +113,9 @@ Partial Public Class Form_DefaultSettings
 
                 Dim formErrorCodeDialog As New Form_ErrorCodeDialog("SAFM902-00001", _
                                                                     Me.Icon, _
-                                                                    New System.Exception)
+                                                                    New System.Exception(writer.ToString()))
                 formErrorCodeDialog.ShowDialog()
+                Exit Function
             Else
                 ' No error.
                 DataSet_DefaultFont.AcceptChanges()
