@@ -52,7 +52,13 @@ Partial Public Class Form_DefaultSettings
 
             ' This match is against the names already in the list. It decides whether the user
             ' must confirm an overwrite and whether the name is added to the list afterwards.
-            If CustomComboBox_SettingNames.Items.Contains(stringSettingName) Then
+            Dim boolNameExists As Boolean = False
+            For Each objSettingName As Object In CustomComboBox_SettingNames.Items
+                If String.Equals(Convert.ToString(objSettingName), stringSettingName, StringComparison.OrdinalIgnoreCase) Then
+                    boolNameExists = True
+                End If
+            Next
+            If boolNameExists Then
                 Dim dgrOverwriteResult As DialogResult = SSMessageBox.Show("既存の配色設定に上書きしてよろしいですか？", "上書き保存", MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
                 If dgrOverwriteResult = DialogResult.Cancel Then
                     Exit Try
@@ -208,9 +214,15 @@ Partial Public Class Form_DefaultSettings
 
         '削除処理
         Dim stringColorDirectory As String = Application.StartupPath & "\COLORSETTING"
-        ' File.Delete does not throw when the file is already gone. Other IO errors are not caught
-        ' here and reach the click handler.
-        File.Delete(stringColorDirectory & "\" & stringSettingName & ".XML")
+        ' File.Delete does not throw when the file is already gone. Other IO errors are logged
+        ' and shown here, and the delete returns False.
+        Try
+            File.Delete(stringColorDirectory & "\" & stringSettingName & ".XML")
+        Catch ex As Exception
+            Dim objOutputError As OutputError = New OutputError(ex, "")
+            SSMessageBox.Show("配色設定の削除に失敗しました。", "削除失敗", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End Try
         ' The name is removed from the list only after the file deletion has not thrown.
         CustomComboBox_SettingNames.Items.Remove(stringSettingName)
         ' The list then shows Default, so that what is shown and saved is a real scheme.
