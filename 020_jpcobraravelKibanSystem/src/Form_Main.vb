@@ -757,6 +757,7 @@ Partial Public Class Form_Main
                 dbFields_Insert.AddField(New DBField("ファイルタイプ", stringExt, True))
 
                 If m_DBControlKibanDB.InsertQuery("AAmst業務メニュー", dbFields_Insert) = False Then
+                    Throw New Exception("業務メニューの登録に失敗しました。")
 
 
                 End If
@@ -815,7 +816,7 @@ Partial Public Class Form_Main
 
                 Case ".KRD"                                 '■けんさくくん用検索結果単票表示定義情報ファイル
 
-                    stringSelectControllID = "ZBFM%"
+                    stringFilePass = stringFilePass & "\けんさくくん\単票表示定義"
 
                 Case ".TCD"                         '■ちょうひょうくん用データベース・ファイルに関する情報定義情報ファイル      
 
