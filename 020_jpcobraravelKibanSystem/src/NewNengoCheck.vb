@@ -68,6 +68,7 @@ Public Class NewNengoCheck
         dtm = datNow
         Dim nowNengoStr As String = dtm.ToString("ggyy年M月d日", culture)
         ' The era name is every character before the first digit of the formatted date.
+        stringNengo = ""
         For I As Integer = 0 To nowNengoStr.Length - 1
             If IsNumeric(nowNengoStr.Substring(I, 1)) Then
                 Exit For
