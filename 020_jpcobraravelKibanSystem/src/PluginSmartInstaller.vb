@@ -101,6 +101,13 @@ Public Class PluginSmartInstaller
 
         Catch ex As Exception
             Throw ex
+        Finally
+            If streamreaderDAT IsNot Nothing Then
+                streamreaderDAT.Close()
+            End If
+            If streamreaderOpenFile IsNot Nothing Then
+                streamreaderOpenFile.Close()
+            End If
         End Try
 
         Return True
@@ -188,6 +195,7 @@ Public Class PluginSmartInstaller
 
             'プロセス終了まで待機する
             objProc.WaitForExit()
+            objProc.Dispose()
 
         Catch ex As Exception
             Throw ex
