@@ -32,7 +32,7 @@ Public Class Math
             decimalIN_DATA = decimalIN_DATA * -1
         End If
 
-        decimalTenBai = CDec(10 ^ (-1 * integerIN_TYPE))
+        decimalTenBai = CDec(10 ^ integerIN_TYPE)
 
         Round = decimalIN_DATA * decimalTenBai
 
@@ -97,7 +97,7 @@ Public Class Math
             decimalIN_DATA = decimalIN_DATA * -1
         End If
 
-        decimalTenBai = 10 ^ (-1 * integerIN_TYPE)
+        decimalTenBai = 10 ^ integerIN_TYPE
 
         RoundDown = decimalIN_DATA * decimalTenBai
 
@@ -162,7 +162,7 @@ Public Class Math
             decimalIN_DATA = decimalIN_DATA * -1
         End If
 
-        decimalTenBai = 10 ^ (-1 * integerIN_TYPE)
+        decimalTenBai = 10 ^ integerIN_TYPE
 
         RoundUp = decimalIN_DATA * decimalTenBai
 
