@@ -272,11 +272,11 @@ Public Class CheckBoxField
                 Me.Font = Helpers.ResolveFont(attributes(loopNo0))
             ElseIf nodeName = "foregroundColor" Then
                 Try
-                    Me.ForeColor = Color.FromName(attributes(loopNo0).Attributes("color").Value)
+                    Me.ForeColor = Helpers.ResolveColor(attributes(loopNo0).Attributes("color").Value)
                 Catch
                 End Try
             ElseIf nodeName = "backgroundColor" Then
-                Me.BackColor = Color.FromName(attributes(loopNo0).Attributes("color").Value)
+                Me.BackColor = Helpers.ResolveColor(attributes(loopNo0).Attributes("color").Value)
             End If
         Next
 

@@ -367,11 +367,11 @@ Public Class ComboBoxField
                 ' Any error while reading the foreground colour is ignored and the previous
                 ' ForeColor is kept. The background colour has no such guard.
                 Try
-                    Me.ForeColor = Color.FromName(attributes(loopNo0).Attributes("color").Value)
+                    Me.ForeColor = Helpers.ResolveColor(attributes(loopNo0).Attributes("color").Value)
                 Catch
                 End Try
             ElseIf nodeName = "backgroundColor" Then
-                Me.BackColor = Color.FromName(attributes(loopNo0).Attributes("color").Value)
+                Me.BackColor = Helpers.ResolveColor(attributes(loopNo0).Attributes("color").Value)
             End If
         Next
 

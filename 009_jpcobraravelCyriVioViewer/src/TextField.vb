@@ -282,11 +282,11 @@ Public Class TextField
                     Me.Font = Helpers.ResolveFont(XMLNodeList.Item(KeyValue))
                 Case "foregroundColor"
                     Try
-                        Me.ForeColor = Color.FromName(XMLNodeList.Item(KeyValue).Attributes("color").Value)
+                        Me.ForeColor = Helpers.ResolveColor(XMLNodeList.Item(KeyValue).Attributes("color").Value)
                     Catch
                     End Try
                 Case "backgroundColor"
-                    Me.BackColor = Color.FromName(XMLNodeList.Item(KeyValue).Attributes("color").Value)
+                    Me.BackColor = Helpers.ResolveColor(XMLNodeList.Item(KeyValue).Attributes("color").Value)
             End Select
         Next
 

@@ -405,7 +405,7 @@ namespace jp.co.braravel.CyriVio
                     case "foregroundColor":
                         try
                         {
-                            m_colorForeGround = Color.FromName(l_xmlNodeList[i].Attributes["color"].Value);
+                            m_colorForeGround = Helpers.ResolveColor(l_xmlNodeList[i].Attributes["color"].Value);
                         }
                         catch (System.Exception)
                         {
@@ -414,7 +414,7 @@ namespace jp.co.braravel.CyriVio
                     case "backgroundColor":
                         try
                         {
-                            m_colorBackGround = Color.FromName(l_xmlNodeList[i].Attributes["color"].Value);
+                            m_colorBackGround = Helpers.ResolveColor(l_xmlNodeList[i].Attributes["color"].Value);
                         }
                         catch (System.Exception)
                         {
@@ -423,7 +423,7 @@ namespace jp.co.braravel.CyriVio
                     case "border":
                         try
                         {
-                            m_colorBorder = Color.FromName(l_xmlNodeList[i].Attributes["color"].Value);
+                            m_colorBorder = Helpers.ResolveColor(l_xmlNodeList[i].Attributes["color"].Value);
                             m_integerBorderWidth = l_xmlNodeList[i].Attributes["width"] == null ? 0 : Convert.ToInt32(l_xmlNodeList[i].Attributes["width"].Value);
                         }
                         catch (System.Exception)

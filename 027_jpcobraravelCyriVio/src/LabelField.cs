@@ -259,13 +259,13 @@ namespace jp.co.braravel.CyriVio
 							m_font = Helpers.ResolveFont(node);
 							break;
 						case "foregroundColor":
-							m_colorForeGround = Color.FromName(node.Attributes["color"].Value);
+							m_colorForeGround = Helpers.ResolveColor(node.Attributes["color"].Value);
 							break;
 						case "backgroundColor":
-							m_colorBackGround = Color.FromName(node.Attributes["color"].Value);
+							m_colorBackGround = Helpers.ResolveColor(node.Attributes["color"].Value);
 							break;
 						case "border":
-							m_colorBorder = Color.FromName(node.Attributes["color"].Value);
+							m_colorBorder = Helpers.ResolveColor(node.Attributes["color"].Value);
 							m_integerBorderWidth = node.Attributes["width"] == null ? 0 : Convert.ToInt32(node.Attributes["width"].Value);
 							break;
 					}

@@ -799,14 +799,14 @@ namespace jp.co.braravel.CyriVio
 						// A missing color attribute throws inside the try. The catch then keeps
 						// the previous colour.
 						try {
-						m_colorForeGround = Color.FromName( TagList[i].Attributes["color"].Value );
+						m_colorForeGround = Helpers.ResolveColor( TagList[i].Attributes["color"].Value );
 						} catch(Exception)
 						{
 						}
 						break;
 					case "backgroundColor":
 						try {
-						m_colorBackGround = Color.FromName( TagList[i].Attributes["color"].Value );
+						m_colorBackGround = Helpers.ResolveColor( TagList[i].Attributes["color"].Value );
 						} catch(Exception)
 						{
 						}
@@ -815,7 +815,7 @@ namespace jp.co.braravel.CyriVio
 						// If the border color attribute is missing, the exception also skips
 						// reading width, so both keep their previous values.
 						try {
-						m_colorBorder = Color.FromName( TagList[i].Attributes["color"].Value );
+						m_colorBorder = Helpers.ResolveColor( TagList[i].Attributes["color"].Value );
 						m_integerBorderWidth = TagList[i].Attributes["width"] == null ? 0 : Convert.ToInt32( TagList[i].Attributes["width"].Value ); 
 						} catch(Exception)
 						{
