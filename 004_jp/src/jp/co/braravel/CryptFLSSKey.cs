@@ -256,6 +256,11 @@ namespace jp.co.braravel {
 	        catch (Exception ex) {
 		        throw ex;
 	        }
+	        finally {
+		        if (fsIn != null) {
+			        fsIn.Close();
+		        }
+	        }
         }
 
      }
