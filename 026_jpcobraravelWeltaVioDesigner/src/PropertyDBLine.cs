@@ -585,6 +585,9 @@ namespace jp.co.braravel.WeltaVioDesigner {
 				int StartPointY = int.Parse(customTextBox_StartPointY.Text);
 				int EndPointX = int.Parse(customTextBox_EndPointX.Text);
 				int EndPointY = int.Parse(customTextBox_EndPointY.Text);
+				int BorderWidth = int.Parse( customTextBox_DBLineWidth.Text);
+				int RowNumberOfPage = int.Parse( customTextBox_RowNumOfPage.Text);
+				int RowSpace = int.Parse( customTextBox_RowDiv.Text);
 				// Keeps StartX <= EndX by swapping whole points, so the line itself is unchanged
 				// and only its direction flips.
 				if (StartPointX > EndPointX) {
@@ -605,7 +608,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 						DBLine.X = StartPointX;
 						DBLine.Y = EndPointY;
 						// For a vertical line the box width is the line thickness, not a span.
-						DBLine.Width = int.Parse(customTextBox_DBLineWidth.Text);
+						DBLine.Width = BorderWidth;
 						DBLine.Height = StartPointY - EndPointY;
 					}
 				} else if (StartPointY == EndPointY) {
@@ -613,7 +616,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 					DBLine.X = StartPointX;
 					DBLine.Y = EndPointY;
 					DBLine.Width = EndPointX - StartPointX;
-					DBLine.Height = int.Parse(customTextBox_DBLineWidth.Text);
+					DBLine.Height = BorderWidth;
 				} else {
 					DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.DOWN;
 					DBLine.X = StartPointX;
@@ -622,13 +625,12 @@ namespace jp.co.braravel.WeltaVioDesigner {
 					DBLine.Height = EndPointY - StartPointY;
 				}
 
-				// DBLine is written field by field, so a parse that throws here or later leaves
-				// the earlier assignments in place.
-				DBLine.BorderWidth = int.Parse( customTextBox_DBLineWidth.Text);
+				// All fields are parsed before anything is written to DBLine.
+				DBLine.BorderWidth = BorderWidth;
 				DBLine.BorderColor = userControl_ColorSet_Fore.SelectedColor;
 				DBLine.BackgroundColor = userControl_ColorSet_Back.SelectedColor;
-				DBLine.RowNumberOfPage = int.Parse( customTextBox_RowNumOfPage.Text);
-				DBLine.RowSpace = int.Parse( customTextBox_RowDiv.Text);
+				DBLine.RowNumberOfPage = RowNumberOfPage;
+				DBLine.RowSpace = RowSpace;
 				return true;
 			} catch (System.Exception) {
 				SSMessageBox.Show("入力に誤りがあります。", "不正入力検出", MessageBoxButtons.OK, MessageBoxIcon.Warning);

@@ -1163,14 +1163,38 @@ namespace jp.co.braravel.WeltaVioDesigner
         private bool SaveInputData()
         {
             // Any failing parse (empty, non-numeric, or beyond int range) jumps to the catch.
-            // Properties assigned before that point keep their new values on the field.
+            // All fields are parsed before anything is written to DBTextField.
             try
             {
-                this.DBTextField.X = int.Parse(customTextBox_LocationX.Text);
-                this.DBTextField.Y = int.Parse(customTextBox_LocationY.Text);
-                this.DBTextField.Width = int.Parse(customTextBox_SizeX.Text);
-                this.DBTextField.Height = int.Parse(customTextBox_SizeY.Text);
-                this.DBTextField.BorderWidth = int.Parse(customTextBox_LineWidth.Text);
+                int intX = int.Parse(customTextBox_LocationX.Text);
+                int intY = int.Parse(customTextBox_LocationY.Text);
+                int intWidth = int.Parse(customTextBox_SizeX.Text);
+                int intHeight = int.Parse(customTextBox_SizeY.Text);
+                int intBorderWidth = int.Parse(customTextBox_LineWidth.Text);
+                int intRowNumberOfPage = int.Parse(this.customTextBox_RowNumOfPage.Text);
+                int intRowSpace = int.Parse(this.customTextBox_RowDiv.Text);
+                // This is the reverse of the load mapping: the combo index is used as the
+                // Bold/Italic bits. Index 3 with underline gives 3+4 = 7, which is
+                // Bold|Italic|Underline.
+                FontStyle fontStyle=(FontStyle)0;
+                fontStyle += customComboBox_FontStyle.SelectedIndex;
+                if (checkBox_UnderLine.Checked)
+                {
+                    fontStyle += 4;
+                }
+                if (checkBox_StrikeOut.Checked)
+                {
+                    fontStyle += 8;
+                }
+				// The size is parsed as a float, so a value like "10.5" held by the field reloads
+				// and saves unchanged.
+				System.Drawing.Font objFont = new System.Drawing.Font(customFontComboBox_FontName.Text,float.Parse(customTextBox_FontSize.Text),fontStyle);
+
+                this.DBTextField.X = intX;
+                this.DBTextField.Y = intY;
+                this.DBTextField.Width = intWidth;
+                this.DBTextField.Height = intHeight;
+                this.DBTextField.BorderWidth = intBorderWidth;
                 this.DBTextField.Text = customTextBox_Text.Text;
                 switch (customComboBox_HorizontalAlign.SelectedIndex)
                 {
@@ -1196,29 +1220,14 @@ namespace jp.co.braravel.WeltaVioDesigner
                         this.DBTextField.TextVerticalAlignment = DBTextField.TextVerticalAlignmentType.Bottom;
                         break;
                 }
-                // This is the reverse of the load mapping: the combo index is used as the
-                // Bold/Italic bits. Index 3 with underline gives 3+4 = 7, which is
-                // Bold|Italic|Underline.
-                FontStyle fontStyle=(FontStyle)0;
-                fontStyle += customComboBox_FontStyle.SelectedIndex;
-                if (checkBox_UnderLine.Checked)
-                {
-                    fontStyle += 4;
-                }
-                if (checkBox_StrikeOut.Checked)
-                {
-                    fontStyle += 8;
-                }
-				// The size is parsed as a float, so a value like "10.5" held by the field reloads
-				// and saves unchanged.
-				this.DBTextField.Font = new System.Drawing.Font(customFontComboBox_FontName.Text,float.Parse(customTextBox_FontSize.Text),fontStyle);
+				this.DBTextField.Font = objFont;
                 this.DBTextField.ForegroundColor = userControl_ColorSet_ForeColor.SelectedColor;
                 this.DBTextField.BackgroundColor = userControl_ColorSet_BackColor.SelectedColor;
 
                 this.DBTextField.DataSource = this.customTextBox_DBConnectName.Text;
                 this.DBTextField.ColumnName = this.customTextBox_RowName.Text;
-                this.DBTextField.RowNumberOfPage = int.Parse(this.customTextBox_RowNumOfPage.Text);
-                this.DBTextField.RowSpace = int.Parse(this.customTextBox_RowDiv.Text);
+                this.DBTextField.RowNumberOfPage = intRowNumberOfPage;
+                this.DBTextField.RowSpace = intRowSpace;
                 return true;
             }
             catch (System.Exception)

@@ -490,6 +490,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 				y1 = int.Parse(customTextBox_StartPointY.Text);
 				x2 = int.Parse(customTextBox_EndPointX.Text);
 				y2 = int.Parse(customTextBox_EndPointY.Text);
+				int lineWidth = int.Parse(customTextBox_LineWidth.Text);
 
 				// Swapping both points makes x1 <= x2, so the stored width is never negative and
 				// the start is always the left end.
@@ -521,7 +522,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 						line.LineMode = Line.enumLineMode.VerticalStraight;
 						((ICustomPaint)line).X = x1;
 						((ICustomPaint)line).Y = y2;
-						((ICustomPaint)line).Width = int.Parse(customTextBox_LineWidth.Text);
+						((ICustomPaint)line).Width = lineWidth;
 						((ICustomPaint)line).Height = y1 - y2;
 					}
 				}
@@ -532,14 +533,14 @@ namespace jp.co.braravel.WeltaVioDesigner
 					((ICustomPaint)line).X = x1;
 					((ICustomPaint)line).Y = y2;
 					((ICustomPaint)line).Width = x2 - x1;
-					((ICustomPaint)line).Height = int.Parse(customTextBox_LineWidth.Text);
+					((ICustomPaint)line).Height = lineWidth;
 				}
 				else if(x1 == x2)
 				{
 					line.LineMode = Line.enumLineMode.VerticalStraight;
 					((ICustomPaint)line).X = x1;
 					((ICustomPaint)line).Y = y1;
-					((ICustomPaint)line).Width = int.Parse(customTextBox_LineWidth.Text);
+					((ICustomPaint)line).Width = lineWidth;
 					((ICustomPaint)line).Height = y2 - y1;
 				}
 				else
@@ -551,9 +552,9 @@ namespace jp.co.braravel.WeltaVioDesigner
 					((ICustomPaint)line).Height = y2 - y1;
 				}
 
-				// Any empty, non-numeric or out-of-range text throws here or above and is caught
-				// below. Properties assigned before the throw stay changed.
-				line.BorderWidth = int.Parse(customTextBox_LineWidth.Text);
+				// Any empty, non-numeric or out-of-range text throws above and is caught below.
+				// All fields are parsed before anything is written to line.
+				line.BorderWidth = lineWidth;
 				line.BorderColor = userControl_ColorSet_Fore.SelectedColor;
 				line.BackgroundColor = userControl_ColorSet_Back.SelectedColor;
 

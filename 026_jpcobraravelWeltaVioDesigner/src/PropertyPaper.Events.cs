@@ -73,14 +73,17 @@ namespace jp.co.braravel.WeltaVioDesigner
 				return;
 			try
 			{
+				float floatPaperWidth = float.Parse(this.customTextBox_ReportSetitngWidth.Text);
+				float floatPaperHeight = float.Parse(this.customTextBox_ReportSettingHeight.Text);
+				Margins margins = new Margins(int.Parse(this.customTextBox_MerginLeft.Text), int.Parse(this.customTextBox_MerginRight.Text),
+					int.Parse(this.customTextBox_MerginTop.Text), int.Parse(this.customTextBox_MerginBottom.Text));
 				printDocument.SettingName = this.customTextBox_SettingName.Text;
-				printDocument.PaperWidth = float.Parse(this.customTextBox_ReportSetitngWidth.Text);
-				printDocument.PaperHeight = float.Parse(this.customTextBox_ReportSettingHeight.Text);
+				printDocument.PaperWidth = floatPaperWidth;
+				printDocument.PaperHeight = floatPaperHeight;
 				printDocument.Layout = this.layoutType;
 				printDocument.PassWord = this.customTextBox_PassWord.Text;
 				printDocument.Editor = this.customTextBox_Editor.Text;
-				printDocument.Margins = new Margins(int.Parse(this.customTextBox_MerginLeft.Text), int.Parse(this.customTextBox_MerginRight.Text),
-					int.Parse(this.customTextBox_MerginTop.Text), int.Parse(this.customTextBox_MerginBottom.Text));
+				printDocument.Margins = margins;
 				printDocument.DBConnectName = this.customTextBox_SelectedConnectName.Text;
 				printDocument.SQLName = this.customTextBox_SelectedSQLName.Text;
 			}

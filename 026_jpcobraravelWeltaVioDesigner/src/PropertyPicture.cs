@@ -577,6 +577,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 				int y1 = int.Parse(customTextBox_StartPointY.Text);
 				int x2 = int.Parse(customTextBox_EndPointX.Text);
 				int y2 = int.Parse(customTextBox_EndPointY.Text);
+				int borderWidth = int.Parse(customTextBox_PictureWidth.Text);
 
 				Picture.X = x1;
 				Picture.Y = y1;
@@ -584,7 +585,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 				// LoadInputData adds it back, so both must change together.
 				Picture.Width = x2 - x1;
 				Picture.Height = y2 - y1;
-				Picture.BorderWidth = int.Parse(customTextBox_PictureWidth.Text);
+				Picture.BorderWidth = borderWidth;
 				Picture.BorderColor = userControl_ColorSet_Fore.SelectedColor;
 				Picture.ImageFile = customTextBox_FilePath.Text;
 				Picture.LocalCopy = checkBox_LocalCopy.Checked;

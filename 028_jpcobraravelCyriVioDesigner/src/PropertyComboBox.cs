@@ -1260,11 +1260,28 @@ namespace jp.co.braravel.CyriVioDesigner
 			bool ret;
 			try
 			{
+				int intX = int.Parse(customTextBox_LocationX.Text);
+				int intY = int.Parse(customTextBox_LocationY.Text);
+				int intWidth = int.Parse(customTextBox_SizeX.Text);
+				int intHeight = int.Parse(customTextBox_SizeY.Text);
+				//フォント情報
+				FontStyle fontstyle = FontStyle.Regular;
+				// The style list order (標準, 太字, 斜体, 太字＋斜体) must stay equal to the flag values 0 to
+				// 3, because the index is added directly to FontStyle.
+				fontstyle = fontstyle + customComboBox_FontStyle.SelectedIndex;
+				if(checkBox_UnderLine.Checked)
+					fontstyle = fontstyle + 4;
+				if(checkBox_StrikeOut.Checked)
+					fontstyle = fontstyle + 8;
+
+				// The size must parse as a float. A failure is reported by the same catch.
+				Font font = new Font(customFontComboBox_FontName.Text,float.Parse(customTextBox_FontSize.Text),fontstyle);
+
 				//共通属性
-				comboBoxField.X = int.Parse(customTextBox_LocationX.Text);
-				comboBoxField.Y = int.Parse(customTextBox_LocationY.Text);
-				comboBoxField.Width = int.Parse(customTextBox_SizeX.Text);
-				comboBoxField.Height = int.Parse(customTextBox_SizeY.Text);
+				comboBoxField.X = intX;
+				comboBoxField.Y = intY;
+				comboBoxField.Width = intWidth;
+				comboBoxField.Height = intHeight;
 				comboBoxField.Text = customTextBox_Text.Text;
 				// OR maps to enumANDOR.OR in both LoadInputData and SaveInputData, so keep the two
 				// in step. Text matching neither case leaves ANDOR unchanged.
@@ -1287,17 +1304,7 @@ namespace jp.co.braravel.CyriVioDesigner
 						break;
 				}
 				//フォント情報
-				FontStyle fontstyle = FontStyle.Regular;
-				// The style list order (標準, 太字, 斜体, 太字＋斜体) must stay equal to the flag values 0 to
-				// 3, because the index is added directly to FontStyle.
-				fontstyle = fontstyle + customComboBox_FontStyle.SelectedIndex;
-				if(checkBox_UnderLine.Checked)
-					fontstyle = fontstyle + 4;
-				if(checkBox_StrikeOut.Checked)
-					fontstyle = fontstyle + 8;
-
-				// The size must parse as a float. A failure is reported by the same catch.
-				comboBoxField.Font = new Font(customFontComboBox_FontName.Text,float.Parse(customTextBox_FontSize.Text),fontstyle);
+				comboBoxField.Font = font;
 				comboBoxField.ForegroundColor = userControl_ColorSet_ForeColor.SelectedColor;
 				comboBoxField.BackgroundColor = userControl_ColorSet_BackColor.SelectedColor;
 				comboBoxField.DataSourceSQL = customTextBox_DataSourceSQL.Text;

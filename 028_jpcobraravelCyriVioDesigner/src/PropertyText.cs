@@ -1208,17 +1208,38 @@ namespace jp.co.braravel.CyriVioDesigner
 		private bool SaveInputData()
 		{
 			// Any parse or Font failure lands in the catch, shows the warning and returns false,
-			// so the dialog stays open. Properties assigned before the failing line stay on
-			// textField.
+			// so the dialog stays open. Every entry that can fail is parsed before the first
+			// value is written to textField.
 			Boolean IsLoadSuccess = false;
 			try
 			{
 				// Empty or non-numeric text makes Int32.Parse throw. That is handled by the catch
 				// below.
-				textField.X = Int32.Parse(customTextBox_LocationX.Text);
-				textField.Y = Int32.Parse(customTextBox_LocationY.Text);
-				textField.Width = Int32.Parse(customTextBox_SizeX.Text);
-				textField.Height = Int32.Parse(customTextBox_SizeY.Text);
+				Int32 intX = Int32.Parse(customTextBox_LocationX.Text);
+				Int32 intY = Int32.Parse(customTextBox_LocationY.Text);
+				Int32 intWidth = Int32.Parse(customTextBox_SizeX.Text);
+				Int32 intHeight = Int32.Parse(customTextBox_SizeY.Text);
+				Int32 intMaxLength = Int32.Parse(customTextBox_MaxLength.Text);
+				// This rebuilds the bit set that LoadInputData took apart. The combo index gives
+				// Regular, Bold, Italic or Bold|Italic, then 4 and 8 are added for the check
+				// boxes. Example: index 1 with 下線 checked gives 1 + 4 = 5, which is
+				// Bold|Underline.
+				FontStyle style = new FontStyle();
+				style = (FontStyle)style + customComboBox_FontStyle.SelectedIndex;
+				if (checkBox_UnderLine.Checked)
+				{
+					style = (FontStyle)style + (Int32)System.Drawing.FontStyle.Underline;
+				}
+				if (checkBox_StrikeOut.Checked)
+				{
+					style = (FontStyle)style + (Int32)System.Drawing.FontStyle.Strikeout;
+				}
+				System.Drawing.Font font = new System.Drawing.Font(customFontComboBox_FontName.Text, Single.Parse(customTextBox_FontSize.Text), style);
+
+				textField.X = intX;
+				textField.Y = intY;
+				textField.Width = intWidth;
+				textField.Height = intHeight;
 				textField.Text = customTextBox_Text.Text;
 				// If the text matches no case, the property keeps its previous value. The same
 				// holds for every switch in this method.
@@ -1240,21 +1261,7 @@ namespace jp.co.braravel.CyriVioDesigner
 						textField.ValueType = CyriVio.TextField.enumValueType.String;
 						break;
 				}
-				// This rebuilds the bit set that LoadInputData took apart. The combo index gives
-				// Regular, Bold, Italic or Bold|Italic, then 4 and 8 are added for the check
-				// boxes. Example: index 1 with 下線 checked gives 1 + 4 = 5, which is
-				// Bold|Underline.
-				FontStyle style = new FontStyle();
-				style = (FontStyle)style + customComboBox_FontStyle.SelectedIndex;
-				if (checkBox_UnderLine.Checked)
-				{
-					style = (FontStyle)style + (Int32)System.Drawing.FontStyle.Underline;
-				}
-				if (checkBox_StrikeOut.Checked)
-				{
-					style = (FontStyle)style + (Int32)System.Drawing.FontStyle.Strikeout;
-				}
-				textField.Font = new System.Drawing.Font(customFontComboBox_FontName.Text, Single.Parse(customTextBox_FontSize.Text), style);
+				textField.Font = font;
 				textField.ForegroundColor = userControl_ColorSet_ForeColor.SelectedColor;
 				textField.BackgroundColor = userControl_ColorSet_BackColor.SelectedColor;
 				switch (customComboBox_InputType.Text)
@@ -1279,7 +1286,7 @@ namespace jp.co.braravel.CyriVioDesigner
 						break;
 				}
 				textField.InputFormat = customTextBox_InputFormat.Text;
-				textField.MaxLength = Int32.Parse(customTextBox_MaxLength.Text);
+				textField.MaxLength = intMaxLength;
 				switch (customComboBox_FEP.Text)
 				{
 					case "指定無し":
