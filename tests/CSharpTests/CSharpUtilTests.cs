@@ -32,5 +32,8 @@ public class CSharpUtilTests
         Assert.Equal(80, calc.Tax);
         Assert.Equal(1000, calc.SubTotal);
         Assert.False(calc.CalcTax(new double[] { 1 }, new double[0], 0.08, 0, CurrencyCalc.ListTaxMode.OUTER));
+        // Digit 1 keeps the first decimal place: 10.5 at 0.08 is 0.84, cut to 0.8.
+        Assert.True(calc.CalcTax(new double[] { 10.5 }, new double[] { 1 }, 0.08, 1, CurrencyCalc.ListTaxMode.OUTER));
+        Assert.Equal(0.8, calc.Tax);
     }
 }

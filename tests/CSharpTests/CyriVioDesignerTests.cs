@@ -121,6 +121,7 @@ public class CyriVioDesignerTests : IDisposable
         doc.SettingName = "顧客検索";
         doc.DataTable = "顧客";
         ((TextField)doc.StaticObjects[1]).ColumnName = "CODE";
+        ((TextField)doc.StaticObjects[1]).ForegroundColor = Color.FromArgb(1, 2, 3);
         Assert.True((bool)Call(frame, "saveMenu"));
         string file = formDir + @"\顧客検索.KFD";
         Assert.True(File.Exists(file));
@@ -137,6 +138,8 @@ public class CyriVioDesignerTests : IDisposable
         Assert.Equal(Array.ConvertAll(doc.StaticObjects, o => o.GetType().Name + o.GetRegion()),
             Array.ConvertAll(loaded.StaticObjects, o => o.GetType().Name + o.GetRegion()));
         Assert.Equal("CODE", loaded.StaticObjects[1].ColumnName);
+        // A colour picked by RGB is saved by its hex name and comes back the same.
+        Assert.Equal(Color.FromArgb(1, 2, 3).ToArgb(), ((TextField)loaded.StaticObjects[1]).ForegroundColor.ToArgb());
 
         // 検索定義削除 removes the menu rows and the file.
         AnsweringOK(() => Call(reopened, "menuItem9_Click_1", null, EventArgs.Empty));
@@ -191,6 +194,26 @@ public class CyriVioDesignerTests : IDisposable
                 Call(frame, "OpenProperty");
             }
             Assert.Equal(new[] { "果物 1", "野菜 2" }, Array.ConvertAll(((ComboBoxField)doc.StaticObjects[0]).ComboSource.Select(), r => r["DisplayMember"] + " " + r["ValueMember"]));
+
+            // 「リストのクリア」 then キャンセル leaves the field's list as it was.
+            using (Timer timer = new Timer { Interval = 200 })
+            {
+                timer.Tick += delegate
+                {
+                    foreach (Form f in Application.OpenForms)
+                        if (f is PropertyComboBox)
+                        {
+                            timer.Stop();
+                            ((TabControl)f.Controls.Find("tabControl_Setting", true)[0]).SelectedIndex = 1;
+                            ((Button)f.Controls.Find("customButton_Clear", true)[0]).PerformClick();
+                            ((Button)f.Controls.Find("customButton_Cancel", true)[0]).PerformClick();
+                            break;
+                        }
+                };
+                timer.Start();
+                Call(frame, "OpenProperty");
+            }
+            Assert.Equal(2, ((ComboBoxField)doc.StaticObjects[0]).ComboSource.Rows.Count);
             frame.Dispose();
         }
         finally

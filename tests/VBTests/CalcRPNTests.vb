@@ -15,5 +15,6 @@ Public Class CalcRPNTests
     Public Sub RoundUpTakesAnyFraction()
         Assert.Equal(2D, New jp.co.braravel.VBUtil.Math().RoundUp(1.05D, 0))
         Assert.Equal(1D, New jp.co.braravel.VBUtil.Math().RoundUp(1D, 0))
+        Assert.Equal(1.3D, New jp.co.braravel.VBUtil.Math().RoundUp(1.21D, 1))
     End Sub
 End Class
