@@ -693,7 +693,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
         {
             int length = mPelveVanResultsDocument.StaticObjects.Length;
             int index = objectBrowser.staticContentsNode.Nodes.IndexOf(objectBrowser.SelectedNode);
-            if (index >= objectBrowser.staticContentsNode.Nodes.Count - 1)
+            if (index < 0 || index >= objectBrowser.staticContentsNode.Nodes.Count - 1)
                 return;
             ICustomPaint[] temp = new ICustomPaint[length];
 
@@ -729,7 +729,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
         private void forwardOneStaticMenuItem_Click(object sender, System.EventArgs e)
         {
             int index = objectBrowser.staticContentsNode.Nodes.IndexOf(objectBrowser.SelectedNode);
-            if (index >= objectBrowser.staticContentsNode.Nodes.Count - 1)
+            if (index < 0 || index >= objectBrowser.staticContentsNode.Nodes.Count - 1)
                 return;
             SwitchObjects(mPelveVanResultsDocument.StaticObjects, index, index + 1);
 
