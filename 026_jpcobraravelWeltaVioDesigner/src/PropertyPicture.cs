@@ -577,6 +577,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 				int y1 = int.Parse(customTextBox_StartPointY.Text);
 				int x2 = int.Parse(customTextBox_EndPointX.Text);
 				int y2 = int.Parse(customTextBox_EndPointY.Text);
+				int borderWidth = int.Parse(customTextBox_PictureWidth.Text);
 
 				Picture.X = x1;
 				Picture.Y = y1;
@@ -584,7 +585,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 				// LoadInputData adds it back, so both must change together.
 				Picture.Width = x2 - x1;
 				Picture.Height = y2 - y1;
-				Picture.BorderWidth = int.Parse(customTextBox_PictureWidth.Text);
+				Picture.BorderWidth = borderWidth;
 				Picture.BorderColor = userControl_ColorSet_Fore.SelectedColor;
 				Picture.ImageFile = customTextBox_FilePath.Text;
 				Picture.LocalCopy = checkBox_LocalCopy.Checked;
@@ -746,7 +747,13 @@ namespace jp.co.braravel.WeltaVioDesigner {
 					return;
 				}
 				// Image.FromFile keeps the file open for as long as the image lives.
-				pictureBox_Sample.Image = System.Drawing.Image.FromFile(customTextBox_FilePath.Text);
+				try {
+					pictureBox_Sample.Image = System.Drawing.Image.FromFile(customTextBox_FilePath.Text);
+				}
+				catch (Exception) {
+					SSMessageBox.Show("ファイルパスが無効です。", "ファイルパス無効", MessageBoxButtons.OK, MessageBoxIcon.Warning);
+					e.Cancel = true;
+				}
 			}
 		}
 	}

@@ -1243,9 +1243,9 @@ namespace jp.co.braravel.CyriVioDesigner
 			customTextBox_DataSourceSQL.Text = comboBoxField.DataSourceSQL;
 			customTextBox_DisplayMember.Text = comboBoxField.DisplayColumnName;
 			customTextBox_ValueMember.Text = comboBoxField.ValueColumnName;
-			// The grid is bound to the field's own ComboSource table, so row edits in the grid and
-			// the Clear and DB buttons change the field directly, even before OK.
-			dataGrid_ItemList.DataSource = comboBoxField.ComboSource;
+			// The grid is bound to a copy of the field's ComboSource table, so row edits in the grid and
+			// the Clear and DB buttons reach the field only when OK saves them.
+			dataGrid_ItemList.DataSource = comboBoxField.ComboSource == null ? null : comboBoxField.ComboSource.Copy();
 			customTextBox_TableName.Text = comboBoxField.TableName;
 			checkBox_EnterNextFocus.Checked = comboBoxField.EnterNextFocus;
 			customTextBox_RowName.Text = comboBoxField.ColumnName;
@@ -1260,11 +1260,28 @@ namespace jp.co.braravel.CyriVioDesigner
 			bool ret;
 			try
 			{
+				int intX = int.Parse(customTextBox_LocationX.Text);
+				int intY = int.Parse(customTextBox_LocationY.Text);
+				int intWidth = int.Parse(customTextBox_SizeX.Text);
+				int intHeight = int.Parse(customTextBox_SizeY.Text);
+				//フォント情報
+				FontStyle fontstyle = FontStyle.Regular;
+				// The style list order (標準, 太字, 斜体, 太字＋斜体) must stay equal to the flag values 0 to
+				// 3, because the index is added directly to FontStyle.
+				fontstyle = fontstyle + customComboBox_FontStyle.SelectedIndex;
+				if(checkBox_UnderLine.Checked)
+					fontstyle = fontstyle + 4;
+				if(checkBox_StrikeOut.Checked)
+					fontstyle = fontstyle + 8;
+
+				// The size must parse as a float. A failure is reported by the same catch.
+				Font font = new Font(customFontComboBox_FontName.Text,float.Parse(customTextBox_FontSize.Text),fontstyle);
+
 				//共通属性
-				comboBoxField.X = int.Parse(customTextBox_LocationX.Text);
-				comboBoxField.Y = int.Parse(customTextBox_LocationY.Text);
-				comboBoxField.Width = int.Parse(customTextBox_SizeX.Text);
-				comboBoxField.Height = int.Parse(customTextBox_SizeY.Text);
+				comboBoxField.X = intX;
+				comboBoxField.Y = intY;
+				comboBoxField.Width = intWidth;
+				comboBoxField.Height = intHeight;
 				comboBoxField.Text = customTextBox_Text.Text;
 				// OR maps to enumANDOR.OR in both LoadInputData and SaveInputData, so keep the two
 				// in step. Text matching neither case leaves ANDOR unchanged.
@@ -1287,17 +1304,7 @@ namespace jp.co.braravel.CyriVioDesigner
 						break;
 				}
 				//フォント情報
-				FontStyle fontstyle = FontStyle.Regular;
-				// The style list order (標準, 太字, 斜体, 太字＋斜体) must stay equal to the flag values 0 to
-				// 3, because the index is added directly to FontStyle.
-				fontstyle = fontstyle + customComboBox_FontStyle.SelectedIndex;
-				if(checkBox_UnderLine.Checked)
-					fontstyle = fontstyle + 4;
-				if(checkBox_StrikeOut.Checked)
-					fontstyle = fontstyle + 8;
-
-				// The size must parse as a float. A failure is reported by the same catch.
-				comboBoxField.Font = new Font(customFontComboBox_FontName.Text,float.Parse(customTextBox_FontSize.Text),fontstyle);
+				comboBoxField.Font = font;
 				comboBoxField.ForegroundColor = userControl_ColorSet_ForeColor.SelectedColor;
 				comboBoxField.BackgroundColor = userControl_ColorSet_BackColor.SelectedColor;
 				comboBoxField.DataSourceSQL = customTextBox_DataSourceSQL.Text;
@@ -1352,9 +1359,9 @@ namespace jp.co.braravel.CyriVioDesigner
 
 		private void customButton_Clear_Click(object sender, System.EventArgs e)
 		{
-			// This empties the field's table at once. Pressing Cancel afterwards does not restore
-			// the rows.
-			this.comboBoxField.ComboSource.Rows.Clear();
+			// This empties the grid's copy of the table. Pressing Cancel afterwards keeps the
+			// field's rows.
+			((DataTable)dataGrid_ItemList.DataSource).Rows.Clear();
 		}
 
 		private void customButton_DBGet_Click(object sender, System.EventArgs e)
@@ -1402,11 +1409,11 @@ namespace jp.co.braravel.CyriVioDesigner
 				// result leaves the current list as it is.
 				if(ds.Tables[0].Rows.Count>0)
 				{
-					this.comboBoxField.ComboSource.Rows.Clear();
+					((DataTable)dataGrid_ItemList.DataSource).Rows.Clear();
 				}
 				for(int i=0;ds.Tables[0].Rows.Count>i;i++)
 				{
-					System.Data.DataRow row = this.comboBoxField.ComboSource.NewRow();
+					System.Data.DataRow row = ((DataTable)dataGrid_ItemList.DataSource).NewRow();
 					row.BeginEdit();
 					// Rows are read by the column names typed in the two boxes, so a custom SQL
 					// statement must also return columns with those names. Values are stored as
@@ -1415,11 +1422,11 @@ namespace jp.co.braravel.CyriVioDesigner
 					row["DisplayMember"] = ds.Tables[0].Rows[i][customTextBox_DisplayMember.Text].ToString();
 					row["ValueMember"] = ds.Tables[0].Rows[i][customTextBox_ValueMember.Text].ToString();
 					row.EndEdit();
-					this.comboBoxField.ComboSource.Rows.Add(row);
+					((DataTable)dataGrid_ItemList.DataSource).Rows.Add(row);
 					
 				}
 				// This marks the loaded rows as unchanged.
-				this.comboBoxField.ComboSource.AcceptChanges();
+				((DataTable)dataGrid_ItemList.DataSource).AcceptChanges();
 				cn.Dispose();
 			}
 			catch(System.Exception)
