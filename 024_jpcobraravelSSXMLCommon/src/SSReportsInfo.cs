@@ -108,7 +108,8 @@ namespace jp.co.braravel.SSXMLCommon
                 // XML file supplies it.
                 m_dataset_SSReportsInfo.Clear();
 
-                // Doubled backslashes in the path are collapsed to single ones before reading.
+                // Doubled backslashes in the path are collapsed to single ones before reading; the
+                // leading two of a network path (\\server\share) are kept.
                 m_dataset_SSReportsInfo.ReadXml(
                     (m_stringSSReportsInfoXMLFilePath.StartsWith(@"\\") ? @"\\" : "")
                     + (m_stringSSReportsInfoXMLFilePath.StartsWith(@"\\") ? m_stringSSReportsInfoXMLFilePath.Substring(2) : m_stringSSReportsInfoXMLFilePath).Replace("\\\\", @"\"));
