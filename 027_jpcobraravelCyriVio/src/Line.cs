@@ -437,8 +437,8 @@ public class Line: ICustomPaint
 	public override object Clone()
 	{
 		// The copy's alignments keep their defaults while X, Y, Width and Height are assigned, so
-		// those setters behave according to the copy's alignment, not this one's. The Selectable
-		// flag is not copied.
+		// those setters behave according to the copy's alignment, not this one's; the region,
+		// alignments and Selectable are then copied directly, as Rect does.
 		Line temp = new Line();
 
 		// The document must be set first, because alignment setters on the copy read its margins
@@ -454,6 +454,10 @@ public class Line: ICustomPaint
 		temp.LineMode		= LineMode;
 		temp.UseGrid		= UseGrid;
 		temp.GridSize		= GridSize;
+		temp.m_rectangleRegion		= m_rectangleRegion;
+		temp.horizontalAlignment	= horizontalAlignment;
+		temp.verticalAlignment		= verticalAlignment;
+		temp.m_isSelectable			= m_isSelectable;
 
 		return ( object )temp;
 	}
