@@ -14,13 +14,12 @@ Public Class ExportCSV
     Public Function ExportCSV(ByVal stringExportFileName As String, _
                               ByVal targetDataTable As DataTable, _
                               ByVal boolOutputColumns As Boolean) As Boolean
-        Dim sw As StreamWriter = Nothing
         Try
             Dim boolResult As Boolean = False
             ' With zero columns, each row is written as an empty line.
             Dim intColCount As Integer = targetDataTable.Columns.Count
             ' False overwrites an existing file. Code page 932 is the output encoding.
-            sw = New StreamWriter(stringExportFileName, False, Encoding.GetEncoding(932))
+            Using sw As New StreamWriter(stringExportFileName, False, Encoding.GetEncoding(932))
 
             '列ラベルの出力
             If boolOutputColumns Then
@@ -52,16 +51,11 @@ Public Class ExportCSV
 
             Next
             sw.Close()
+            End Using
             boolResult = True
 
             Return boolResult
         Catch
-            If sw IsNot Nothing Then
-                Try
-                    sw.Close()
-                Catch
-                End Try
-            End If
             Return False
         End Try
     End Function
@@ -77,14 +71,13 @@ Public Class ExportCSV
                               ByVal targetDataTable As DataTable, _
                               ByVal boolOutputColumns As Boolean, _
                               ByVal stringColumnsName() As String) As Boolean
-        Dim sw As StreamWriter = Nothing
         Try
             Dim boolResult As Boolean = False
             ' Column count comes from the header array, not the table, so rows are read for that
             ' many columns. A shorter array drops trailing table columns; a longer one makes dr(i)
             ' throw, so the function returns False.
             Dim intColCount As Integer = stringColumnsName.Length
-            sw = New StreamWriter(stringExportFileName, False, Encoding.GetEncoding(932))
+            Using sw As New StreamWriter(stringExportFileName, False, Encoding.GetEncoding(932))
 
             '列ラベルの出力
             If boolOutputColumns Then
@@ -114,16 +107,11 @@ Public Class ExportCSV
 
             Next
             sw.Close()
+            End Using
             boolResult = True
 
             Return boolResult
         Catch
-            If sw IsNot Nothing Then
-                Try
-                    sw.Close()
-                Catch
-                End Try
-            End If
             Return False
         End Try
     End Function
