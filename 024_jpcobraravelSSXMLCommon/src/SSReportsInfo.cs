@@ -110,9 +110,8 @@ namespace jp.co.braravel.SSXMLCommon
 
                 // Doubled backslashes in the path are collapsed to single ones before reading; the
                 // leading two of a network path (\\server\share) are kept.
-                m_dataset_SSReportsInfo.ReadXml(
-                    (m_stringSSReportsInfoXMLFilePath.StartsWith(@"\\") ? @"\\" : "")
-                    + (m_stringSSReportsInfoXMLFilePath.StartsWith(@"\\") ? m_stringSSReportsInfoXMLFilePath.Substring(2) : m_stringSSReportsInfoXMLFilePath).Replace("\\\\", @"\"));
+                string stringShare = m_stringSSReportsInfoXMLFilePath.StartsWith(@"\\") ? @"\\" : "";
+                m_dataset_SSReportsInfo.ReadXml(stringShare + m_stringSSReportsInfoXMLFilePath.Substring(stringShare.Length).Replace("\\\\", @"\"));
                 // The path is stored only after a successful read, so a failed load leaves it
                 // empty and a later Save() fails.
                 this.m_stringSSReportsInfoXMLFilePath = m_stringSSReportsInfoXMLFilePath;
