@@ -86,6 +86,27 @@ public class CyriVioDesignerTests : IDisposable
         }
     }
 
+    // Opens the selected object's properties and, once the combo box dialog shows, hands its data tab to fill.
+    static void InComboBoxProperties(MainFrame frame, Action<Form> fill)
+    {
+        using (Timer timer = new Timer { Interval = 200 })
+        {
+            timer.Tick += delegate
+            {
+                foreach (Form f in Application.OpenForms)
+                    if (f is PropertyComboBox)
+                    {
+                        timer.Stop();
+                        ((TabControl)f.Controls.Find("tabControl_Setting", true)[0]).SelectedIndex = 1;
+                        fill(f);
+                        break;
+                    }
+            };
+            timer.Start();
+            Call(frame, "OpenProperty");
+        }
+    }
+
     [Fact]
     public void SearchScreenDrawnSavedReopenedAndDeleted()
     {
@@ -173,46 +194,22 @@ public class CyriVioDesignerTests : IDisposable
             doc.DBConnectName = "区分接続";
 
             // The combo box's properties: display 名称, value CODE, table 区分, 「データベースより値を取得」, OK.
-            using (Timer timer = new Timer { Interval = 200 })
+            InComboBoxProperties(frame, f =>
             {
-                timer.Tick += delegate
-                {
-                    foreach (Form f in Application.OpenForms)
-                        if (f is PropertyComboBox)
-                        {
-                            timer.Stop();
-                            ((TabControl)f.Controls.Find("tabControl_Setting", true)[0]).SelectedIndex = 1;
-                            f.Controls.Find("customTextBox_DisplayMember", true)[0].Text = "名称";
-                            f.Controls.Find("customTextBox_ValueMember", true)[0].Text = "CODE";
-                            f.Controls.Find("customTextBox_TableName", true)[0].Text = "区分";
-                            ((Button)f.Controls.Find("customButton_DBGet", true)[0]).PerformClick();
-                            ((Button)f.Controls.Find("customButton_OK", true)[0]).PerformClick();
-                            break;
-                        }
-                };
-                timer.Start();
-                Call(frame, "OpenProperty");
-            }
+                f.Controls.Find("customTextBox_DisplayMember", true)[0].Text = "名称";
+                f.Controls.Find("customTextBox_ValueMember", true)[0].Text = "CODE";
+                f.Controls.Find("customTextBox_TableName", true)[0].Text = "区分";
+                ((Button)f.Controls.Find("customButton_DBGet", true)[0]).PerformClick();
+                ((Button)f.Controls.Find("customButton_OK", true)[0]).PerformClick();
+            });
             Assert.Equal(new[] { "果物 1", "野菜 2" }, Array.ConvertAll(((ComboBoxField)doc.StaticObjects[0]).ComboSource.Select(), r => r["DisplayMember"] + " " + r["ValueMember"]));
 
             // 「リストのクリア」 then キャンセル leaves the field's list as it was.
-            using (Timer timer = new Timer { Interval = 200 })
+            InComboBoxProperties(frame, f =>
             {
-                timer.Tick += delegate
-                {
-                    foreach (Form f in Application.OpenForms)
-                        if (f is PropertyComboBox)
-                        {
-                            timer.Stop();
-                            ((TabControl)f.Controls.Find("tabControl_Setting", true)[0]).SelectedIndex = 1;
-                            ((Button)f.Controls.Find("customButton_Clear", true)[0]).PerformClick();
-                            ((Button)f.Controls.Find("customButton_Cancel", true)[0]).PerformClick();
-                            break;
-                        }
-                };
-                timer.Start();
-                Call(frame, "OpenProperty");
-            }
+                ((Button)f.Controls.Find("customButton_Clear", true)[0]).PerformClick();
+                ((Button)f.Controls.Find("customButton_Cancel", true)[0]).PerformClick();
+            });
             Assert.Equal(2, ((ComboBoxField)doc.StaticObjects[0]).ComboSource.Rows.Count);
             frame.Dispose();
         }
