@@ -174,9 +174,9 @@ namespace jp.co.braravel
                 {
                     case CryptType.DES:
                         DecodeDES(stringEncodeFileName, stringOutputFileName, stringKey);
-                        break;
+                        return true;
                 }
-                return true;
+                return false;
             }
             catch
             {

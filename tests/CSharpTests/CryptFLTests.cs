@@ -47,6 +47,22 @@ public class CryptFLTests
     }
 
     [Fact]
+    public void FileDecodeOfATypeOtherThanDESReportsFailure()
+    {
+        string input = Path.GetTempFileName();
+        try
+        {
+            Assert.False(new CryptFLString().Decode(input, input + ".out", "key", CryptFLString.CryptFLType.TRIPLEDES));
+            Assert.False(new CryptFLSSKey().Decode(input, input + ".out", input, CryptFLSSKey.CryptFLType.TRIPLEDES));
+            Assert.False(new jp.co.braravel.Crypt().Decode(input, input + ".out", "key", jp.co.braravel.Crypt.CryptType.TRIPLEDES));
+        }
+        finally
+        {
+            File.Delete(input);
+        }
+    }
+
+    [Fact]
     public void KeyFileWithWrongSumIsRefused()
     {
         string key = MakeKeyFile(1573);

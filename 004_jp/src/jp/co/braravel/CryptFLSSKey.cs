@@ -117,8 +117,9 @@ namespace jp.co.braravel {
             try {
                 if (crypttype == CryptFLType.DES) {
                     DecodeDES(stringEncodeFileName, stringOutputFileName, stringKeyFilePath);
+                    return true;
                 }
-                return true;
+                return false;
             }
             catch  {
                 return false;

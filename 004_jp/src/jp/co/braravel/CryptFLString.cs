@@ -107,8 +107,9 @@ namespace jp.co.braravel {
             try {
                 if (crypttype == CryptFLType.DES) {
                     DecodeDES(stringEncodeFileName, stringOutputFileName, key);
+                    return true;
                 }
-                return true;
+                return false;
             }
             catch  {
                 return false;
