@@ -484,6 +484,11 @@ namespace jp.co.braravel.CSharpUtil
 			// GetWareki_FromArrayListNengoはメンバ変数の配列プロパティを見て
 			// 引数の年に該当する元号年表記に変換してくれている。
 			stringWork = GetWareki_FromArrayListNengo(longYearWork).ToString();
+			// No era covers the year ("-1"): an empty string, as for a year that is not four digits.
+			if ( stringWork.Equals("-1") )
+			{
+				return "";
+			}
 
 			// 最初の１桁目は元号コード、２桁目以降は歴年
 			stringRetVal = GetWarekiLongNengo_FromNengoCode(stringWork.Substring(0, 1) );

@@ -11,6 +11,8 @@ public class CSharpUtilTests
         Assert.Equal("平成15年 2月15日", calc.GetWarekiLong_FromNumDate(20030215));
         Assert.Equal("令和元年 5月 1日", calc.GetWarekiLong_FromNumDate(20190501));
         Assert.Equal("S64. 1. 7", calc.GetWarekiInitial_FromNumDate(19890107));
+        // A year before the first era has no era year.
+        Assert.Equal("", calc.GetWarekiLongYear_FromNumYear(1800));
     }
 
     [Fact]
