@@ -465,7 +465,7 @@ namespace jp.co.braravel.CyriVio
 		{
             if (theNode.Attributes["paperwidth"] != null)
 			{
-				m_floatPaperWidth = Convert.ToInt32(theNode.Attributes["paperwidth"].Value);
+				m_floatPaperWidth = Convert.ToSingle(theNode.Attributes["paperwidth"].Value);
 			}
 		}
 
@@ -476,7 +476,7 @@ namespace jp.co.braravel.CyriVio
 		{
             if (theNode.Attributes["paperheight"] != null)
 			{
-				m_floatPaperHeight = Convert.ToInt32(theNode.Attributes["paperheight"].Value);
+				m_floatPaperHeight = Convert.ToSingle(theNode.Attributes["paperheight"].Value);
 			}
 		}
 

@@ -51,6 +51,7 @@ public class CyriVioTests : IDisposable
         doc.Editor = "A&B <x>";
         doc.CreateDate = new DateTime(2020, 1, 2, 3, 4, 5);
         doc.FormWidth = 640;
+        doc.FormHeight = 480.5f;
         doc.RowInfo.Add("CODE");
 
         TextField text = new TextField(10, 20, 120, 24, doc);
@@ -96,6 +97,7 @@ public class CyriVioTests : IDisposable
         Assert.Equal("A&B <x>", loaded.Editor);
         Assert.Equal(doc.CreateDate, loaded.CreateDate);
         Assert.Equal(640f, loaded.FormWidth);
+        Assert.Equal(480.5f, loaded.FormHeight);
         Assert.Equal(new object[] { "CODE" }, loaded.RowInfo.ToArray());
         ICustomPaint[] objects = loaded.StaticObjects;
         Assert.Equal(new[] { typeof(TextField), typeof(ComboBoxField), typeof(CheckBoxField), typeof(LabelField), typeof(Line), typeof(Rect) },
