@@ -916,7 +916,7 @@ namespace jp.co.braravel.CyriVioDesigner
 					this.customComboBox_ANDOR.Text = "AND";
 					break;
 				case jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.OR:
-					this.customComboBox_ANDOR.Text = "NO";
+					this.customComboBox_ANDOR.Text = "OR";
 					break;
 			}
 
@@ -1015,7 +1015,7 @@ namespace jp.co.braravel.CyriVioDesigner
 					case "AND":
 						checkBoxField.ANDOR = jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.AND;
 						break;
-					case "NO":
+					case "OR":
 						checkBoxField.ANDOR = jp.co.braravel.CyriVio.ICustomPaint.enumANDOR.OR;
 						break;
 				}

@@ -1390,7 +1390,7 @@ namespace jp.co.braravel.CyriVioDesigner
 
 		/// <summary>
 		/// Leaving the column name box replaces the display text. Example: "CODE" gives "$D{CODE}".
-		/// An empty column name clears the display text, so anything typed there is lost.
+		/// An empty column name clears only such a column text; text typed by hand stays.
 		/// </summary>
 		private void customTextBox_ColumnName_Validating(object sender, System.ComponentModel.CancelEventArgs e)
 		{
@@ -1398,7 +1398,7 @@ namespace jp.co.braravel.CyriVioDesigner
 			{
 				customTextBox_Text.Text = "$D{" + customTextBox_ColumnName.Text + "}";
 			}
-			else
+			else if (customTextBox_Text.Text.StartsWith("$D{"))
 			{
 				customTextBox_Text.Text = "";
 			}

@@ -1134,7 +1134,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 					this.customComboBox_ANDOR.Text = "AND";
 					break;
 				case ICustomPaint.enumANDOR.OR:
-					this.customComboBox_ANDOR.Text = "NO";
+					this.customComboBox_ANDOR.Text = "OR";
 					break;
 			}
 
@@ -1283,7 +1283,7 @@ namespace jp.co.braravel.CyriVioResultDesigner
 					case "AND" :
 						this.textField.ANDOR = ICustomPaint.enumANDOR.AND;
 						break;
-					case "NO"  :
+					case "OR"  :
 						this.textField.ANDOR = ICustomPaint.enumANDOR.OR;
 						break;
 				}

@@ -86,18 +86,17 @@ public class CyriVioDesignerTests : IDisposable
         }
     }
 
-    // Opens the selected object's properties and, once the combo box dialog shows, hands its data tab to fill.
-    static void InComboBoxProperties(MainFrame frame, Action<Form> fill)
+    // Opens the selected object's properties and, once its dialog (a T) shows, hands it to fill.
+    static void InProperties<T>(MainFrame frame, Action<Form> fill)
     {
         using (Timer timer = new Timer { Interval = 200 })
         {
             timer.Tick += delegate
             {
                 foreach (Form f in Application.OpenForms)
-                    if (f is PropertyComboBox)
+                    if (f is T)
                     {
                         timer.Stop();
-                        ((TabControl)f.Controls.Find("tabControl_Setting", true)[0]).SelectedIndex = 1;
                         fill(f);
                         break;
                     }
@@ -105,6 +104,16 @@ public class CyriVioDesignerTests : IDisposable
             timer.Start();
             Call(frame, "OpenProperty");
         }
+    }
+
+    // The combo box dialog, on its data tab.
+    static void InComboBoxProperties(MainFrame frame, Action<Form> fill)
+    {
+        InProperties<PropertyComboBox>(frame, f =>
+        {
+            ((TabControl)f.Controls.Find("tabControl_Setting", true)[0]).SelectedIndex = 1;
+            fill(f);
+        });
     }
 
     [Fact]
@@ -136,6 +145,26 @@ public class CyriVioDesignerTests : IDisposable
         // The last drawn object is selected: the right arrow moves it one pixel (a new form has no grid).
         Call(pane, "OnKeyUp", new KeyEventArgs(Keys.Right));
         Assert.Equal(9, doc.StaticObjects[4].X);
+
+        // The check box's properties: OR picked from the list is kept.
+        Mouse(pane, "OnMouseDown", 20, 133);
+        Mouse(pane, "OnMouseUp", 20, 133);
+        InProperties<PropertyCheckBox>(frame, f =>
+        {
+            ((ComboBox)f.Controls.Find("customComboBox_ANDOR", true)[0]).SelectedItem = "OR";
+            ((Button)f.Controls.Find("customButton_OK", true)[0]).PerformClick();
+        });
+        Assert.Equal(ICustomPaint.enumANDOR.OR, ((CheckBoxField)doc.StaticObjects[3]).ANDOR);
+        // The text field's properties: text typed by hand stays when the empty column name box is left.
+        Mouse(pane, "OnMouseDown", 20, 53);
+        Mouse(pane, "OnMouseUp", 20, 53);
+        InProperties<PropertyText>(frame, f =>
+        {
+            f.Controls.Find("customTextBox_Text", true)[0].Text = "コード";
+            Call(f, "customTextBox_ColumnName_Validating", null, new System.ComponentModel.CancelEventArgs());
+            ((Button)f.Controls.Find("customButton_OK", true)[0]).PerformClick();
+        });
+        Assert.Equal("コード", ((TextField)doc.StaticObjects[1]).Text);
 
         // Saving needs a setting name; it writes the .KFD and one menu row for the viewer (ZBFM001)
         // and one for the designer (ZBFM002), then asks the host to remake its menu.

@@ -86,6 +86,21 @@ public class CyriVioResultDesignerTests : IDisposable
             Field<jp.co.braravel.CyriVioDesigner.ObjectBrowser>(frame, "objectBrowser").SelectStaticNode(0);
             Click(frame, "RootbringForwardStaticMenuItem");
             Assert.Same(text, doc.StaticObjects[0]);
+            // The text field's properties: OR picked from the list is kept.
+            Field<jp.co.braravel.CyriVioDesigner.ObjectBrowser>(frame, "objectBrowser").SelectStaticNode(0);
+            Timer answer = new Timer { Interval = 200 };
+            answer.Tick += (s, e) =>
+            {
+                Form dialog = Application.OpenForms.OfType<PropertyText>().FirstOrDefault();
+                if (dialog == null) return;
+                answer.Stop();
+                ((ComboBox)dialog.Controls.Find("customComboBox_ANDOR", true)[0]).SelectedItem = "OR";
+                ((Button)dialog.Controls.Find("customButton_OK", true)[0]).PerformClick();
+            };
+            answer.Start();
+            typeof(MainFrame).GetMethod("OpenProperty", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(frame, null);
+            answer.Dispose();
+            Assert.Equal(ICustomPaint.enumANDOR.OR, ((TextField)doc.StaticObjects[0]).ANDOR);
 
             Save(frame); // no file yet: saved under the setting name
         }
