@@ -596,6 +596,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 				}
 				// Every branch stores the line as a box with its top-left corner at X, Y. For
 				// example, start (10, 50) and end (40, 20) give X=10, Y=20, Width=30, Height=30.
+				// A straight line runs through the middle of its thickness, as LoadInputData shows it.
 				if (StartPointY > EndPointY) {
 					if (StartPointX != EndPointX) {
 						DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.UP;
@@ -605,7 +606,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 						DBLine.Height = StartPointY - EndPointY;
 					} else {
 						DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.VerticalStraight;
-						DBLine.X = StartPointX;
+						DBLine.X = StartPointX - BorderWidth / 2;
 						DBLine.Y = EndPointY;
 						// For a vertical line the box width is the line thickness, not a span.
 						DBLine.Width = BorderWidth;
@@ -614,7 +615,7 @@ namespace jp.co.braravel.WeltaVioDesigner {
 				} else if (StartPointY == EndPointY) {
 					DBLine.LineMode = jp.co.braravel.WeltaVio.DBLine.enumLineMode.HorizontalStraight;
 					DBLine.X = StartPointX;
-					DBLine.Y = EndPointY;
+					DBLine.Y = EndPointY - BorderWidth / 2;
 					DBLine.Width = EndPointX - StartPointX;
 					DBLine.Height = BorderWidth;
 				} else {

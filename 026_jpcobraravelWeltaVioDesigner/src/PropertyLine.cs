@@ -506,6 +506,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 				// After the swap, y1 > y2 means the line rises to the right. The top (y2) becomes
 				// Y. For example, start (10,50) and end (40,20) give X=10, Y=20, Width=30,
 				// Height=30.
+				// A straight line runs through the middle of its thickness, as LoadInputData shows it.
 				if(y1 > y2)
 				{
 					if(x1 != x2)
@@ -520,7 +521,7 @@ namespace jp.co.braravel.WeltaVioDesigner
 					{
 						// Vertical lines store the thickness as the width.
 						line.LineMode = Line.enumLineMode.VerticalStraight;
-						((ICustomPaint)line).X = x1;
+						((ICustomPaint)line).X = x1 - lineWidth / 2;
 						((ICustomPaint)line).Y = y2;
 						((ICustomPaint)line).Width = lineWidth;
 						((ICustomPaint)line).Height = y1 - y2;
@@ -531,14 +532,14 @@ namespace jp.co.braravel.WeltaVioDesigner
 					// Coinciding points also land here, giving a horizontal line of width 0.
 					line.LineMode = Line.enumLineMode.HorizontalStraight;
 					((ICustomPaint)line).X = x1;
-					((ICustomPaint)line).Y = y2;
+					((ICustomPaint)line).Y = y2 - lineWidth / 2;
 					((ICustomPaint)line).Width = x2 - x1;
 					((ICustomPaint)line).Height = lineWidth;
 				}
 				else if(x1 == x2)
 				{
 					line.LineMode = Line.enumLineMode.VerticalStraight;
-					((ICustomPaint)line).X = x1;
+					((ICustomPaint)line).X = x1 - lineWidth / 2;
 					((ICustomPaint)line).Y = y1;
 					((ICustomPaint)line).Width = lineWidth;
 					((ICustomPaint)line).Height = y2 - y1;

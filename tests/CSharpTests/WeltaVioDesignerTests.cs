@@ -69,6 +69,24 @@ public class WeltaVioDesignerTests : IDisposable
                 if (item.Text == text) item.PerformClick();
     }
 
+    // Opens an object's properties as the designer does; once the dialog shows, fill edits it and OK is pressed.
+    static void InProperties(MainFrame frame, object o, Action<Form> fill)
+    {
+        using (Timer timer = new Timer { Interval = 200 })
+        {
+            timer.Tick += (s, e) =>
+            {
+                Form dialog = Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.Modal);
+                if (dialog == null) return;
+                timer.Stop();
+                fill(dialog);
+                ((Button)dialog.Controls.Find("customButton_OK", true)[0]).PerformClick();
+            };
+            timer.Start();
+            typeof(MainFrame).GetMethod("OpenProperty", BindingFlags.NonPublic | BindingFlags.Instance).Invoke(frame, new[] { o });
+        }
+    }
+
     static string Xml(ICustomPaint o)
     {
         StringWriter s = new StringWriter();
@@ -192,6 +210,20 @@ public class WeltaVioDesignerTests : IDisposable
             Assert.Equal(new object[] { 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { line.BorderWidth, line.BorderColor, line.BackgroundColor });
             Assert.Equal(new object[] { 1, 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { dbLine.RowNumberOfPage, dbLine.BorderWidth, dbLine.BorderColor, dbLine.BackgroundColor });
             Assert.Equal(new object[] { 1, 1, System.Drawing.Color.Black, System.Drawing.Color.Transparent }, new object[] { rect.RowNumberOfPage, rect.BorderWidth, rect.BorderColor, rect.BackgroundColor });
+
+            // Made 3 thick in its properties (the DBLine also typed as a horizontal line), then confirmed
+            // again unchanged: each line stays centred on the points given.
+            InProperties(frame, line, f => f.Controls.Find("customTextBox_LineWidth", true)[0].Text = "3");
+            InProperties(frame, line, f => { });
+            Assert.Equal(new System.Drawing.Rectangle(100, 49, 200, 3), ((ICustomPaint)line).GetRegion());
+            InProperties(frame, dbLine, f =>
+            {
+                string[] boxes = { "customTextBox_StartPointX", "customTextBox_StartPointY", "customTextBox_EndPointX", "customTextBox_EndPointY", "customTextBox_DBLineWidth" };
+                string[] values = { "150", "100", "250", "100", "3" };
+                for (int i = 0; i < boxes.Length; i++) f.Controls.Find(boxes[i], true)[0].Text = values[i];
+            });
+            InProperties(frame, dbLine, f => { });
+            Assert.Equal(new System.Drawing.Rectangle(150, 99, 100, 3), ((ICustomPaint)dbLine).GetRegion());
         }
     }
 
