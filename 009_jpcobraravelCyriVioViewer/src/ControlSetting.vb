@@ -62,14 +62,15 @@ Public Class ControlSetting
             ' fetched.
             xmlDoc.XmlResolver = Nothing
             ' OpenFile returns "False" after showing its own error dialog when the key is
-            ' missing or decoding fails. LoadXml then throws on that text, and the empty Catch
-            ' below absorbs the error.
+            ' missing or decoding fails. LoadXml then throws on that text, and the Catch below
+            ' hands the error on to the caller.
             xmlDoc.LoadXml(OpenFile(strEncodeData))
 
             setXML(parentForm)                      ' xml設定ファイルの読み込み
             Cursor.Current = Cursors.Default
         Catch ex As Exception
-
+            Cursor.Current = Cursors.Default
+            Throw
         Finally
             If sr IsNot Nothing Then
                 sr.Close()

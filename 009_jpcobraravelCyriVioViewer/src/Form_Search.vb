@@ -276,6 +276,9 @@ Public Class Form_Search
 
         Catch ex As Exception
             Me.Cursor = System.Windows.Forms.Cursors.Default  '矢印表示のカーソルにする
+            progress.Close()
+            SSMessageBox.Show("検索に失敗しました。", "検索失敗", MessageBoxButtons.OK, _
+                MessageBoxIcon.Warning)
         Finally
             ' This also runs on the early Returns, so the wait cursor is cleared on every
             ' path.

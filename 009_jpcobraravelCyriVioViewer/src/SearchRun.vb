@@ -26,6 +26,8 @@ Public Class SearchRun
     ''' <summary>DB接続定義を元にDBへ接続</summary>
     ''' <returns></returns>
     Public Function Connect() As Boolean
+        ' 前回の検索の接続は閉じてから接続し直す
+        If DBConnectDefine IsNot Nothing Then DBConnectDefine.Dispose()
         DBConnectDefine = New DBConnectDefine(Application.StartupPath & "\\DATA\\けんさくくん\\接続定義\\" & form_Search.DBConnect & ".KCD")
         Return DBConnectDefine.Open
     End Function

@@ -89,12 +89,14 @@ Public Class Form_Main
 
             ' DB接続
             dbc = New SSXMLCommon.DBConnectDefine(dbFileName)
-            dbc.Open()
+            Using dbc
+                dbc.Open()
 
-            ' SQLの実行
-            reportsData = dbc.RunSQLName(SQLName)
-            ' 実行結果の追加
-            ssPrintDocument.AddData(reportsData.Tables(0))
+                ' SQLの実行
+                reportsData = dbc.RunSQLName(SQLName)
+                ' 実行結果の追加
+                ssPrintDocument.AddData(reportsData.Tables(0))
+            End Using
 
             CreatePrintDocument = True
 

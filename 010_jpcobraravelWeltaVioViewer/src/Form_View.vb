@@ -142,51 +142,52 @@ Public Class Form_View
 
                 'データの取得
                 Dim targetDataSet As DataSet
-                Dim DBConnect As New SSXMLCommon.DBConnectDefine(stringDBFileName)
-                DBConnect.Open()
+                Using DBConnect As New SSXMLCommon.DBConnectDefine(stringDBFileName)
+                    DBConnect.Open()
 
-                'クエリの実行
-                progressWindow.Value = CInt(3)
-                progressWindow.Message = "検索を実行しています。"
-                ' CSV connections ignore SQLName.
-                If DBConnect.ConnectType.Equals("CSV") Then
-                    targetDataSet = DBConnect.GetCSVData
-                Else
-                    targetDataSet = DBConnect.RunSQLName(stringSQLName)
-                End If
+                    'クエリの実行
+                    progressWindow.Value = CInt(3)
+                    progressWindow.Message = "検索を実行しています。"
+                    ' CSV connections ignore SQLName.
+                    If DBConnect.ConnectType.Equals("CSV") Then
+                        targetDataSet = DBConnect.GetCSVData
+                    Else
+                        targetDataSet = DBConnect.RunSQLName(stringSQLName)
+                    End If
 
-                '取得データが取得出来なかった場合にはエラーダイアログ表示
-                If targetDataSet.Tables.Count = 0 Then
-                    progressWindow.Close()
-                    'vb.net用のエラーダイアログ作成
-                    Dim ex As Exception
-                    ' No exception actually occurred here, so an empty one is passed to the
-                    ' dialog.
-                    ex = New Exception()
-                    '処理中断ファイルオープン
-                    Dim errorDialog As New SSErrorDialog.Form_ErrorCodeDialog("ZCFM001-00003", _
-                                Me.Icon, ex)
-                    errorDialog.ShowDialog()
-                    Exit Function
-                End If
+                    '取得データが取得出来なかった場合にはエラーダイアログ表示
+                    If targetDataSet.Tables.Count = 0 Then
+                        progressWindow.Close()
+                        'vb.net用のエラーダイアログ作成
+                        Dim ex As Exception
+                        ' No exception actually occurred here, so an empty one is passed to the
+                        ' dialog.
+                        ex = New Exception()
+                        '処理中断ファイルオープン
+                        Dim errorDialog As New SSErrorDialog.Form_ErrorCodeDialog("ZCFM001-00003", _
+                                    Me.Icon, ex)
+                        errorDialog.ShowDialog()
+                        Exit Function
+                    End If
 
-                If targetDataSet.Tables(0).Rows.Count = 0 Then
-                    ''''''''''''''''''''''''''''''''''
-                    'データが0件の場合は処理中断
-                    ''''''''''''''''''''''''''''''''''
-                    progressWindow.Close()
-                    'vb.net用のエラーダイアログ作成
-                    Dim ex As Exception
-                    ex = New Exception()
-                    '処理中断ファイルオープン
-                    Dim errorDialog As New SSErrorDialog.Form_ErrorCodeDialog("ZCFM001-00003", _
-                                Me.Icon, ex)
-                    errorDialog.ShowDialog()
-                    Exit Function
-                End If
+                    If targetDataSet.Tables(0).Rows.Count = 0 Then
+                        ''''''''''''''''''''''''''''''''''
+                        'データが0件の場合は処理中断
+                        ''''''''''''''''''''''''''''''''''
+                        progressWindow.Close()
+                        'vb.net用のエラーダイアログ作成
+                        Dim ex As Exception
+                        ex = New Exception()
+                        '処理中断ファイルオープン
+                        Dim errorDialog As New SSErrorDialog.Form_ErrorCodeDialog("ZCFM001-00003", _
+                                    Me.Icon, ex)
+                        errorDialog.ShowDialog()
+                        Exit Function
+                    End If
 
-                'PrintDocumentのメソッドAddDataを実行
-                ssPrintDocument.AddData((targetDataSet.Tables(0)))
+                    'PrintDocumentのメソッドAddDataを実行
+                    ssPrintDocument.AddData((targetDataSet.Tables(0)))
+                End Using
             End If
             progressWindow.Value = CInt(4)
             progressWindow.Message = "帳票を作成しています"

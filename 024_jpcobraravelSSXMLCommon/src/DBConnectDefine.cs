@@ -159,7 +159,9 @@ namespace jp.co.braravel.SSXMLCommon
             else
                 adapter = new Mono.Data.Sqlite.SqliteDataAdapter(stringSQL, (Mono.Data.Sqlite.SqliteConnection)m_connection);
             DataSet dataset = new DataSet();
-            adapter.Fill(dataset);
+            // The command is disposed so that its statement does not keep the database file open.
+            using (adapter.SelectCommand)
+                adapter.Fill(dataset);
             // unixODBC's SQLite driver pads non-ASCII column names with U+0000.
             foreach (DataTable table in dataset.Tables)
                 foreach (DataColumn column in table.Columns)

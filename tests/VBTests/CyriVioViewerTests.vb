@@ -104,6 +104,11 @@ Public Class CyriVioViewerTests
     End Function
 
     Private Shared Function Click(ByVal form As Form, ByVal button As String) As String
+        Return Said(Sub() CType(form.Controls.Find(button, True)(0), Button).PerformClick())
+    End Function
+
+    ''' <summary>Runs the action and returns what the SSMessageBox it opened said (closed), or Nothing.</summary>
+    Private Shared Function Said(ByVal action As Action) As String
         Dim message As String = Nothing
         Dim timer As New Timer With {.Interval = 100}
         AddHandler timer.Tick, Sub()
@@ -116,7 +121,7 @@ Public Class CyriVioViewerTests
                                    Next
                                End Sub
         timer.Start()
-        CType(form.Controls.Find(button, True)(0), Button).PerformClick()
+        action()
         timer.Stop()
         Return message
     End Function
@@ -146,6 +151,10 @@ Public Class CyriVioViewerTests
         Assert.Equal("数量 >= 3", count.GetSQLText())
         Assert.Equal("商品名", form.Controls.OfType(Of LabelField)().Single().Text)
         Assert.Equal("果物", CType(form.Controls.OfType(Of ComboBoxField)().Single().DataSource, DataTable).Rows(0)("DisplayMember"))
+        ' A search form that cannot be read is refused with a message.
+        Dim opened As Boolean = True
+        Assert.StartsWith("検索フォーム定義のロードに失敗しました。", Said(Sub() opened = New Form_Search().CommandOpenDoc(Kensaku & "検索フォーム定義\無い.KFD")))
+        Assert.False(opened)
         host.Dispose()
     End Sub
 
@@ -163,7 +172,11 @@ Public Class CyriVioViewerTests
             Assert.Equal({"ぶどう"}, Results().Rows.Cast(Of DataRow).Select(Function(r) r("商品名").ToString()))
             form.Controls.OfType(Of CheckBoxField).Single().Checked = False
             Assert.Null(Search(form, "", "", "か"))
-            If connect = "MDB売上" Then Exit For
+            If connect = "MDB売上" Then
+                ' Each search closes the connection of the one before.
+                Assert.Equal(1, WeltaVioViewerTests.OpenHandles(Path.Combine(Work, "売上.mdb")))
+                Exit For
+            End If
             Assert.Equal("みかん", Results().Rows(0)("商品名"))
             form.Close()
         Next
@@ -194,6 +207,10 @@ Public Class CyriVioViewerTests
         Dim table As DataTable = Results()
         Assert.Equal(1, table.Columns.Count)
         Assert.Equal({"ぶどう", "りんご"}, table.Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()))
+        ' SQL that the database refuses: the progress window closes and the search says it failed.
+        form = SaveForm("MDB売上", "SELECT 商品名 FROM 無い表 WHERE $P{数量}")
+        Assert.Equal("検索に失敗しました。", Search(form, "", "3"))
+        Assert.Empty(Application.OpenForms.OfType(Of jp.co.braravel.ProgressDialog.ProgressWindowDialog))
     End Sub
 
     <Fact>

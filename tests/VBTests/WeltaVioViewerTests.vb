@@ -17,6 +17,14 @@ Public Class WeltaVioViewerTests
         "<Rect x=""100"" y=""200"" width=""400"" height=""30"" DataSource=""SalesCSV"" RowNumberOfPage=""3"" RowSpace=""40""><border width=""1"" color=""Gray"" /></Rect>" & _
         "</content></jp.co.braravel.WeltaVio>"
 
+    ''' <summary>How many of this process's open files are the given file.</summary>
+    Friend Shared Function OpenHandles(ByVal file As String) As Integer
+        Dim links As Process = Process.Start(New ProcessStartInfo("sh", "-c ""readlink /proc/" & Process.GetCurrentProcess().Id & "/fd/*""") With {.RedirectStandardOutput = True, .UseShellExecute = False})
+        Dim targets As String() = links.StandardOutput.ReadToEnd().Split(ChrW(10))
+        links.WaitForExit()
+        Return targets.Count(Function(target) target = file)
+    End Function
+
     <Fact>
     Public Sub ReportFromCsvDefinitionPrintsToPdfAndSavesOneImageAPage()
         Dim keyPath As String = Path.Combine(Application.StartupPath, "SSKEY.DAT")
@@ -92,6 +100,19 @@ Public Class WeltaVioViewerTests
 
             fileMenu.MenuItems(2).PerformClick()
             Assert.Equal({"page_1.bmp", "page_2.bmp"}, Directory.GetFiles(work, "*.bmp").Select(Function(p) Path.GetFileName(p)).OrderBy(Function(p) p).ToArray())
+
+            ' Over an MDB definition, saved again: no handle on the database file stays open.
+            Dim mdb As String = Path.Combine(work, "sales.mdb")
+            File.WriteAllBytes(mdb, New Byte() {})
+            define.ConnectType = "MDB"
+            define.DataSource = mdb
+            define.ConnectInfo.Tables("検索定義").Rows.Add("", "SELECT * FROM sales")
+            define.Save(tcdPath)
+            define.Open()
+            define.RunSQL("CREATE TABLE sales (氏名 TEXT, 給与 INTEGER); INSERT INTO sales VALUES ('Item1', 100)")
+            define.Dispose()
+            fileMenu.MenuItems(2).PerformClick()
+            Assert.Equal(0, OpenHandles(mdb))
         Finally
             answer.Dispose()
             If view IsNot Nothing Then view.Dispose()
