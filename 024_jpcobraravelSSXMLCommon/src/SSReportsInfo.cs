@@ -112,15 +112,14 @@ namespace jp.co.braravel.SSXMLCommon
                 // leading two of a network path (\\server\share) are kept.
                 string stringShare = m_stringSSReportsInfoXMLFilePath.StartsWith(@"\\") ? @"\\" : "";
                 m_dataset_SSReportsInfo.ReadXml(stringShare + m_stringSSReportsInfoXMLFilePath.Substring(stringShare.Length).Replace("\\\\", @"\"));
-                // The path is stored only after a successful read, so a failed load leaves it
-                // empty and a later Save() fails.
+                // The path is stored only after a successful read.
                 this.m_stringSSReportsInfoXMLFilePath = m_stringSSReportsInfoXMLFilePath;
             }
             catch (System.Exception ex)
             {
-                // Errors are logged and swallowed. The caller still receives an object, possibly
-                // with empty tables.
+                // Errors are logged and handed on, so the caller gets no object with empty tables.
                 new jp.co.braravel.VBUtil.OutputError(ex, ex.ToString());
+                throw;
             }
         }
 

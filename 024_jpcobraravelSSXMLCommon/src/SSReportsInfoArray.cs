@@ -42,8 +42,8 @@ namespace jp.co.braravel.SSXMLCommon
         {
             try
             {
-                // The constructor logs its own read errors instead of throwing, so an unreadable
-                // file is still added and this returns true.
+                // An unreadable file throws in the constructor, so it is not added and this returns
+                // false.
                 SSReportsInfo cssreportsinfo =
                     new SSReportsInfo(stringFilePath);
                 this.Add(cssreportsinfo);

@@ -5,6 +5,14 @@ using Xunit;
 public class DBConnectDefineTests
 {
     [Fact]
+    public void ReportDefinitionThatCannotBeReadIsNotListed()
+    {
+        SSReportsInfoArray list = new SSReportsInfoArray();
+        Assert.False(list.SetSSReportsInfo(Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "帳票.XML")));
+        Assert.Empty(list);
+    }
+
+    [Fact]
     public void SavedDefinitionRunsItsNamedSQL()
     {
         string dir = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName());
