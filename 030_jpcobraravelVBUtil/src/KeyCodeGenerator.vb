@@ -376,6 +376,8 @@ Public Class KeyCodeGenerator
                 ' 変更されたデータセットの保存処理
                 DataSet_CodeTuubanKanri.AcceptChanges()
             End If
+            ' 番号が無いままコードを作らないよう、呼び出し元（NewKeyCode）へ失敗を返す
+            Throw
         End Try
 
     End Function

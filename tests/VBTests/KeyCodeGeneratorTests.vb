@@ -28,5 +28,13 @@ Public Class KeyCodeGeneratorTests
         Assert.Equal("E0002", generator.NewKeyCode("社員", "0001", "AB", Nothing))
         Assert.True(generator.CountUpKeyCode("社員", "0001", "AB", Nothing))
         Assert.Equal("E0003", generator.NewKeyCode("社員", "0001", "AB", Nothing))
+
+        ' A counter row with no number gives no code, not E0000.
+        Dim counter As New DBFields(1)
+        counter.AddField(New DBField("通番", Nothing, False))
+        Dim where As New DBFields(1)
+        where.AddField(New DBField("サブシステムID", "AB", True))
+        Assert.True(db.UpdateQuery("AAmstコード通番管理", counter, where))
+        Assert.Equal("", generator.NewKeyCode("社員", "0001", "AB", Nothing))
     End Sub
 End Class
