@@ -754,7 +754,7 @@ namespace jp.co.braravel.CyriVio
 		{
 			try 
 			{ 
-				XmlNode staticRoot = m_xmlDoc.FirstChild;
+				XmlNode staticRoot = m_xmlDoc.DocumentElement;
 				XmlNodeList parts = staticRoot.ChildNodes;
 				resolveSettingName(staticRoot);
                 resolvePaperWidth(staticRoot);
@@ -920,6 +920,17 @@ namespace jp.co.braravel.CyriVio
                         for (intIndex = 0; intIndex < this.m_icustompaintStaticObjects.Length; intIndex++)
                         {
                             this.m_icustompaintStaticObjects[intIndex].AddXMLToWriter(ref textWriter);
+                        }
+                        textWriter.WriteEndElement();
+                    }
+                    #endregion
+                    #region 動的部分
+                    if (this.m_icustompaintDynamicObjects.Length > 0)
+                    {
+                        textWriter.WriteStartElement("dynamicContent");
+                        for (intIndex = 0; intIndex < this.m_icustompaintDynamicObjects.Length; intIndex++)
+                        {
+                            this.m_icustompaintDynamicObjects[intIndex].AddXMLToWriter(ref textWriter);
                         }
                         textWriter.WriteEndElement();
                     }

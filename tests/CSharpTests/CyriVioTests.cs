@@ -79,6 +79,7 @@ public class CyriVioTests : IDisposable
         Rect rect = new Rect(4, 4, 300, 130, doc);
         rect.BorderWidth = 2;
         doc.StaticObjects = new ICustomPaint[] { text, combo, check, label, line, rect };
+        doc.DynamicObjects = new ICustomPaint[] { new LabelField(140, 50, 80, 24, doc) };
 
         string file = Path.Combine(dir, "得意先検索.KFD");
         Assert.True(doc.SaveXMLDocument(file));
@@ -104,6 +105,7 @@ public class CyriVioTests : IDisposable
             Array.ConvertAll(objects, o => o.GetType()));
         for (int i = 0; i < objects.Length; i++)
             Assert.Equal(doc.StaticObjects[i].GetRegion(), objects[i].GetRegion());
+        Assert.Equal(doc.DynamicObjects[0].GetRegion(), Assert.IsType<LabelField>(Assert.Single(loaded.DynamicObjects)).GetRegion());
 
         TextField t = (TextField)objects[0];
         Assert.Equal("コード&", t.Text);
@@ -127,6 +129,12 @@ public class CyriVioTests : IDisposable
         Assert.Equal("AND", c.GetANDOR());
         Assert.Equal("FLG = 'O''K'", objects[2].GetSQLText());
         Assert.Null(objects[3].GetSQLText());
+
+        // The same layout behind an XML declaration is read from its root element.
+        File.WriteAllText(file, new CryptFLSSKey().Encode("<?xml version=\"1.0\" encoding=\"utf-8\"?>" + plain, keyPath, CryptFLSSKey.CryptFLType.Normal));
+        PelveVan declared = new PelveVan(false);
+        declared.setXML(file);
+        Assert.Equal("得意先検索", declared.SettingName);
     }
 
     [Fact]
