@@ -445,10 +445,8 @@ Public Class ControlSetting
             Dim theNode As XmlNode
             Dim I As Integer
 
-            ' Requires the root element to be the document's first node, with no declaration
-            ' or comment before it. Files written by CreateDefaultXML meet this because no
-            ' WriteStartDocument call is made.
-            theRoot = xmlDoc.FirstChild
+            ' The root element is read past any declaration or comment before it.
+            theRoot = xmlDoc.DocumentElement
             theNodes = theRoot.ChildNodes
 
             resolveSettingName(theRoot, parentForm)         ' 要素を解析
@@ -501,7 +499,7 @@ Public Class ControlSetting
             Dim theNode As XmlNode
             Dim I As Integer
 
-            theRoot = xmlDoc.FirstChild
+            theRoot = xmlDoc.DocumentElement
             theNodes = theRoot.ChildNodes
 
             resolveSettingName(theRoot, parentForm)     ' 要素を解析

@@ -241,6 +241,12 @@ Public Class CyriVioViewerTests
         Assert.Equal({"商品名", "数量"}, layout.StaticObjects.OfType(Of Kfd.TextField).Select(Function(t) t.Text))
         Assert.Equal(2, layout.StaticObjects.OfType(Of Kfd.LabelField).Count())
         designer.Close()
+        ' A plain layout that begins with an XML declaration is read from its root element.
+        Dim plain As String = Path.GetTempFileName()
+        File.WriteAllText(plain, "<?xml version=""1.0"" encoding=""utf-8""?><root SettingName=""宣言付き"" />")
+        Dim plainSetting As New ControlSetting(view, plain)
+        Assert.Equal("宣言付き", view.SettingName)
+        File.Delete(plain)
 
         ' 印刷 without the .TRD says so; with it, the rows print through the PDF printer
         Assert.Contains("帳票定義ファイルが存在しません", Click(list, "CustomButton_Print"))
