@@ -980,8 +980,12 @@ Public Class Form_SystemEnginerSettings
                 Exit Function
             End If
             ' A row added since the last accept is removed outright. Any other row is marked
-            ' deleted and stays that way until the next save.
+            ' deleted and stays that way until the next save. The parent's children, which share
+            ' its first four digits, go with it.
             drSelectOne.Delete()
+            For Each drChild As DataRow In m_dataSet_MenuChildren.Tables(0).Select("メニュー番号 like '" & longMenuCodeNow.ToString("D8").Substring(0, 4) & "%'")
+                drChild.Delete()
+            Next
 
             If Not CommandParentCellSelect() Then
                 Exit Function

@@ -183,6 +183,18 @@ Public Class KibanDefaultSettingsTests
                           Select tableMenu.Select("メニュー番号='" & stringNo & "'")(0)("処理ID")).ToArray())
             Dim tablePower As DataTable = db.SelectTable("AAmst処理権限", Nothing, Nothing, "").Tables(0)
             Assert.Equal("1", tablePower.Select("処理ID='ZZFM999' AND 操作権限='11'")(0)("処理権限0"))
+            ' A parent deleted and saved takes its children with it.
+            Find(Of TextBox)(formSE, "CustomTextBox_ParentName").Text = "テスト"
+            Find(Of Button)(formSE, "CustomButton_ParentAdd").PerformClick()
+            Find(Of ListBox)(formSE, "ListBox_Parent").SelectedValue = "40150000"
+            Find(Of ListBox)(formSE, "ListBox_MenuItem").SelectedValue = "ZZFM999"
+            Find(Of Button)(formSE, "CustomButton_ChildrenAdd").PerformClick()
+            Find(Of Button)(formSE, "CustomButton_Save").PerformClick()
+            Assert.Equal(2, db.SelectTable("AAmst業務メニュー", Nothing, Nothing, "").Tables(0).Select("メニュー番号 LIKE '4015%'").Length)
+            Find(Of ListBox)(formSE, "ListBox_Parent").SelectedValue = "40150000"
+            Find(Of Button)(formSE, "CustomButton_ParentDelete").PerformClick()
+            Find(Of Button)(formSE, "CustomButton_Save").PerformClick()
+            Assert.Empty(db.SelectTable("AAmst業務メニュー", Nothing, Nothing, "").Tables(0).Select("メニュー番号 LIKE '4015%'"))
         Finally
             formSE.Close()
             Dim fieldsKey As New DBFields(1)
