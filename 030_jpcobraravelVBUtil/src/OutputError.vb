@@ -126,13 +126,13 @@ Public Class OutputError
 
         '出力を開放
         If Not Tw Is Nothing Then
-            ' Closing releases the log file. The shared listener collection is then cleared
-            ' entirely, so listeners added elsewhere are removed as well.
+            ' Closing releases the log file. Only this listener is then removed, so the default
+            ' listener and those added elsewhere stay.
             Tw.Close()
         End If
 
-        'トレースリスナー コレクションをクリア
-        System.Diagnostics.Trace.Listeners.Clear()
+        'トレースリスナー コレクションから外す
+        System.Diagnostics.Trace.Listeners.Remove(Tw)
 
         'メッセージボックスに出力
         If SwitchBl.Enabled Then

@@ -135,13 +135,20 @@ Public Class DBControlTests
         Dim logFolder As String = Path.Combine(Application.StartupPath, "Log")
         Dim madeFolder As Boolean = Not Directory.Exists(logFolder)
         Dim domain As AppDomain = AppDomain.CreateDomain(name, Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = config})
+        ' Here, with no FileOutput: a trace listener added elsewhere gets the error and stays.
+        Dim listener As New TextWriterTraceListener(New StringWriter())
+        Trace.Listeners.Add(listener)
         Try
+            Dim outputError As New OutputError(New Exception(Errors(0)), "")
+            Assert.Contains(Errors(0), listener.Writer.ToString())
+            Assert.True(Trace.Listeners.Contains(listener))
             domain.DoCallBack(AddressOf OutputFiveErrors)
             Assert.Equal({"03", "04", "05"}, Directory.GetFiles(Path.Combine(logFolder, "Trace"), name & "*").Select(Function(f) Path.GetFileNameWithoutExtension(f).Substring(name.Length)).OrderBy(Function(n) n))
             For index As Integer = 2 To 4
                 Assert.Contains(Errors(index), File.ReadAllText(Path.Combine(logFolder, "Trace", name & "0" & (index + 1) & ".log")))
             Next
         Finally
+            Trace.Listeners.Remove(listener)
             AppDomain.Unload(domain)
             File.Delete(config)
             For Each f As String In Directory.GetFiles(Path.Combine(logFolder, "Trace"), name & "*")
